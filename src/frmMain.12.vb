@@ -1,0 +1,780 @@
+Option Strict On
+
+Imports System.Windows.Forms
+Imports System.Runtime.InteropServices
+Imports RichTextBoxExLib.clsRichTextBoxEx
+Imports CT2012Z1.mdlCommon
+Imports DataGridExLib
+
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region "フィールド"
+
+#End Region
+
+#Region "年度割の複合検索"
+
+    Private Sub btnJKNendoExec_Click(sender As Object, e As EventArgs) Handles btnJKNendoExec.Click
+        Dim sSQLstring As String
+        ' Index i stands for year 1987 + i, so 3 is 1990 and 25 is 2012. Indices 0 to 2 have no
+        ' checkbox and are always False.
+        Dim bNendo(25) As Boolean
+        Dim bAllOFF As Boolean
+        Dim i As Integer
+        Me.ActiveControl = txtDummy
+
+        Application.DoEvents()
+
+        bNendo(25) = CType(chkJKNendo2012.Checked, Boolean)
+        bNendo(24) = CType(chkJKNendo2011.Checked, Boolean)
+        bNendo(23) = CType(chkJKNendo2010.Checked, Boolean)
+        bNendo(22) = CType(chkJKNendo2009.Checked, Boolean)
+        bNendo(21) = CType(chkJKNendo2008.Checked, Boolean)
+        bNendo(20) = CType(chkJKNendo2007.Checked, Boolean)
+        bNendo(19) = CType(chkJKNendo2006.Checked, Boolean)
+        bNendo(18) = CType(chkJKNendo2005.Checked, Boolean)
+        bNendo(17) = CType(chkJKNendo2004.Checked, Boolean)
+        bNendo(16) = CType(chkJKNendo2003.Checked, Boolean)
+        bNendo(15) = CType(chkJKNendo2002.Checked, Boolean)
+        bNendo(14) = CType(chkJKNendo2001.Checked, Boolean)
+        bNendo(13) = CType(chkJKNendo2000.Checked, Boolean)
+        bNendo(12) = CType(chkJKNendo1999.Checked, Boolean)
+        bNendo(11) = CType(chkJKNendo1998.Checked, Boolean)
+        bNendo(10) = CType(chkJKNendo1997.Checked, Boolean)
+        bNendo(9) = CType(chkJKNendo1996.Checked, Boolean)
+        bNendo(8) = CType(chkJKNendo1995.Checked, Boolean)
+        bNendo(7) = CType(chkJKNendo1994.Checked, Boolean)
+        bNendo(6) = CType(chkJKNendo1993.Checked, Boolean)
+        bNendo(5) = CType(chkJKNendo1992.Checked, Boolean)
+        bNendo(4) = CType(chkJKNendo1991.Checked, Boolean)
+        bNendo(3) = CType(chkJKNendo1990.Checked, Boolean)
+        bNendo(2) = False
+        bNendo(1) = False
+        bNendo(0) = False
+
+        bAllOFF = True
+        For i = LBound(bNendo) To UBound(bNendo)
+            If bNendo(i) = True Then
+                bAllOFF = False
+            End If
+        Next
+
+        ' With nothing ticked the IN list would be empty, so the click does nothing.
+        If bAllOFF = True Then
+            Exit Sub
+        End If
+
+        Dim tmpPoiner As Windows.Forms.Cursor
+        tmpPoiner = Cursor.Current
+        Cursor.Current = Cursors.WaitCursor
+        Application.DoEvents()
+
+        Try
+
+            Dim sJKNendoInfoTemp As String = ""
+            Dim sJKNendoInfoFrom As String = ""
+            Dim sJKNendoInfoTo As String = ""
+
+            Dim iFromTemp As Integer
+            Dim iFromIndex As Integer
+            Dim iToIndex As Integer
+            Dim bFirst As Boolean
+
+            iFromTemp = LBound(bNendo)
+            iFromIndex = LBound(bNendo)
+            iToIndex = LBound(bNendo)
+            bFirst = True
+
+            sSQLstring = "NendoCode IN("
+            For i = LBound(bNendo) To UBound(bNendo)
+                If bNendo(i) = True Then
+                    If bFirst = True Then
+                        bFirst = False
+                        ' The SQL list holds full four-digit years, e.g. "NendoCode
+                        ' IN(1990,1991,1995)", while the label keeps only the last two digits.
+                        sSQLstring = sSQLstring & (1987 + i).ToString
+                    Else
+                        sSQLstring = sSQLstring & "," & (1987 + i).ToString
+                    End If
+
+                    If sJKNendoInfoFrom = "" Then
+                        sJKNendoInfoFrom = Strings.Right((1987 + i).ToString, 2) & "年"
+                        iFromIndex = i
+                    Else
+                        sJKNendoInfoTo = Strings.Right((1987 + i).ToString, 2) & "年"
+                        iToIndex = i
+                    End If
+                Else '' Not bNendo(i) は入れない
+                    If sJKNendoInfoFrom <> "" Then
+                        If sJKNendoInfoTemp = "" Then
+                            sJKNendoInfoTemp = sJKNendoInfoFrom
+                        Else
+                            sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoFrom
+                        End If
+                        If sJKNendoInfoTo <> "" Then
+                            ' iFromIndex + 1 < iToIndex means the run covers at least three years,
+                            ' so it is shown as a range. A run of two is listed with "・". For
+                            ' example, ticking 1990, 1991, 1992, 1995 and 1996 gives
+                            ' "90年～92年・95年・96年".
+                            If iFromIndex + 1 < iToIndex Then
+                                sJKNendoInfoTemp = sJKNendoInfoTemp & "～" & sJKNendoInfoTo
+                            Else
+                                sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoTo
+                            End If
+                        End If
+                        sJKNendoInfoFrom = "" : sJKNendoInfoTo = ""
+                    End If
+                End If
+            Next
+            sSQLstring = sSQLstring & ")"
+            ' A run that reaches 2012 (index 25) never meets an unticked box, so it is still open
+            ' when the loop ends. It is closed here with the same rules as inside the loop.
+            If sJKNendoInfoFrom <> "" Then
+                If sJKNendoInfoTemp = "" Then
+                    sJKNendoInfoTemp = sJKNendoInfoFrom
+                Else
+                    sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoFrom
+                End If
+                If sJKNendoInfoTo <> "" Then
+                    If iFromIndex + 1 < iToIndex Then
+                        sJKNendoInfoTemp = sJKNendoInfoTemp & "～" & sJKNendoInfoTo
+                    Else
+                        sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoTo
+                    End If
+                End If
+                sJKNendoInfoFrom = "" : sJKNendoInfoTo = ""
+            End If
+
+            ''Searchtree重複している時は何もしない
+            If IsExistSearchTree(">" & sJKNendoInfoTemp) = True Then
+                Exit Sub
+            End If
+
+            Call PlaySound("Click4.wav")
+            '''WHERE文作成  
+            If pb_sSQLstringWhere <> "" Then
+                ' Each search is ANDed onto the earlier conditions, so results narrow step by
+                ' step.
+                pb_sSQLstringWhere = pb_sSQLstringWhere & " AND "
+            End If
+            pb_sSQLstringWhere = pb_sSQLstringWhere & sSQLstring  '条件追加
+
+            '''SQL文作成
+            Call CreateSQLstring()
+
+            '''実行
+            Dim iRCount As Integer
+            iRCount = GetRecords(grdResult)
+            Application.DoEvents()
+
+            ''結果表示
+            Call ShowRecords()
+            ' SetColorSearchTree gets the index before it is incremented below.
+            Call SetColorSearchTree(pb_iSearchTreeIndex)
+
+            If 0 < iRCount Then
+                ' The search tree grows only when rows were found. On zero rows RollbackSQLHistory
+                ' is called and no node is added.
+                pb_iSearchTreeIndex = pb_iSearchTreeIndex + 1
+                Call AddSearchTree(">" & sJKNendoInfoTemp)
+            Else
+                Call RollbackSQLHistory()
+                ' The cursor is restored before the message box so the wait cursor is not shown
+                ' during the dialog.
+                Cursor.Current = tmpPoiner
+                MsgBox("該当するデータが１件もありません", vbExclamation, "エラー")
+            End If
+
+        Catch ex As Exception
+        End Try
+
+        '============================================
+        'カーソルポインタを元に戻す
+        '============================================
+        Cursor.Current = tmpPoiner
+
+    End Sub
+#End Region
+
+#Region "History用処理"
+    Private Sub SetHistoryTree()
+
+        Dim iYMDIDX As Integer
+        Dim iTestIDIDX As Integer
+        Dim iMondaiIDX As Integer
+        Dim iRCount As Integer
+
+        Dim iOldTestID As Integer
+
+        Dim sOLDDate As String
+        Dim sOLDMond As String
+        Dim sResult As String
+        Dim sErr As String = ""
+
+        Dim tmpHistoryIndex() As HistoryIndex = Nothing
+
+        iRCount = 0
+
+        Try
+            '''一度Clear
+            With tvHistory
+                ' The tree is cleared first because the index-based adds below assume it starts
+                ' empty.
+                .Nodes.Clear()
+                .Refresh()
+            End With
+
+            '''Load
+            sResult = GetAllHistory(tmpHistoryIndex, sErr)
+            ' A non-empty result from GetAllHistory means failure, and the tree is then left
+            ' empty.
+            If sResult <> "" Then
+                MessageBox.Show("frmMain:SetHistoryTree：" & sResult & vbNewLine & sErr, "Error",
+                            MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
+            ''Set
+            iYMDIDX = -1 : sOLDDate = ""
+            For iTestIDIDX = LBound(tmpHistoryIndex) To UBound(tmpHistoryIndex)
+                ' Grouping compares each record only with the previous one, so tmpHistoryIndex
+                ' must arrive sorted by date and then by TestID. Otherwise the same date or set
+                ' appears as several nodes.
+                sOLDMond = tmpHistoryIndex(iTestIDIDX).dateDate.ToString("yyyy/MM/dd")
+                ''日付かTestIDが変わったらNode追加
+                If sOLDDate <> sOLDMond Then
+                    ''初日
+                    tvHistory.Nodes.Add(sOLDMond)
+                    sOLDDate = sOLDMond
+                    ' iYMDIDX and iMondaiIDX always point at the node added last, because nodes
+                    ' are only ever appended.
+                    iYMDIDX = iYMDIDX + 1
+                    ' Resetting iOldTestID to 0 forces a new set node for the first record of each
+                    ' date. A TestID of 0 matches this reset value.
+                    iOldTestID = 0 : iMondaiIDX = -1
+                End If
+
+                ''TestID別にArray設定
+                If iOldTestID <> tmpHistoryIndex(iTestIDIDX).iTestID Then
+                    ''ExcelName
+                    If Trim(tmpHistoryIndex(iTestIDIDX).sSetName) = "" Then
+                        ' A blank set name falls back to the TestID, so the set node text is never
+                        ' empty.
+                        tvHistory.Nodes(iYMDIDX).Nodes.Add(CType(tmpHistoryIndex(iTestIDIDX).iTestID, String))
+                    Else
+                        tvHistory.Nodes(iYMDIDX).Nodes.Add(Trim(tmpHistoryIndex(iTestIDIDX).sSetName))
+                    End If
+                    ''Dataがあればその前にAdd
+                    iOldTestID = tmpHistoryIndex(iTestIDIDX).iTestID : iMondaiIDX = iMondaiIDX + 1
+                End If
+
+                With tvHistory.Nodes(iYMDIDX).Nodes(iMondaiIDX).Nodes
+                    ' SetHisFromNode parses this text back as four "|" fields, and GetNodeItem
+                    ' splits paths on "\". None of these values may contain "|" or "\".
+                    .Add(tmpHistoryIndex(iTestIDIDX).sNyushiInfo & "|" & _
+                         tmpHistoryIndex(iTestIDIDX).sMondai & "|" & _
+                         tmpHistoryIndex(iTestIDIDX).sFileNo & "|" & _
+                         tmpHistoryIndex(iTestIDIDX).sMondaiID)
+                End With
+
+            Next
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:SetHistoryTree：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                        MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+#End Region
+
+#Region "過去に単数登録したtestの再登録"
+
+    ''' <summary>
+    ''' 履歴Treeで選択されたNodeの問題をTestTrayに追加する
+    ''' </summary>
+    ''' <param name="bOnlyItem">True=アイテムのNodeのみ追加</param>
+    Private Sub SetTestTrayFromHistory(Optional bOnlyItem As Boolean = False)
+        Dim bMsgShown As Boolean
+        Dim dateDate As Date
+        Dim dsWel As DataSet
+        Dim dtWel As DataTable
+        Dim i As Integer
+        Dim iLevel As Integer
+        Dim tmpPoiner As Windows.Forms.Cursor
+        Dim sErr As String
+        Dim sPath As String
+        Dim sFullPath() As String = Nothing
+        Dim sNode As String
+        Dim sSetName As String
+        Dim tmpHistoryIndex As HistoryIndex
+
+        dsWel = CType(grdWel.DataSource, DataSet)
+        dtWel = dsWel.Tables(grdWel.DataMember)
+        bMsgShown = False
+        tmpPoiner = Cursor.Current
+        Cursor.Current = Cursors.WaitCursor
+        Application.DoEvents()
+
+        Try
+            sPath = pv_sTvFullPath
+            iLevel = GetNodeLevel(sPath)
+            Select Case iLevel
+                Case 0, 1
+                    ' Double-click passes bOnlyItem True, so double-clicking a date or set node
+                    ' adds nothing. Only calls with False add whole groups.
+                    If bOnlyItem = False Then
+                        ''選択Node以下のアイテムをすべて追加
+                        Call GetAllNodes(pv_TvnSelectedNode, iLevel, sFullPath)
+                        ' A date or set with no items leaves sFullPath Nothing, and the error
+                        ' lands in the Catch below.
+                        For i = LBound(sFullPath) To UBound(sFullPath)
+                            sNode = GetNodeItem(sFullPath(i), 2)
+                            dateDate = CDate(GetNodeItem(sFullPath(i), 0))
+                            sSetName = GetNodeItem(sFullPath(i), 1)
+                            tmpHistoryIndex = SetHisFromNode(sNode, dateDate, sSetName)
+                            sErr = GetHistoryETC_Info(tmpHistoryIndex)
+                            If sErr <> "" Then
+                                Cursor.Current = tmpPoiner
+                                MsgBox(sErr, vbExclamation, "エラー")
+                                ' An error stops the loop, but items already added earlier in this
+                                ' call stay in the tray.
+                                Exit Sub
+                            End If
+
+                            ' CheckDoubleBooking returns True when the question is not yet in the
+                            ' tray, and only then is a row added.
+                            If CheckDoubleBooking(tmpHistoryIndex.sFileID, tmpHistoryIndex.sMondaiID) = True Then
+                                With dtWel.Rows
+                                    ' Values are added by position, so their order must match the
+                                    ' columns of grdWel's table.
+                                    .Add(True, tmpHistoryIndex.sNyushiInfo, tmpHistoryIndex.sMondai, _
+                                         tmpHistoryIndex.sTestMemo, tmpHistoryIndex.sMondaiThema, _
+                                         tmpHistoryIndex.sBunrui(0), tmpHistoryIndex.sBunrui(1), _
+                                         tmpHistoryIndex.sBunrui(2), tmpHistoryIndex.sBunrui(3), _
+                                         tmpHistoryIndex.sBunrui(4), tmpHistoryIndex.sFileID, _
+                                         tmpHistoryIndex.sMondaiID, tmpHistoryIndex.sDaimonNo, _
+                                         tmpHistoryIndex.sNendoCode, tmpHistoryIndex.sFindItems)
+                                End With
+                            ElseIf LBound(sFullPath) < UBound(sFullPath) Then
+                                ''重複のメッセージは一度だけ
+                                If bMsgShown = False Then
+                                    MsgBox("重複している問題があります。" & vbCrLf & "重複していない問題のみ追加します。", vbExclamation, "メッセージ")
+                                    bMsgShown = True
+                                End If
+                            Else
+                                ' A lone item gets its own message. With several items, the
+                                ' duplicate note is shown once and the remaining items are still
+                                ' added.
+                                MsgBox("すでに追加されています", vbExclamation, "メッセージ")
+                            End If
+                        Next
+                    End If
+
+                Case 2
+                    ''選択されたアイテムのみ追加
+                    sNode = GetNodeItem(sPath, 2)
+                    dateDate = CDate(GetNodeItem(sPath, 0))
+                    sSetName = GetNodeItem(sPath, 1)
+                    tmpHistoryIndex = SetHisFromNode(sNode, dateDate, sSetName)
+                    sErr = GetHistoryETC_Info(tmpHistoryIndex)
+                    If sErr <> "" Then
+                        Cursor.Current = tmpPoiner
+                        MsgBox(sErr, vbExclamation, "エラー")
+                        Exit Sub
+                    End If
+
+                    If CheckDoubleBooking(tmpHistoryIndex.sFileID, tmpHistoryIndex.sMondaiID) = True Then
+                        With dtWel.Rows
+                            .Add(True, tmpHistoryIndex.sNyushiInfo, tmpHistoryIndex.sMondai, _
+                                 tmpHistoryIndex.sTestMemo, tmpHistoryIndex.sMondaiThema, _
+                                 tmpHistoryIndex.sBunrui(0), tmpHistoryIndex.sBunrui(1), _
+                                 tmpHistoryIndex.sBunrui(2), tmpHistoryIndex.sBunrui(3), _
+                                 tmpHistoryIndex.sBunrui(4), tmpHistoryIndex.sFileID, _
+                                 tmpHistoryIndex.sMondaiID, tmpHistoryIndex.sDaimonNo, _
+                                 tmpHistoryIndex.sNendoCode, tmpHistoryIndex.sFindItems)
+                        End With
+                    Else
+                        MsgBox("すでに追加されています", vbExclamation, "メッセージ")
+                    End If
+            End Select
+
+        Catch ex As Exception
+            Cursor.Current = tmpPoiner
+            MessageBox.Show("frmMain:SetTestTrayFromHistory：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+        Cursor.Current = tmpPoiner
+
+    End Sub
+
+    ''' <summary>
+    ''' Nodeのパスから指定レベルの項目を取得
+    ''' </summary>
+    ''' <param name="sPath">Nodeのフルパス</param>
+    ''' <param name="iLevel">0=日付 1=SetName 2=アイテム</param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Private Function GetNodeItem(sPath As String, iLevel As Integer) As String
+        Dim iPos As Integer
+        Dim iLastPos As Integer
+        Dim sItem As String = ""
+
+        GetNodeItem = ""
+        Try
+            Select Case iLevel
+                Case 0
+                    ' The first 10 characters are the date node text in yyyy/MM/dd form. For
+                    ' "2012/04/01\SetA\info|q|3|M01", level 0 gives "2012/04/01", level 1 "SetA"
+                    ' and level 2 "info|q|3|M01".
+                    sItem = sPath.Substring(0, 10)
+                Case 1
+                    iPos = sPath.IndexOf("\")
+                    iLastPos = sPath.LastIndexOf("\")
+                    If iPos <> iLastPos Then
+                        sItem = sPath.Substring(iPos + 1, iLastPos - iPos - 1)
+                    Else
+                        ' With only one separator the path ends at the set node, so the set name
+                        ' is everything after it.
+                        sItem = Strings.Right(sPath, Len(sPath) - iPos - 1)
+                    End If
+                Case 2
+                    iPos = sPath.LastIndexOf("\")
+                    sItem = Strings.Right(sPath, Len(sPath) - iPos - 1)
+            End Select
+            GetNodeItem = sItem
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:GetNodeItem：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' アイテムNodeの文字列からHistoryIndexを設定
+    ''' </summary>
+    ''' <param name="sNode">"入試情報|問題|FileNo|MondaiID"</param>
+    ''' <param name="dDate">日付</param>
+    ''' <param name="sSetName">SetName</param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Private Function SetHisFromNode(sNode As String, dDate As Date, sSetName As String) As HistoryIndex
+        Dim i As Integer
+        Dim iPos As Integer
+        Dim iStart As Integer
+        Dim sItems(3) As String
+        Dim tmpHistoryIndex As HistoryIndex
+
+        tmpHistoryIndex = Nothing
+
+        Try
+            iPos = -1
+            ' Four fields are read in order. A missing "|" makes a field run to the end of the
+            ' string, and text after a fourth "|" is dropped. Example: "info|q|3|M01" gives
+            ' sNyushiInfo "info", sMondai "q", sFileNo "3" and sMondaiID "M01".
+            For i = LBound(sItems) To UBound(sItems)
+                iStart = iPos
+                iPos = sNode.IndexOf("|", iStart + 1)
+                If iPos = -1 Then
+                    iPos = sNode.Length
+                End If
+                sItems(i) = sNode.Substring(iStart + 1, iPos - iStart - 1)
+                Select Case i
+                    Case 0
+                        tmpHistoryIndex.sNyushiInfo = sItems(i)
+                    Case 1
+                        tmpHistoryIndex.sMondai = sItems(i)
+                    Case 2
+                        tmpHistoryIndex.sFileNo = sItems(i)
+                    Case 3
+                        tmpHistoryIndex.sMondaiID = sItems(i)
+                End Select
+            Next
+            tmpHistoryIndex.dateDate = dDate
+            tmpHistoryIndex.sSetName = sSetName
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:SetHisFromNode：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+        Return tmpHistoryIndex
+    End Function
+
+    ''' <summary>
+    ''' マウスダブルクリック
+    ''' </summary>
+    Private Sub tvHistory_DoubleClick(sender As Object, e As EventArgs) Handles tvHistory.DoubleClick
+        Call SetTestTrayFromHistory(True)
+    End Sub
+
+    Private Sub tvHistory_MouseDown(sender As Object, e As MouseEventArgs) Handles tvHistory.MouseDown
+
+        '右クリックメニュー制御用 Nodeが選択されない時．
+        Try
+            ' GetNodeAt returns Nothing over empty space. pv_sTvFullPath is only updated when a
+            ' node is hit, so otherwise it keeps the previous path.
+            pv_TvnSelectedNode = tvHistory.GetNodeAt(e.X, e.Y)
+            If IsNothing(pv_TvnSelectedNode) = True Then
+                conMenuTrVw_NameChg.Enabled = False
+                conMenuTrVw_Kakunou.Enabled = False
+                conMenuTrVw_DeleteNode.Enabled = False
+            Else
+                pv_sTvFullPath = pv_TvnSelectedNode.FullPath
+                ''Nodeのレベルを調べてLableEdit、PopUopMenuを制御***************************
+                Select Case GetNodeLevel(pv_sTvFullPath)
+                    Case 1   'Dateのノードは名前編集・確定できる
+                        ' Only set nodes (level 1) can be renamed. LabelEdit is switched on every
+                        ' click, so an edit can start only on a set node.
+                        tvHistory.LabelEdit = True
+                        conMenuTrVw_NameChg.Enabled = True
+                        conMenuTrVw_Kakunou.Enabled = True
+                        conMenuTrVw_DeleteNode.Enabled = True
+
+                    Case Else 'ExcelName NoとItem nameのノードは名前編集・確定できない
+                        tvHistory.LabelEdit = False
+                        conMenuTrVw_NameChg.Enabled = False
+                        conMenuTrVw_Kakunou.Enabled = True
+                        conMenuTrVw_DeleteNode.Enabled = True
+
+                End Select
+
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:tvHistory_MouseDown：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub tvHistory_MouseMove(sender As Object, e As MouseEventArgs) Handles tvHistory.MouseMove
+
+        Try
+            If e.Button = Windows.Forms.MouseButtons.Left Then
+                ' pv_sWhichDragFrom lets the drop target tell a history drag from a grid drag, and
+                ' the payload is always "0". DoDragDrop does not return until the drag ends.
+                pv_sWhichDragFrom = "History"
+                pv_sDropDownRow = "0"
+                '''currenttrayにDraⅠgDrop
+                grdResult.DoDragDrop(pv_sDropDownRow, DragDropEffects.Copy)
+            End If
+        Catch ex As Exception
+            MessageBox.Show("frmMain:tvHistory_MouseMove：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' LabelBeforeEdit 
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub tvHistory_BeforeLabelEdit(sender As Object, e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvHistory.BeforeLabelEdit
+        ' The node is kept so AfterLabelEdit can rebuild the path it had before the edit.
+        If e.Node.Text <> "" Then pv_TvnBeforeEditNode = e.Node
+
+    End Sub
+
+    ''' <summary>
+    ''' LabelAfterEditイベント
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub tvHistory_AfterLabelEdit(sender As Object, e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvHistory.AfterLabelEdit
+        Dim nodeTemp As TreeNode
+        Dim sNewSetName As String
+        Dim sOldSetName As String
+        Dim sOldPath As String
+        Dim sNewPath As String
+        Dim sAddPath As String
+        Dim tmpHistoryIndex As HistoryIndex
+        Dim sErr As String = ""
+
+        tmpHistoryIndex = Nothing
+
+        Try
+            '''Editがキャンセルされた(ESCキー）時は新に編集したラベルは空白になる。
+            '''すぐに再編集に入る（F2キーを押すのと同じ動作)にすることで、編集前の名前を表示できる。
+            sOldPath = pv_TvnBeforeEditNode.FullPath        '編集された元のPath名
+            ' Despite the name, this is the date text, that is, everything before the first "\".
+            ' For "2012/04/01\SetA" it gives "2012/04/01", and sAddPath below gives "SetA".
+            sOldSetName = Mid(sOldPath, 1, sOldPath.IndexOf("\"))
+            sNewSetName = e.Node.Text   '=VIBの時編集されたタイトル先頭に*がつく"*SetName"  =IVBの時先頭にはなにもない"SetName"
+            sNewPath = e.Label
+
+            '''新しいSetNameが空白だった場合＝Editが ESC でキャンセルされたとき
+            If Trim(sNewPath) = "" Then
+                Try
+                    pv_TvnSelectedNode.EndEdit(True)
+                Catch ex As Exception
+                End Try
+                Me.tvHistory.LabelEdit = False
+                Exit Sub
+            End If
+
+            ''新リネームPath
+            sNewSetName = sOldSetName & "\" & sNewPath  '新しいフォルダーフルパス名
+
+            ''同一パスが残っていないかを確認
+            For Each nodeTemp In tvHistory.Nodes
+                '== False＝すでに在る..エラー
+                If ActRecursive(nodeTemp, sNewSetName) = False Then
+                    ' ActRecursive looks only at the direct children of each date node, so a clash
+                    ' means a set with the same name on the same date.
+                    MsgBox("同日、同名の名前がすでに登録されています", vbExclamation, "エラー")
+                    Try
+                        pv_TvnSelectedNode.EndEdit(True)
+                    Catch ex As Exception
+                    End Try
+                    Me.tvHistory.LabelEdit = False
+                    Exit Sub
+                End If
+            Next
+
+            ''★ TestLogを更新する
+            ''　Namechangeは同じ日のなかでの重複がないことが前提。
+            ''　同一日で重複の場合、選択肢エラーメッセージを出したがSetSetNameからの時はそれはできない。
+            ''★
+
+            ''Make SQL where conditions
+
+            tmpHistoryIndex.dateDate = CType(sOldSetName, Date)
+            ' Mid is 1-based, so IndexOf + 2 starts just after the first "\". sAddPath is the old
+            ' set name and is passed alongside the new one in sSetName.
+            sAddPath = Mid(sOldPath, sOldPath.IndexOf("\") + 2, Len(sOldPath))
+            tmpHistoryIndex.sSetName = sNewPath
+
+            Try
+                ' The label is committed before the log is updated.
+                pv_TvnSelectedNode.EndEdit(False)
+            Catch ex As Exception
+            End Try
+
+            Call UpdateTestLogIndex(tmpHistoryIndex, sAddPath, sErr)
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:tvHistory_AfterLabelEdit：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' アイテム名再帰関数
+    ''' </summary>
+    ''' <param name="nodeTemp"></param>
+    ''' <param name="sEditedPath"></param>
+    ''' <returns>False=アイテム名重複</returns>
+    ''' <remarks></remarks>
+    Private Function ActRecursive(nodeTemp As TreeNode, sEditedPath As String) As Boolean
+        Dim nodeChild As TreeNode
+        For Each nodeChild In nodeTemp.Nodes
+            ''すでに同じ名前がある
+            If nodeTemp.Text & "\" & nodeChild.Text = sEditedPath Then Return False
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' TimerがEventで履歴Treeの再ロード
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub Timer1_Elapsed(sender As Object, e As System.Timers.ElapsedEventArgs) Handles Timer1.Elapsed
+
+        ' System.Timers.Timer raises Elapsed on a thread-pool thread unless SynchronizingObject is
+        ' set, and the tree is rebuilt from here. The timer is switched off after the reload, so
+        ' each enable gives one reload.
+        SetHistoryTree()
+        Timer1.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' Nodeのlevelを取得
+    ''' </summary>
+    ''' <param name="sFullPath">pv_sTvFullPath</param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Private Function GetNodeLevel(sFullPath As String) As Integer
+        Dim iResult As Integer
+        Dim iPos As Integer
+        Dim sTempPath As String
+        iResult = 0
+        Try
+            ' The argument is overwritten here, so the level always comes from pv_sTvFullPath.
+            ' Callers must set that field first, and any other path passed in is ignored.
+            sFullPath = pv_sTvFullPath
+            iPos = sFullPath.IndexOf("\")
+            If iPos <> -1 Then
+                sTempPath = Mid(sFullPath, iPos + 2, Len(sFullPath))
+                iPos = sTempPath.IndexOf("\")
+                If iPos <> -1 Then
+                    iResult = 2
+                Else
+                    iResult = 1
+                End If
+
+            Else : iResult = 0
+            End If
+        Catch ex As Exception
+            MessageBox.Show("frmMain:GetNodeLevel：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        Return iResult
+    End Function
+
+
+#End Region
+
+#Region "選択されたフォルダーまたはExcelName直下のItemnameのパスを取得する　- leb2以外のとき"
+    ''' <summary>
+    ''' 選択Nodeについて，Lebel1のときは直下のNodeをすべて，Lebel0の時は2階層下のNodeをすべてString()に設定する
+    ''' </summary>
+    ''' <param name="node">選択されたNode</param>
+    ''' <param name="iLebel">Nodeの深さのレベル　0=Date 1=SetName 2=itemname</param>
+    ''' <param name="sFullPath">選択されたNode下のNodeのパスが設定される </param>
+    ''' <remarks></remarks>
+    Private Sub GetAllNodes(node As TreeNode, iLebel As Integer, ByRef sFullPath As String())
+
+        Dim nodeTemp1 As TreeNode
+        Dim nodeTemp2 As TreeNode
+        Dim icount As Integer
+        Try
+
+            icount = -1 '=Anaの数 - 1
+            ''SetNameが選択されている　＝＞　SubのアイテムのPathを取得
+            If iLebel = 1 Then
+                For Each nodeTemp1 In node.Nodes
+                    icount = icount + 1
+                    ' The array grows by one per child. Levels other than 0 and 1 leave sFullPath
+                    ' as passed in.
+                    ReDim Preserve sFullPath(icount)
+                    sFullPath(icount) = nodeTemp1.FullPath
+                Next
+
+                ''日付が選択されている　＝＞　Subのアイテムのすべてについて
+            ElseIf iLebel = 0 Then
+                For Each nodeTemp1 In node.Nodes
+                    For Each nodeTemp2 In nodeTemp1.Nodes
+                        icount = icount + 1
+                        ReDim Preserve sFullPath(icount)
+                        sFullPath(icount) = nodeTemp2.FullPath
+                    Next
+                Next
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:GetAllNodes：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,578 @@
+Option Explicit On
+
+Imports Microsoft.VisualBasic
+Imports System
+Imports System.Data
+Imports System.Runtime.InteropServices
+Imports System.Drawing
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region "ïœêî"
+    '##############################################################################
+    '##                              ïœêî
+    '##############################################################################
+
+    'ÉhÉçÉbÉvç€ÇÃçsçÄñ⁄éÊìæ
+
+    'ÉhÉâÉbÉO
+
+    'ÉAÉNÉeÉBÉuÇ»ÉOÉäÉbÉh
+
+    '(True:çÏã∆îÕàÕéwíËíÜ)
+#End Region
+
+#Region "ÉhÉçÉbÉvä÷òA"
+
+    ''' <summary>
+    ''' Sets up the context menu for right clicks and moves the current row for left clicks.
+    ''' Checkbox toggling and reordering happen in MouseUp.
+    ''' </summary>
+    Private Sub grdWel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdWel.MouseDown
+        Dim bIsEnabled As Boolean
+        Dim iCurRow As Integer
+        Dim iMostDownRow As Integer
+        Dim hInfo As System.Windows.Forms.DataGrid.HitTestInfo
+        Dim bIsRangeSelect As Boolean
+
+        Try
+            ' With an empty tray, every file and delete item is disabled and nothing else is done.
+            If 0 = GetRecordsCount(grdWel) Then
+                conMenuWel_TrayDel.Enabled = False
+                conMenuWel_PDF.Enabled = False
+                conMenuWel_Text.Enabled = False
+                conMenuWel_WpAll.Enabled = False
+                conMenuWel_WpAns.Enabled = False
+                '------------------------------------------------
+                Exit Sub
+            End If
+
+            hInfo = CType(sender, System.Windows.Forms.DataGrid).HitTest(e.X, e.Y)
+            pv_iWelMouseDownRow = hInfo.Row
+            pv_iWelMouseDownCol = hInfo.Column
+
+            iCurRow = grdWel.CurrentCell.RowNumber
+            iMostDownRow = GetRecordsCount(grdWel)
+            '----------------------------------
+
+            Select Case e.Button
+                Case MouseButtons.Right
+                    bIsRangeSelect = False
+
+                    ' HitTest gives row -1 when the click is not on a data row. The menu then
+                    ' opens with its items disabled.
+                    If -1 = pv_iWelMouseDownRow Then
+                        bIsEnabled = False
+                    Else
+                        ' Column -1 is the row header. Shift or Ctrl, or rows already
+                        ' multi-selected, switch the menu to bulk check and uncheck items.
+                        If -1 = pv_iWelMouseDownCol Then
+                            If My.Computer.Keyboard.ShiftKeyDown _
+                            OrElse My.Computer.Keyboard.CtrlKeyDown Then
+                                bIsRangeSelect = True
+                            ElseIf IsMultiSelectedTray() Then
+                                bIsRangeSelect = True
+                            Else
+                                UnselectedTray(pv_iWelMouseDownRow)
+                            End If
+                        End If
+                        ' File items are enabled only when the subject's test document folder is
+                        ' set.
+                        bIsEnabled = Trim(pb_typSubject.sTestDocDir <> "")
+                        With grdWel
+                            .CurrentRowIndex = pv_iWelMouseDownRow
+                        End With
+                    End If
+                    '----------------------------------------
+                    If True = bIsRangeSelect Then
+                        ' The delete item stays hidden in both menu layouts.
+                        conMenuWel_TrayDel.Visible = False
+                        conMenuWel_PDF.Visible = False
+                        conMenuWel_Text.Visible = False
+                        conMenuWel_WpAll.Visible = False
+                        conMenuWel_WpAns.Visible = False
+                        conMenuWel_AllCheckOn.Visible = True
+                        conMenuWel_AllCheckOff.Visible = True
+                    Else
+                        conMenuWel_TrayDel.Visible = False
+                        conMenuWel_PDF.Visible = True
+                        conMenuWel_Text.Visible = True
+                        conMenuWel_WpAll.Visible = True
+                        conMenuWel_WpAns.Visible = True
+                        conMenuWel_AllCheckOn.Visible = False
+                        conMenuWel_AllCheckOff.Visible = False
+                        conMenuWel_TrayDel.Enabled = bIsEnabled
+                        conMenuWel_PDF.Enabled = bIsEnabled
+                        conMenuWel_Text.Enabled = bIsEnabled
+                        conMenuWel_WpAll.Enabled = bIsEnabled
+                        conMenuWel_WpAns.Enabled = bIsEnabled
+                    End If
+                    '----------------------------------------
+
+                    Exit Select
+
+                Case MouseButtons.Left
+
+                    If -1 = pv_iWelMouseDownRow Then Exit Sub
+                    ' A left click on column 0, the checkbox, does not move the current row here.
+                    ' MouseUp toggles the checkbox instead.
+                    If 0 < pv_iWelMouseDownCol AndAlso iCurRow <> pv_iWelMouseDownRow Then
+                        With grdWel
+                            .UnSelect(iCurRow)
+                            .CurrentRowIndex = pv_iWelMouseDownRow
+                        End With
+                    End If
+
+                    Exit Select
+
+            End Select
+
+            grdWelActive()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdWel_MouseDown：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub grdWel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdWel.MouseUp
+        Dim iMostDownRow As Integer
+        Dim iMostDownCol As Integer
+        Dim hInfo As System.Windows.Forms.DataGrid.HitTestInfo
+
+        Try
+            If 0 = GetRecordsCount(grdWel) Then Exit Sub
+            hInfo = CType(sender, System.Windows.Forms.DataGrid).HitTest(e.X, e.Y)
+
+            iMostDownRow = hInfo.Row
+            iMostDownCol = hInfo.Column
+            If e.Button <> MouseButtons.Left Then Exit Sub
+            If iMostDownRow < 0 Then Exit Sub
+
+            ' Releasing on a different row than the press counts as a drag, and those two rows are
+            ' passed to SwapRecord. Example: press on row 1, release on row 4.
+            If iMostDownRow <> pv_iWelMouseDownRow Then
+                SwapRecord(pv_iWelMouseDownRow, iMostDownRow, grdWel, UBound(pb_sMappingNameTbl))
+
+                If pv_iWelMouseDownRow <> iMostDownRow Then
+                    With grdWel
+                        .UnSelect(pv_iWelMouseDownRow)
+                        .CurrentRowIndex = iMostDownRow
+                    End With
+                End If
+            ElseIf 0 = iMostDownCol Then
+                ' Ticking is allowed only when the test document folder is set. Otherwise the box
+                ' is forced back to False.
+                If Trim(pb_typSubject.sTestDocDir <> "") Then
+                    '-------Checkbox
+                    grdWel(iMostDownRow, 0) = Not grdWel(iMostDownRow, 0)
+                Else
+                    grdWel(iMostDownRow, 0) = False
+                End If
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdWel_MouseUp：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub grdWel_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles grdWel.DragEnter
+
+        Try
+
+            ' Only text payloads are accepted, because DragDrop reads the payload as a row number.
+            If e.Data.GetDataPresent(DataFormats.Text) Then
+
+                e.Effect = DragDropEffects.Copy
+
+            Else
+
+                ' don't allow
+
+                e.Effect = DragDropEffects.None
+
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdWel_DragEnter：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub grdWel_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles grdWel.DragDrop
+        Dim iDropItem As Integer
+
+        Try
+
+            If pv_sWhichDragFrom = "Result" Then
+
+                ' A non-numeric payload makes CInt throw, and that lands in the error message
+                ' below.
+                iDropItem = CInt(e.Data.GetData(DataFormats.Text))
+
+                ' Rows from a year that has not been set up, meaning there is no test document
+                ' folder, cannot enter the tray.
+                If CDbl(pv_sDropDownRow) >= 0 AndAlso pb_typSubject.sTestDocDir = "" Then
+                    MsgBox("セットアップされていない年度のデータはトレイに入れることはできません", MsgBoxStyle.Exclamation, "エラー")
+                    Exit Sub
+                Else
+                    ' False means the question is already in the tray, so no duplicate is added.
+                    If SetTestTrayFromResult(iDropItem) = False Then
+                        MsgBox("すでに追加されています", MsgBoxStyle.Exclamation, "メッセージ")
+                    End If
+
+                End If
+
+
+            ElseIf pv_sWhichDragFrom = "History" Then
+
+                SetTestTrayFromHistory(False)
+
+            Else
+                MsgBox("ドラッグ＆ドロップのコピー先が不正です", MsgBoxStyle.Exclamation, "エラー")
+            End If
+
+            ' erase previous drag operation content
+            pv_sWhichDragFrom = ""
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdWel_DragDrop：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+
+    Private Sub grdWel_CurrentCellChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdWel.CurrentCellChanged
+        Try
+            ' Skipped while the bulk check and uncheck loops change cells, so the preview is not
+            ' rebuilt once per row.
+            If pv_bMultiRowAccessed Then Exit Sub
+            '---------------------------------------------------------------
+            If 9 < grdWel.CurrentCell.ColumnNumber Then
+                grdWel.CurrentCell = New DataGridCell(grdWel.CurrentCell.RowNumber, 0)
+            End If
+            grdWelActive()
+            '------------------------------------------------------------------
+            ShowCurrentPreview(grdWel, IsOtherSelectedTray(grdWel.CurrentCell.RowNumber))
+            '------------------------------------------
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdWel_CurrentCellChanged：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub grdWel_DataSourceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdWel.DataSourceChanged
+        Try
+            pv_grdPrevDataBef = Nothing
+            pv_iPrevRowBef = 0
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdWel_DataSourceChanged：" & Err.Number & ControlChars.CrLf & Err.Description, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+
+    Private Sub grdWel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles grdWel.Paint
+        Try
+            ' Runs on every repaint and re-selects the current row. Errors are ignored silently
+            ' here, so a failure shows nothing.
+            grdWel.Select(grdWel.CurrentCell.RowNumber)
+            ShowCurrentPreview(grdWel, IsOtherSelectedTray(grdWel.CurrentCell.RowNumber))
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub grdWel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdWel.KeyDown
+        Try
+            Select Case e.KeyCode
+                ' Delete is swallowed, so rows cannot be removed from the tray with the keyboard.
+                Case Keys.Delete
+
+                    e.Handled = True
+            End Select
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdWel_KeyDown：" & Err.Number & ControlChars.CrLf & Err.Description, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    '------------------------------------------------------------------------
+    ' ÉNÉäÉAÉ{É^Éì
+    '------------------------------------------------------------------------
+
+    Private Sub btnWelClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWelClear.Click
+        ' Clearing rebinds the grid to a new empty table rather than deleting rows. Column 0 is
+        ' the Boolean checkbox, and every other column is a String named from pb_sMappingNameTbl.
+        Dim oDS_MakeTest As New DataSet("データセット２")
+        Dim otblMakeTest As DataTable
+        Dim iGyou As Integer
+
+        ' An empty tray has nothing to clear, so no sound or prompt is given.
+        If 1 > GetRecordsCount(grdWel) Then Exit Sub
+
+        ' Moves focus off the grid before its rows change. DoEvents lets the pending focus
+        ' messages run first.
+        Me.ActiveControl = txtDummy
+        Application.DoEvents()
+
+        Try
+            Call PlaySound("Click4.wav")
+
+            If vbNo = MsgBox("トレイにある問題を削除しますか？", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "確認") Then
+                Exit Sub
+            End If
+
+            otblMakeTest = oDS_MakeTest.Tables.Add("t_Wel")
+            For iGyou = LBound(pb_sMappingNameTbl) To UBound(pb_sMappingNameTbl)
+                If 0 = iGyou Then
+                    otblMakeTest.Columns.Add(pb_sMappingNameTbl(iGyou), Type.GetType("System.Boolean"))
+                Else
+                    otblMakeTest.Columns.Add(pb_sMappingNameTbl(iGyou), Type.GetType("System.String"))
+                End If
+            Next
+            ' Rebinding raises DataSourceChanged, which resets the stored previous-preview state.
+            grdWel.SetDataBinding(oDS_MakeTest, "t_Wel")
+            pv_iActiveGrid = 1
+            ' After a clear, the result grid becomes the active grid.
+            grdResultActive()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:btnWelClear_Click：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    '##############################################################################
+    '##              ÇPÇ¬è„
+    '##############################################################################
+    Private Sub btnUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUp.Click
+        Dim iGyouSuu As Integer
+        Dim iActiveRow As Integer
+
+        Me.ActiveControl = txtDummy
+        Application.DoEvents()
+        Try
+
+            If 0 = GetRecordsCount(grdWel) Then Exit Sub
+
+            iGyouSuu = GetRecordsCount(grdWel)
+            iActiveRow = grdWel.CurrentCell.RowNumber
+
+            ' The top row cannot move up. The current index then follows the moved question to its
+            ' new row.
+            If 0 < iGyouSuu And 0 < iActiveRow Then
+                Call PlaySound("Click4.wav")
+                SwapRecord(iActiveRow, iActiveRow - 1, grdWel, UBound(pb_sMappingNameTbl))
+                grdWel.UnSelect(iActiveRow)
+                With grdWel
+                    .CurrentRowIndex = .CurrentRowIndex - 1
+                End With
+
+            End If
+
+            grdWelActive()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:btnUp_Click：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    '##############################################################################
+    '##              ÇPÇ¬â∫
+    '##############################################################################
+    Private Sub btnDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDown.Click
+        Dim iGyouSuu As Integer
+        Dim iActiveRow As Integer
+
+        Me.ActiveControl = txtDummy
+        Application.DoEvents()
+
+        Try
+            If 0 = GetRecordsCount(grdWel) Then Exit Sub
+
+            iGyouSuu = GetRecordsCount(grdWel)
+            iActiveRow = grdWel.CurrentCell.RowNumber
+
+            ' The last row cannot move down. For example, with 5 rows, row 4 stays where it is.
+            If 0 < iGyouSuu And iActiveRow < iGyouSuu - 1 Then
+                Call PlaySound("Click4.wav")
+
+                SwapRecord(iActiveRow, iActiveRow + 1, grdWel, UBound(pb_sMappingNameTbl))
+                grdWel.UnSelect(iActiveRow)
+
+                With grdWel
+                    .CurrentRowIndex = .CurrentRowIndex + 1
+                End With
+
+            End If
+
+            grdWelActive()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:btnDown_Click：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        End Try
+    End Sub
+    '##############################################################################
+    '##              ÉeÉXÉgçÏê¨ É{É^Éì
+    '##############################################################################
+    Private Sub btnMakeTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMakeTest.Click
+        Call PlaySound("Type.wav")
+        Call OpenMakeTest()
+    End Sub
+#End Region
+
+#Region "ÉRÉìÉeÉLÉXÉgÉÅÉjÉÖÅ["
+    ''' <summary>
+    ''' Ticks the checkbox of every highlighted row and leaves other rows unchanged.
+    ''' </summary>
+    Private Sub conMenuWel_AllCheckOn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_AllCheckOn.Click
+        Dim oColumnIndex As Object
+        Dim oRowIndex As Object
+        Dim iRowsCount As Integer
+        Dim i As Integer
+
+        Try
+
+            ' Set before any cell changes and cleared in Finally even on error, so
+            ' CurrentCellChanged never stays blocked.
+            pv_bMultiRowAccessed = True
+            grdWel.SuspendLayout()
+            oRowIndex = grdWel.CurrentCell.RowNumber
+            oColumnIndex = grdWel.CurrentCell.ColumnNumber
+            '--------------------------------
+            iRowsCount = grdWel.BindingContext(grdWel.DataSource, grdWel.DataMember).Count
+            For i = 0 To iRowsCount - 1
+
+                If grdWel.IsSelected(i) Then
+                    grdWel(i, 0) = True
+                End If
+
+            Next i
+
+            '--------------------------------
+            grdWel.CurrentCell = New DataGridCell(CInt(oRowIndex), CInt(oColumnIndex))
+            grdWel.ResumeLayout()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuWel_AllCheckOn_Click：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        Finally
+            pv_bMultiRowAccessed = False
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Same as the handler above, but clears the checkbox of every highlighted row.
+    ''' </summary>
+    Private Sub conMenuWel_AllCheckOff_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_AllCheckOff.Click
+        Dim oColumnIndex As Object
+        Dim oRowIndex As Object
+        Dim iRowsCount As Integer
+        Dim i As Integer
+
+        Try
+
+            pv_bMultiRowAccessed = True
+            grdWel.SuspendLayout()
+            oRowIndex = grdWel.CurrentCell.RowNumber
+            oColumnIndex = grdWel.CurrentCell.ColumnNumber
+            '--------------------------------
+            iRowsCount = grdWel.BindingContext(grdWel.DataSource, grdWel.DataMember).Count
+            For i = 0 To iRowsCount - 1
+
+                If grdWel.IsSelected(i) Then
+                    grdWel(i, 0) = False
+                End If
+
+            Next i
+
+            '--------------------------------
+            grdWel.CurrentCell = New DataGridCell(CInt(oRowIndex), CInt(oColumnIndex))
+            grdWel.ResumeLayout()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuWel_AllCheckOff_Click：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        Finally
+            pv_bMultiRowAccessed = False
+        End Try
+    End Sub
+
+#Region "ÉtÉ@ÉCÉãì«çû"
+    Private Sub conMenuWel_PDF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_PDF.Click
+        Call PlaySound("Type.wav")
+        If GetRecordsCount(grdWel) > 0 Then
+            OpenFilePDF(grdWel, True)
+        End If
+    End Sub
+    Private Sub conMenuWel_Text_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_Text.Click
+        Call PlaySound("Type.wav")
+        If GetRecordsCount(grdWel) > 0 Then
+            OpenFileTXT(grdWel, True)
+        End If
+
+    End Sub
+    Private Sub conMenuWel_WpAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_WpAll.Click
+        Call PlaySound("Type.wav")
+        If GetRecordsCount(grdWel) > 0 Then
+            OpenFileDOCAll(grdWel, True)
+        End If
+    End Sub
+    Private Sub conMenuWel_WpTan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_WpTan.Click
+        Call PlaySound("Type.wav")
+        If GetRecordsCount(grdWel) > 0 Then
+            OpenFileDOC(grdWel, True)
+        End If
+    End Sub
+    Private Sub conMenuWel_WpAns_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_WpAns.Click
+        Call PlaySound("Type.wav")
+        If GetRecordsCount(grdWel) > 0 Then
+            OpenFileAns(grdWel, True)
+        End If
+    End Sub
+    Private Sub conMenuWel_WpExp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_WpExp.Click
+        Call PlaySound("Type.wav")
+        If GetRecordsCount(grdWel) > 0 Then
+            OpenFileExp(grdWel, True)
+        End If
+    End Sub
+    Private Sub conMenuWel_Info_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_Info.Click
+        Call PlaySound("Type.wav")
+        If GetRecordsCount(grdWel) > 0 Then
+            OpenFileInfo(grdWel, True)
+        End If
+    End Sub
+#End Region
+#End Region
+
+#Region "ÉvÉåÉrÉÖÅ["
+    ''' <summary>
+    ''' Empties every preview field, including the highlight keyword of the simple display box.
+    ''' </summary>
+    Private Sub ClearPreview()
+        txtPreTitle.Text = ""
+        With txtKaniHyouji
+            .Text = ""
+            .Keyword = ""
+        End With
+        txtFileNo.Text = ""
+        txtSetsumon.Text = ""
+
+        '-----------------
+        'problem preview data
+        txtMondaiNaiyou.Text = ""
+        txtBunrui1.Text = ""
+        txtBunrui2.Text = ""
+        txtBunrui3.Text = ""
+        txtBunrui4.Text = ""
+        txtBunrui5.Text = ""
+        txtMemo.Text = ""
+        txtBikou.Text = ""
+        '-----------------
+    End Sub
+#End Region
+
+End Class
