@@ -6,30 +6,6 @@ Imports System.Drawing.Text
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The tooltip describes what the next click will do. TIPS_BTNLOCK is shown while the field is
-    ''' read-only; TIPS_BTNUNLOCK is shown while it is editable.
-    ''' </summary>
-    Const TIPS_BTNLOCK As String = "書き込み可能にします"
-    Const TIPS_BTNUNLOCK As String = "書き込み不可にします"
-
-    Friend WithEvents txtDummy As System.Windows.Forms.TextBox
-    Friend WithEvents txtKaniHyouji As RichTextBoxExLib.clsRichTextBoxEx
-    Friend WithEvents txtMemo As System.Windows.Forms.TextBox
-    Friend WithEvents MenuTHistoryExp As System.Windows.Forms.MenuItem
-    Friend WithEvents txtBikou As System.Windows.Forms.TextBox
-    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents grdResult As DataGridExLib.clsDataGridEx
-    Friend WithEvents grdWel As DataGridExLib.clsDataGridEx
-    Friend WithEvents MenuTHistoryImp As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuEEditAns As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuEEditExp As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuEEditInfo As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuEMaxMin As System.Windows.Forms.MenuItem
-    Friend WithEvents imgLockText As System.Windows.Forms.ImageList
-    Friend WithEvents btnLockKaniHyouji As System.Windows.Forms.Button
-    Friend WithEvents btnLockBikou As System.Windows.Forms.Button
-    Friend WithEvents btnLockMemo As System.Windows.Forms.Button
 
     '********************************************************************************
     '   システム情報を取得する
