@@ -198,6 +198,7 @@ Partial Public Class frmMain
             SetSubjectJK()
             ' ロード終了処理
             Me.Visible = True
+            frmMain_Activated(Me, EventArgs.Empty)
             txtKaniHyouji.AgreementWord = False
 
             pv_frmStartUp.Close()

@@ -110,6 +110,7 @@ Partial Public Class frmOption
 
         ' レジストリ書き込み成功したらメイン画面に戻る
         If pb_bConfigWriteSuccess = True Then
+            pb_bChangeConfigFlag = True
             Me.bFinished = True
             Me.Close()
         End If
