@@ -134,8 +134,8 @@ Module Program
                           "大宝律令の制定により、律令国家の仕組みが整った。",
                           "律令制下の税制について述べた文として正しいものを選べ。",
                           "鎌倉幕府の成立と御家人について述べよ。"},
-            New String() {"メソポタミア文明では楔形文字が用いられ、粘土板に記録が残された。",
-                          "エジプト文明の人口の約90%はナイル川流域に住んでいた。",
+            New String() {"エジプト文明ではヒエログリフが用いられ、パピルスに記録が残された。",
+                          "メソポタミア文明では人口の約90%が河川の流域に住んでいた。",
                           "フランス革命の人権宣言について、[史料]を読んで答えよ。",
                           "ローマ帝国の成立とその統治の仕組みについて述べよ。",
                           "地中海世界における交易と都市国家の発展を述べた文を選べ。",
@@ -226,7 +226,7 @@ Module Program
     End Class
 
     ' Per large question <D>: .doc/.jtd with 【問題】【解答】【解説】 and the a/b/c<MondaiID>a|b and
-    ' a/b/c<digit>0000a|b marks around each part, a .txt; per paper <P6>: answers <P6>0a, PDF, INFO page.
+    ' a/b/c<digit>0000a|b marks around each part, a .txt (an .mp3 for the first paper's first question); per paper <P6>: answers <P6>0a, PDF, INFO page.
     Private Sub MakeDocuments(ByVal baseDir As String, ByVal s As Integer, ByVal qs As List(Of Question))
         Dim sb As String = Subs(s)
         For Each t As String In {"PDF", "TXT", "WORD", "Word", "ICHITARO", "Ichitaro", "INFO"}
@@ -240,6 +240,7 @@ Module Program
             Dim doc As New DocWriter
             doc.Heading("【問題】")
             For Each letter As String In {"a", "b", "c"}
+                If letter <> "a" Then doc.Line("")
                 If letter = "b" Then doc.Heading("【解答】")
                 If letter = "c" Then doc.Heading("【解説】")
                 doc.Mark(letter & digit & "0000a")
@@ -266,6 +267,7 @@ Module Program
                 txt.Append(q.Mondai & "　" & q.ExamText & vbCrLf)
             Next
             WriteText(Path.Combine(baseDir, "TXT", sb, y4, daimon & ".txt"), txt.ToString())
+            If daimon.EndsWith("21") Then WriteBytes(Path.Combine(baseDir, "VOICE", sb, y4, daimon & ".mp3"), SilentMp3())
         Next
 
         For Each paper As String In qs.Select(Function(q) q.DaimonNo.Substring(0, 6)).Distinct()
@@ -347,6 +349,15 @@ Module Program
         Next
         sb.Append("trailer" & vbLf & "<< /Size " & (objs.Length + 1) & " /Root 1 0 R >>" & vbLf & "startxref" & vbLf & xref & vbLf & "%%EOF" & vbLf)
         Return Encoding.ASCII.GetBytes(sb.ToString())
+    End Function
+
+    ' A quarter second of silence: MPEG-1 Layer III frames (128 kbit/s, 44.1 kHz) with empty audio data.
+    Private Function SilentMp3() As Byte()
+        Dim data(417 * 10 - 1) As Byte
+        For f As Integer = 0 To 9
+            data(f * 417) = &HFF : data(f * 417 + 1) = &HFB : data(f * 417 + 2) = &H90 : data(f * 417 + 3) = &H64
+        Next
+        Return data
     End Function
 
     ' White 24-bit bitmap.
