@@ -13,9 +13,8 @@ Namespace Global.System.Data.OleDb
         LongVarWChar = 203
     End Enum
 
+    ' Jet binds parameters by position; their names and types are not needed.
     Public Class OleDbParameter
-        Public Property ParameterName As String
-        Public Property OleDbType As OleDbType
         Public Property Value As Object
     End Class
 
@@ -23,13 +22,13 @@ Namespace Global.System.Data.OleDb
         Private ReadOnly _items As New List(Of OleDbParameter)
 
         Public Function Add(ByVal parameterName As String, ByVal oleDbType As OleDbType) As OleDbParameter
-            Dim p As New OleDbParameter With {.ParameterName = parameterName, .OleDbType = oleDbType}
+            Dim p As New OleDbParameter
             _items.Add(p)
             Return p
         End Function
 
         Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As OleDbParameter
-            Dim p As New OleDbParameter With {.ParameterName = parameterName, .Value = value}
+            Dim p As New OleDbParameter With {.Value = value}
             _items.Add(p)
             Return p
         End Function
