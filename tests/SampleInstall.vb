@@ -1,0 +1,45 @@
+Imports System.IO
+Imports Xunit
+
+' The program keeps its state in module globals, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Lays out the sample install with the setup stand-in (stubs/Setup) and points the program's globals at it,
+''' as clsBoot (InitSubject) and frmMain's start (ReadRegistry) do.
+''' </summary>
+Friend Module SampleInstall
+
+    Friend ReadOnly RepoDir As String = FindRepoDir()
+    Friend ReadOnly InstallRoot As String = Path.Combine(Path.GetTempPath(), "ct2012z1-tests", "install")
+
+    Private Function FindRepoDir() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not Directory.Exists(Path.Combine(d, "stubs", "Setup"))
+            d = Path.GetDirectoryName(d.TrimEnd("/"c))
+        End While
+        Return d
+    End Function
+
+    ''' <summary>Runs the setup stand-in (a fresh install) and reads the registry as the program's start does.</summary>
+    Friend Sub Install(Optional ByVal subject As String = "1", Optional ByVal level As String = "normal", Optional ByVal configured As Boolean = True)
+        Dim psi As New System.Diagnostics.ProcessStartInfo("mono", """" & Path.Combine(RepoDir, "stubs", "Setup", "bin", "Debug", "net48", "Setup.exe") & """ """ & InstallRoot & """ " & level & If(configured, " --configured", ""))
+        psi.UseShellExecute = False
+        ' The program's stubs/Process.vb hides System.Diagnostics.Process by name, so the real one is reached by type.
+        Dim p As Object = GetType(System.Diagnostics.ProcessStartInfo).Assembly.GetType("System.Diagnostics.Process").GetMethod("Start", {psi.GetType()}).Invoke(Nothing, {psi})
+        p.WaitForExit()
+        Assert.Equal(0, p.ExitCode)
+        ' What InitSubject sets for the command-line subject number.
+        pb_typSubject.sSubjectCode = "Z1"
+        pb_typSubject.sSubjectNameEN = "Society1"
+        pb_typSubject.sSubjectCodeSub = "HWSKL".Substring(CInt(subject) - 1, 1)
+        pb_typSubject.sSubjectNameJP = {"日本史", "世界史", "現代社会", "政治経済", "倫理"}(CInt(subject) - 1)
+        pb_sIndexFilePath = Nothing
+        ReadRegistry()
+    End Sub
+
+    Friend Function DataPath(ByVal ParamArray parts As String()) As String
+        Return Path.Combine(InstallRoot, Path.Combine(parts))
+    End Function
+
+End Module
