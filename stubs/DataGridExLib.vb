@@ -3,6 +3,18 @@ Namespace Global.DataGridExLib
 
     Public Class clsDataGridEx
         Inherits System.Windows.Forms.DataGrid
+
+        Private m_oBoundSource As Object
+        Private m_sBoundMember As String
+
+        ' Raised only when the bound source really changes, as on Windows; Mono's DataGrid also raises it
+        ' when its handle or binding context is made.
+        Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
+            If DataSource Is m_oBoundSource AndAlso DataMember = m_sBoundMember Then Exit Sub
+            m_oBoundSource = DataSource
+            m_sBoundMember = DataMember
+            MyBase.OnDataSourceChanged(e)
+        End Sub
     End Class
 
 End Namespace
