@@ -43,3 +43,33 @@ Friend Module SampleInstall
     End Function
 
 End Module
+
+''' <summary>
+''' Answers the program's message boxes while a test runs: each box that opens is recorded (its text) and closed
+''' with the given answer, so a test can check which message a branch shows without blocking.
+''' </summary>
+Friend Class MsgBoxAnswerer
+    Implements IDisposable
+
+    Friend ReadOnly Texts As New List(Of String)
+    Friend Answer As DialogResult
+    Private WithEvents m_timer As New Timer With {.Interval = 50}
+
+    Friend Sub New(Optional ByVal answer As DialogResult = DialogResult.OK)
+        Me.Answer = answer
+        m_timer.Start()
+    End Sub
+
+    Private Sub m_timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name <> "MessageBoxForm" Then Continue For
+            Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Texts.Add(CStr(fld.GetValue(f)))
+            f.DialogResult = Answer
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_timer.Dispose()
+    End Sub
+End Class
