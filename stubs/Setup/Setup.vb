@@ -1,6 +1,6 @@
 ' Stand-in for the product's installer and its question disc: lays out one install in a folder of its own
 ' (registry values, folders, the five database files made from src/Database/schema.sql, and a small sample of
-' classifications, questions, their documents, templates and previews).
+' classifications, questions, their documents, templates and previews, and a few made tests of subject 1).
 ' Usage: mono Setup.exe <installFolder> [normal|admin] [--configured] [--schema <schema.sql>]
 Imports System.IO
 Imports System.Text
@@ -191,9 +191,30 @@ Module Program
                          q.FileID, q.MondaiID, q.DaimonNo, q.NendoCode, q.ShikenID, q.NyushiInfo, q.Mondai, q.MondaiThema,
                          q.MainMemo, q.ExtraMemo, q.ExamText, bu(0), bu(1), bu(2), bu(3), bu(4))
                 Next
+                If s = 0 Then MakeHistory(conn, qs)
                 tx.Commit()
             End Using
         End Using
+    End Sub
+
+    ' A few made tests of subject 1, as the make-test wizard records them (AddTestLogIndex): one TestID and time per
+    ' test, SetName = TestID, FileNo = DaimonNo, MondaiNo = its last character, blank memo stored as " ".
+    ' Two tests on 2012/10/01, one on 2012/10/05; each entry is a question index into qs.
+    Private Sub MakeHistory(ByVal conn As SqliteConnection, ByVal qs As List(Of Question))
+        Dim tests As Object()() = {
+            New Object() {"2012/10/01 09:30:00", New Integer() {0, 2}},
+            New Object() {"2012/10/01 14:00:00", New Integer() {4, 3}},
+            New Object() {"2012/10/05 10:15:00", New Integer() {1, 5}}}
+        Dim key As Integer = 0
+        For t As Integer = 0 To tests.Length - 1
+            For Each i As Integer In CType(tests(t)(1), Integer())
+                Dim q As Question = qs(i)
+                key += 1
+                Exec(conn, "INSERT INTO TestLogIndex VALUES(@a,@b,@c,@d,@e,@f,@g,@h,@i,@j,@k,@l)",
+                     key, t + 1, tests(t)(0), q.DaimonNo, q.MondaiID, CStr(q.NendoCode), q.NyushiInfo, q.Mondai,
+                     q.DaimonNo.Substring(6), " ", If(q.MainMemo = "", " ", q.MainMemo), CStr(t + 1))
+            Next
+        Next
     End Sub
 
     Private Sub Exec(ByVal conn As SqliteConnection, ByVal sql As String, ByVal ParamArray values As Object())
