@@ -136,6 +136,7 @@ Module mdlCommon
     Public pb_sSQLstringWhere As String
     Public pb_sSQLstringOrder As String
     Public pb_sSQLHistory() As String
+    Private pv_sSQLHistoryBefore() As String
     Public pb_iSQLHistoryCount As Integer
     ''' <summary>
     ''' -1 means no search yet, so the first history entry goes to slot 0.
@@ -427,6 +428,7 @@ Module mdlCommon
         ' History is cut at the current tree position. With pb_iSearchTreeIndex = 2, the new SQL
         ' goes to slot 3 and ReDim Preserve drops any later slots. The starting value of -1 puts
         ' the first query in slot 0.
+        pv_sSQLHistoryBefore = pb_sSQLHistory ' ReDim Preserve makes a new array, so this one stays as it was
         pb_iSQLHistoryCount = pb_iSearchTreeIndex + 1
         ReDim Preserve pb_sSQLHistory(pb_iSQLHistoryCount)
         pb_sSQLHistory(pb_iSQLHistoryCount) = pb_sSQLstring
@@ -568,6 +570,7 @@ Module mdlCommon
 
         ' Restores the SQL at the current tree position and re-extracts its WHERE part, so
         ' conditions added next are appended to that older filter.
+        pb_sSQLHistory = pv_sSQLHistoryBefore ' a search with no hits leaves the later steps' SQL as it was
         pb_sSQLstring = pb_sSQLHistory(pb_iSearchTreeIndex)
         SetWhereHistory(pb_sSQLstring)
 
@@ -591,7 +594,7 @@ Module mdlCommon
             iSTR = UCase(sSQL).IndexOf("WHERE")
             If 0 <= iSTR Then
                 iSTR = iSTR + (Len("WHERE") + 1)
-                iETR = UCase(sSQL).IndexOf("ORDER")
+                iETR = UCase(sSQL).LastIndexOf("ORDER")
                 pb_sSQLstringWhere = Mid(sSQL, iSTR, iETR - iSTR)
             Else
                 pb_sSQLstringWhere = ""
