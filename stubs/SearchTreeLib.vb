@@ -16,6 +16,14 @@ Namespace Global.SearchTreeLib
                 Return HorizScrollBar.Height
             End Get
         End Property
+
+        ' Mono's DataGrid starts editing row 0 when it gets the focus and throws when there is no row (the
+        ' search tree has column headers only), which ends the program on a click on a step. The control
+        ' on Windows does not, so with no rows there is nothing to do here.
+        Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
+            If ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then Return
+            MyBase.OnEnter(e)
+        End Sub
     End Class
 
 End Namespace
