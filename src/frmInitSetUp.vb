@@ -105,6 +105,8 @@ Public Class frmInitSetUp
             ReadRegistry()
             If pb_bConfigWriteSuccess = True Then
                 bFinished = True
+                ' Mono ignores Close on a disabled form (Windows does not), so the form is enabled first.
+                Me.Enabled = True
                 Me.Close()
                 Exit Sub
             End If

@@ -299,6 +299,11 @@ Module Program
             WriteBytes(Path.Combine(tempDir, name & ".bmp"), BlankBmp(120, 170))
         Next
         WriteBytes(Path.Combine(tempDir, "カスタム設定.bmp"), BlankBmp(120, 170))
+        ' The program loads these as "<TempDir>\<name>.bmp". MONO_IOMAP maps "\" for System.IO only, not for the
+        ' native image loader behind Image.FromFile, so each bitmap is also linked under that literal name.
+        For Each bmp As String In Directory.GetFiles(tempDir, "*.bmp")
+            Mono.Unix.Native.Syscall.symlink(bmp, tempDir & "\" & Path.GetFileName(bmp))
+        Next
     End Sub
 
     Private Sub MakeProgramFiles(ByVal installDir As String, ByVal stubsDir As String)
