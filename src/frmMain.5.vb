@@ -278,6 +278,7 @@ EndLine7:
 						pb_sOldIndexFilePath = pb_sIndexFilePath
 						Dim ff As New frmSucceedDB()
 						ff.ShowDialog()
+						ff.Dispose()
 					End If
 					Try
 						' The delivered file is renamed onto this name, and Rename fails while the
@@ -309,11 +310,13 @@ EndLine7:
 						pb_sOldIndexFilePath = pb_sIndexFilePath
 						Dim ff As New frmSucceedDB()
 						ff.ShowDialog()
+						ff.Dispose()
 					Else
 						' With an empty current file, the earlier edition found above stays the
 						' source, and the dialog is still shown.
 						Dim ff As New frmSucceedDB()
 						ff.ShowDialog()
+						ff.Dispose()
 					End If
 					Try
 						FileSystem.Kill(pb_sIndexFilePath)

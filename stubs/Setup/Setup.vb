@@ -1,7 +1,8 @@
 ' Stand-in for the product's installer and its question disc: lays out one install in a folder of its own
 ' (registry values, folders, the five database files made from src/Database/schema.sql, and a small sample of
 ' classifications, questions, their documents, templates and previews).
-' Usage: mono Setup.exe <installFolder> [normal|admin] [--configured] [--schema <schema.sql>]
+' Usage: mono Setup.exe <installFolder> [normal|admin] [--configured] [--succession] [--schema <schema.sql>]
+' --succession also lays out a newer edition's database IndexTbl_<sub>_v101.mdb beside each one: the same questions, no memos.
 Imports System.IO
 Imports System.Text
 Imports Microsoft.Win32
@@ -30,11 +31,12 @@ Module Program
     End Class
 
     Function Main(ByVal args As String()) As Integer
-        Dim target As String = Nothing, level As String = "normal", configured As Boolean = False, schemaPath As String = Nothing
+        Dim target As String = Nothing, level As String = "normal", configured As Boolean = False, schemaPath As String = Nothing, succession As Boolean = False
         Dim i As Integer = 0
         While i < args.Length
             Select Case args(i)
                 Case "--configured" : configured = True
+                Case "--succession" : succession = True
                 Case "--schema" : i += 1 : schemaPath = args(i)
                 Case "normal", "admin" : level = args(i)
                 Case Else : target = args(i)
@@ -42,7 +44,7 @@ Module Program
             i += 1
         End While
         If target Is Nothing Then
-            Console.Error.WriteLine("usage: mono Setup.exe <installFolder> [normal|admin] [--configured] [--schema <schema.sql>]")
+            Console.Error.WriteLine("usage: mono Setup.exe <installFolder> [normal|admin] [--configured] [--succession] [--schema <schema.sql>]")
             Return 2
         End If
 
@@ -75,6 +77,14 @@ Module Program
         For s As Integer = 0 To Subs.Length - 1
             Dim qs As List(Of Question) = SampleQuestions(s)
             MakeDatabase(Path.Combine(databaseDir, "IndexTbl_" & Subs(s) & ".mdb"), schema, s, qs)
+            If succession Then
+                Dim plain As List(Of Question) = SampleQuestions(s)
+                For Each q As Question In plain
+                    q.MainMemo = ""
+                    q.ExtraMemo = ""
+                Next
+                MakeDatabase(Path.Combine(databaseDir, "IndexTbl_" & Subs(s) & "_v101.mdb"), schema, s, plain)
+            End If
             MakeDocuments(dataDir, s, qs)
             MakeDocuments(sourceDir, s, qs)
         Next
