@@ -25,6 +25,13 @@ Friend Module SampleInstall
     Friend Sub Install(Optional ByVal subject As String = "1", Optional ByVal level As String = "normal", Optional ByVal configured As Boolean = True)
         Dim psi As New System.Diagnostics.ProcessStartInfo("mono", """" & Path.Combine(RepoDir, "stubs", "Setup", "bin", "Debug", "net48", "Setup.exe") & """ """ & InstallRoot & """ " & level & If(configured, " --configured", ""))
         psi.UseShellExecute = False
+        ' Setup writes Word and WORD (Ichitaro and ICHITARO) as separate folders, which MONO_IOMAP would fold into one.
+        psi.EnvironmentVariables("MONO_IOMAP") = ""
+        ' Mono keeps the registry keys a process has read or written in memory: drop them, so the values the setup
+        ' process writes are read anew.
+        For Each hive As Microsoft.Win32.RegistryKey In {Microsoft.Win32.Registry.CurrentUser, Microsoft.Win32.Registry.LocalMachine}
+            hive.DeleteSubKeyTree("SOFTWARE\LANRILOR\CT2012\Society1", False)
+        Next
         ' The program's stubs/Process.vb hides System.Diagnostics.Process by name, so the real one is reached by type.
         Dim p As Object = GetType(System.Diagnostics.ProcessStartInfo).Assembly.GetType("System.Diagnostics.Process").GetMethod("Start", {psi.GetType()}).Invoke(Nothing, {psi})
         p.WaitForExit()
