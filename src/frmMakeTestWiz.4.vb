@@ -163,8 +163,8 @@ Partial Public Class frmMakeTestWiz
                     'ここからデータの数分ループ　1件ごとに処理
                     nCarRet = 0
 
-                    ' nMaxIdx comes from the grid's row count but indexes pb_sMakeTestData from 0,
-                    ' so row i of the array must describe row i of the grid.
+                    ' nIdx is a row of the grid as shown (a drag may have reordered it), and every
+                    ' read below, the repeated-parent check included, takes that row of the grid.
                     For nIdx = 0 To nMaxIdx - 1
                         '連続データの確認
                         ''ユニット大問モードの場合
@@ -178,7 +178,7 @@ Partial Public Class frmMakeTestWiz
                         If nIdx > 0 And pb_nIsDaimonCancel = 2 Then
                             For nParIdx = 0 To nIdx - 1
                                 '同じ大問を持つデータが有る場合ユニット大問モードを解除する
-                                If pb_sMakeTestData(nIdx, 11) = pb_sMakeTestData(nParIdx, 11) Then
+                                If grdTestList.Item(nIdx, 11) = grdTestList.Item(nParIdx, 11) Then
                                     bIsInUnitDaimon = True
                                     Exit For
                                 End If
@@ -295,7 +295,7 @@ Partial Public Class frmMakeTestWiz
                             If nIdx > 0 And pb_nIsDaimonCancel = 2 Then
                                 For nParIdx = 0 To nIdx - 1
                                     '同じ大問を持つデータが有る場合ユニット大問モードを解除する
-                                    If pb_sMakeTestData(nIdx, 11) = pb_sMakeTestData(nParIdx, 11) Then
+                                    If grdTestList.Item(nIdx, 11) = grdTestList.Item(nParIdx, 11) Then
                                         bIsInUnitDaimon = True
                                         Exit For
                                     End If
@@ -370,7 +370,7 @@ Partial Public Class frmMakeTestWiz
                         If nIdx > 0 And pb_nIsDaimonCancel = 2 Then
                             For nParIdx = 0 To nIdx - 1
                                 '同じ大問を持つデータが有る場合ユニット大問モードを解除する
-                                If pb_sMakeTestData(nIdx, 11) = pb_sMakeTestData(nParIdx, 11) Then
+                                If grdTestList.Item(nIdx, 11) = grdTestList.Item(nParIdx, 11) Then
                                     bIsInUnitDaimon = True
                                     Exit For
                                 End If
@@ -466,7 +466,7 @@ Partial Public Class frmMakeTestWiz
                             If nIdx > 0 And pb_nIsDaimonCancel = 2 Then
                                 For nParIdx = 0 To nIdx - 1
                                     '同じ大問を持つデータが有る場合ユニット大問モードを解除する
-                                    If pb_sMakeTestData(nIdx, 11) = pb_sMakeTestData(nParIdx, 11) Then
+                                    If grdTestList.Item(nIdx, 11) = grdTestList.Item(nParIdx, 11) Then
                                         bIsInUnitDaimon = True
                                         Exit For
                                     End If
@@ -545,7 +545,7 @@ Partial Public Class frmMakeTestWiz
                             If nIdx > 0 And pb_nIsDaimonCancel = 2 Then
                                 For nParIdx = 0 To nIdx - 1
                                     '同じ大問を持つデータが有る場合ユニット大問モードを解除する
-                                    If pb_sMakeTestData(nIdx, 11) = pb_sMakeTestData(nParIdx, 11) Then
+                                    If grdTestList.Item(nIdx, 11) = grdTestList.Item(nParIdx, 11) Then
                                         bIsInUnitDaimon = True
                                         Exit For
                                     End If
@@ -622,7 +622,7 @@ Partial Public Class frmMakeTestWiz
                             If nIdx > 0 And pb_nIsDaimonCancel = 2 Then
                                 For nParIdx = 0 To nIdx - 1
                                     '同じ大問を持つデータが有る場合ユニット大問モードを解除する
-                                    If pb_sMakeTestData(nIdx, 11) = pb_sMakeTestData(nParIdx, 11) Then
+                                    If grdTestList.Item(nIdx, 11) = grdTestList.Item(nParIdx, 11) Then
                                         bIsInUnitDaimon = True
                                         Exit For
                                     End If
