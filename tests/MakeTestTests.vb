@@ -13,6 +13,9 @@ Public Class MakeTestTests
     Private Const H41_1 As Integer = 3   ' M000H41 10100 (追試験 第1問 問1)
 
     Private Shared Function StartMain(ByVal ParamArray rows As Integer()) As frmMain
+        ' The setup stand-in must lay out WORD/Word and ICHITARO/Ichitaro apart: without MONO_IOMAP (read by
+        ' Mono only at start, so this process keeps it).
+        Environment.SetEnvironmentVariable("MONO_IOMAP", Nothing)
         SampleInstall.Install()
         Dim f As New frmMain
         f.Show()
@@ -220,13 +223,17 @@ Public Class MakeTestTests
         Dim f As frmMain = StartMain(H22_1, H41_1)
         Try
             pb_typSubject.sWpApp = "Ichitaro"
-            Dim sTemplates As String = ""
-            Dim s As String = MakeTest(f, Sub(w)
-                                               Order(w, 2)
-                                               sTemplates = String.Join(",", w.lstSelectFormat.Items.Cast(Of String)())
-                                           End Sub)
+            Dim sTemplates As String = "", s As String
+            Using a As New MsgBoxAnswerer()
+                s = MakeTest(f, Sub(w)
+                                    Order(w, 2)
+                                    sTemplates = String.Join(",", w.lstSelectFormat.Items.Cast(Of String)().OrderBy(Function(x) x))
+                                End Sub)
+                Assert.Equal("", String.Join("|", a.Texts))
+            End Using
             Assert.Equal("A4縦-2段.jtt,B5縦-無地.jtt", sTemplates)
-            Assert.Equal("【１】" & Q22 & "【２】" & Q41 & "【解答１】" & A22 & "【解答２】" & A41 & "【解説１】" & E22 & "【解説２】" & E41, s)
+            ' The same parts as through Word, without the paragraph Word's code types after each one.
+            Assert.Equal(("【１】" & Q22 & "【２】" & Q41 & "【解答１】" & A22 & "【解答２】" & A41 & "【解説１】" & E22 & "【解説２】" & E41).Replace("。" & vbCrLf & vbCrLf, "。" & vbCrLf).Replace("④" & vbCrLf & vbCrLf, "④" & vbCrLf).Replace("②" & vbCrLf & vbCrLf, "②" & vbCrLf), s)
         Finally
             f.Dispose()
         End Try
