@@ -15,6 +15,14 @@ Namespace Global.DataGridExLib
             m_sBoundMember = DataMember
             MyBase.OnDataSourceChanged(e)
         End Sub
+
+        ' A MouseUp handler may rewrite rows (a drag reorders them through the bound table); Mono's DataGrid
+        ' leaves such rows painted with their old values until something else redraws them, Windows shows
+        ' the new values at once.
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            Invalidate()
+        End Sub
     End Class
 
 End Namespace
