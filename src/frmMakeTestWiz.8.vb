@@ -156,9 +156,8 @@ AddHistoryTable_err:
                     sBmpPath = pb_typSubject.sTempDir & "\カスタム設定.bmp"
                 End If
             End If
-            ' Image.FromFile keeps the file open until the Image is disposed. "/" for "\" lets Mono's
-            ' native image loader (which MONO_IOMAP does not reach) open the path; Windows takes both.
-            pBoxFormat.Image = System.Drawing.Image.FromFile(sBmpPath.Replace("\", "/"))
+            ' Image.FromFile keeps the file open until the Image is disposed.
+            pBoxFormat.Image = System.Drawing.Image.FromFile(sBmpPath)
         Catch ex As Exception
             MessageBox.Show("frmOption:lstSelectFormat_SelectedIndexChanged：" & Err.Number & vbCrLf & Err.Description, _
                             "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -13,9 +13,6 @@ Public Class MakeTestTests
     Private Const H41_1 As Integer = 3   ' M000H41 10100 (追試験 第1問 問1)
 
     Private Shared Function StartMain(ByVal ParamArray rows As Integer()) As frmMain
-        ' The setup stand-in must lay out WORD/Word and ICHITARO/Ichitaro apart: without MONO_IOMAP (read by
-        ' Mono only at start, so this process keeps it).
-        Environment.SetEnvironmentVariable("MONO_IOMAP", Nothing)
         SampleInstall.Install()
         Dim f As New frmMain
         f.Show()
