@@ -30,6 +30,17 @@ Module Program
     End Class
 
     Function Main(ByVal args As String()) As Integer
+        ' With MONO_IOMAP set (as the program runs), Mono writes a new file into an existing folder that differs
+        ' only in case (WORD/Word, ICHITARO/Ichitaro), which spoils the layout: run again without it.
+        If Environment.GetEnvironmentVariable("MONO_IOMAP") <> "" Then
+            Dim psi As New Diagnostics.ProcessStartInfo("mono", String.Join(" ", ({Reflection.Assembly.GetExecutingAssembly().Location}).Concat(args).Select(Function(a) """" & a & """")))
+            psi.UseShellExecute = False
+            psi.EnvironmentVariables.Remove("MONO_IOMAP")
+            Using p As Diagnostics.Process = Diagnostics.Process.Start(psi)
+                p.WaitForExit()
+                Return p.ExitCode
+            End Using
+        End If
         Dim target As String = Nothing, level As String = "normal", configured As Boolean = False, schemaPath As String = Nothing
         Dim i As Integer = 0
         While i < args.Length
