@@ -10,10 +10,102 @@ Namespace Global.DataGridExLib
         ' Raised only when the bound source really changes, as on Windows; Mono's DataGrid also raises it
         ' when its handle or binding context is made.
         Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
-            If DataSource Is m_oBoundSource AndAlso DataMember = m_sBoundMember Then Exit Sub
+            If m_bUnbound OrElse (DataSource Is m_oBoundSource AndAlso DataMember = m_sBoundMember) Then Exit Sub
             m_oBoundSource = DataSource
             m_sBoundMember = DataMember
             MyBase.OnDataSourceChanged(e)
+            WatchBoundTable()
+        End Sub
+
+        ' Windows shows the first row added to an empty bound table. Mono's grid, moving to that row before it
+        ' has counted it, fails inside the list's change notice, never rebuilds its rows and can no longer
+        ' change its current cell. So the grid lets go of an empty table while a row is added to it and binds
+        ' to it again afterwards (no DataSourceChanged: the bound source is the same).
+        Private m_oBoundTable As DataTable
+        Private m_bUnbound As Boolean
+
+        Private Sub WatchBoundTable()
+            Dim view As DataView = If(ListManager Is Nothing, Nothing, TryCast(ListManager.List, DataView))
+            Dim table As DataTable = If(view Is Nothing, Nothing, view.Table)
+            If table Is m_oBoundTable Then Exit Sub
+            If m_oBoundTable IsNot Nothing Then
+                RemoveHandler m_oBoundTable.RowChanging, AddressOf BoundRowChanging
+                RemoveHandler m_oBoundTable.RowChanged, AddressOf BoundRowChanged
+            End If
+            m_oBoundTable = table
+            If table IsNot Nothing Then
+                AddHandler table.RowChanging, AddressOf BoundRowChanging
+                AddHandler table.RowChanged, AddressOf BoundRowChanged
+            End If
+        End Sub
+
+        Private Sub BoundRowChanging(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+            If e.Action <> DataRowAction.Add OrElse m_bUnbound OrElse ListManager Is Nothing OrElse ListManager.Count > 0 Then Exit Sub
+            m_bUnbound = True
+            MyBase.SetDataBinding(Nothing, "")
+        End Sub
+
+        Private Sub BoundRowChanged(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+            If Not m_bUnbound Then Exit Sub
+            MyBase.SetDataBinding(m_oBoundSource, m_sBoundMember)
+            m_bUnbound = False
+        End Sub
+
+        ' Mono's DataGrid draws itself without raising Paint; raised here after drawing, as on Windows.
+        Public Shadows Event Paint As PaintEventHandler
+
+        ' Mono also draws selected rows in the grid's own selection colours, Windows in the table style's.
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            If TableStyles.Count > 0 AndAlso SelectionBackColor <> TableStyles(0).SelectionBackColor Then
+                SelectionBackColor = TableStyles(0).SelectionBackColor
+                SelectionForeColor = TableStyles(0).SelectionForeColor
+            End If
+            MyBase.OnPaint(e)
+            RaiseEvent Paint(Me, e)
+        End Sub
+
+        ' As on Windows, setting the cell (or row) that is already current does nothing; Mono raises
+        ' CurrentCellChanged again and starts editing.
+        Public Shadows Property CurrentCell() As DataGridCell
+            Get
+                Return MyBase.CurrentCell
+            End Get
+            Set(ByVal value As DataGridCell)
+                If value.Equals(MyBase.CurrentCell) Then Exit Property
+                MyBase.CurrentCell = value
+            End Set
+        End Property
+
+        Public Shadows Property CurrentRowIndex() As Integer
+            Get
+                Return MyBase.CurrentRowIndex
+            End Get
+            Set(ByVal value As Integer)
+                If value = MyBase.CurrentRowIndex Then Exit Property
+                MyBase.CurrentRowIndex = value
+            End Set
+        End Property
+
+        ' Mono starts editing the current cell when the grid gets focus, also when its list is empty; the
+        ' first row added to the list then fails inside Mono (ending that edit) and the grid never shows
+        ' the row. An empty grid is left not editing.
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            MyBase.OnEnter(e)
+            If ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then CancelEditing()
+        End Sub
+
+        ' As on Windows, selecting a row that is already selected does not redraw it (Mono redraws it,
+        ' and the Paint handlers select the current row on every paint).
+        Public Overloads Sub [Select](ByVal row As Integer)
+            If IsSelected(row) Then Exit Sub
+            MyBase.Select(row)
+        End Sub
+
+        ' On Windows ResumeLayout lays out again only when a layout was asked for while suspended. Mono's
+        ' DataGrid always has one pending (its own layout asks for another), so each ResumeLayout would
+        ' redraw the whole grid, and the Paint handlers (which suspend and resume) would never stop.
+        Public Overloads Sub ResumeLayout()
+            MyBase.ResumeLayout(False)
         End Sub
     End Class
 
