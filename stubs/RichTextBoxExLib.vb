@@ -8,13 +8,13 @@ Namespace Global.RichTextBoxExLib
         Public Property Keyword() As String = ""
         Public Property AgreementWord() As Boolean
 
-        ' Highlights each word of Keyword (words split by spaces, or one "quoted phrase");
-        ' an empty Keyword clears the highlight.
+        ' Highlights each word of Keyword (words split by spaces, or one "quoted phrase") in red letters (Mono's
+        ' RichTextBox keeps no background colour per character); an empty Keyword clears the highlight.
         Public Sub ShowKeyword()
             Dim iStart As Integer = SelectionStart
             Dim iLength As Integer = SelectionLength
             SelectAll()
-            SelectionBackColor = BackColor
+            SelectionColor = ForeColor
             Dim sKey As String = If(Keyword, "").Replace("　", " ").Trim()
             Dim words As String()
             If sKey.Length > 1 AndAlso sKey.StartsWith("""") AndAlso sKey.EndsWith("""") Then
@@ -27,11 +27,16 @@ Namespace Global.RichTextBoxExLib
                 Dim iPos As Integer = Text.IndexOf(sWord, StringComparison.OrdinalIgnoreCase)
                 While iPos >= 0
                     [Select](iPos, sWord.Length)
-                    SelectionBackColor = Color.Yellow
+                    SelectionColor = Color.Red
                     iPos = Text.IndexOf(sWord, iPos + sWord.Length, StringComparison.OrdinalIgnoreCase)
                 End While
             Next
             [Select](iStart, iLength)
+        End Sub
+
+        ' Pastes the clipboard's text: Mono's RichTextBox pastes its own clipboard RTF of Japanese text garbled.
+        Public Shadows Sub Paste()
+            If Clipboard.ContainsText() Then SelectedText = Clipboard.GetText()
         End Sub
     End Class
 

@@ -1,0 +1,358 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+' The result grid (J11), the test tray (J12), the preview (J13) and the result export (J19), driven through
+' frmMain's own handlers on a shown frmMain over the sample install (subject 1: six questions, FileID/MondaiID
+' 1/10100, 1/10200, 2/20100, 3/10100, 4/10100, 4/10200 in the start order).
+Public Class GridTests
+    Implements IDisposable
+
+    Private m_form As frmMain
+    ' Every message box is answered (and recorded), so a test that meets one goes on.
+    Private ReadOnly m_box As MsgBoxAnswerer
+
+    Public Sub New()
+        SampleInstall.Install("1")
+        pb_bClosingForm = False
+        m_form = OpenMain()
+        m_box = New MsgBoxAnswerer(DialogResult.OK)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_box.Dispose()
+        If m_form IsNot Nothing Then m_form.Dispose()
+        pb_bClosingForm = False
+    End Sub
+
+    Private Shared Function OpenMain() As frmMain
+        Dim f As New frmMain()
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Function Invoke(ByVal sName As String, ByVal ParamArray args As Object()) As Object
+        Return GetType(frmMain).GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_form, args)
+    End Function
+
+    Private Sub Click(ByVal sHandler As String)
+        Invoke(sHandler, Nothing, EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    Private Function Ctl(ByVal sName As String) As Object
+        Return GetType(frmMain).GetField("_" & sName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m_form)
+    End Function
+
+    Private Sub SetField(ByVal sName As String, ByVal value As Object)
+        GetType(frmMain).GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m_form, value)
+    End Sub
+
+    Private ReadOnly Property Result As DataGridExLib.clsDataGridEx
+        Get
+            Return CType(Ctl("grdResult"), DataGridExLib.clsDataGridEx)
+        End Get
+    End Property
+
+    Private ReadOnly Property Tray As DataGridExLib.clsDataGridEx
+        Get
+            Return CType(Ctl("grdWel"), DataGridExLib.clsDataGridEx)
+        End Get
+    End Property
+
+    ' "FileID/MondaiID" of each row of a grid, in the order shown.
+    Private Shared Function Keys(ByVal g As DataGrid) As String()
+        Dim t As DataTable = CType(g.DataSource, DataSet).Tables(g.DataMember)
+        Return t.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(pb_sMappingNameTbl(10)) & "/" & r(pb_sMappingNameTbl(11)))).ToArray()
+    End Function
+
+    Private Shared Function Checks(ByVal g As DataGrid) As Boolean()
+        Return Enumerable.Range(0, CType(g.DataSource, DataSet).Tables(g.DataMember).Rows.Count).Select(Function(i) CBool(g(i, 0))).ToArray()
+    End Function
+
+    ' A press and release of the left button on a cell (column -1: the row header), given to the grid as the
+    ' mouse gives it (the grid raises MouseDown/MouseUp for frmMain's handlers, then acts itself).
+    Private Sub Press(ByVal sGrid As String, ByVal iRow As Integer, ByVal iCol As Integer, Optional ByVal iUpRow As Integer = -2)
+        Dim g As DataGrid = CType(Ctl(sGrid), DataGrid)
+        Mouse(g, "OnMouseDown", CellPoint(g, iRow, iCol))
+        Mouse(g, "OnMouseUp", CellPoint(g, If(iUpRow = -2, iRow, iUpRow), iCol))
+    End Sub
+
+    Private Shared Sub Mouse(ByVal g As Control, ByVal sWhat As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(sWhat, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {e})
+        Application.DoEvents()
+    End Sub
+
+    Private Sub DoubleClickRowHeader(ByVal iRow As Integer)
+        Mouse(Result, "OnMouseDown", CellPoint(Result, iRow, -1))
+        Mouse(Result, "OnMouseUp", CellPoint(Result, iRow, -1))
+        Mouse(Result, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Function CellPoint(ByVal g As DataGrid, ByVal iRow As Integer, ByVal iCol As Integer) As MouseEventArgs
+        Dim r As Rectangle = g.GetCellBounds(iRow, Math.Max(iCol, 0))
+        Dim x As Integer = If(iCol < 0, r.X - 5, r.X + r.Width \ 2)
+        Return New MouseEventArgs(MouseButtons.Left, 1, x, r.Y + r.Height \ 2, 0)
+    End Function
+
+    ' Checked rows 0 and 2 put into the tray with the button.
+    Private Sub PutRows0And2()
+        Press("grdResult", 0, 0)
+        Press("grdResult", 2, 0)
+        Click("btnPutTray_Click")
+    End Sub
+
+    <Fact>
+    Public Sub J11_PagingButtonsMoveTheCurrentRowCounterAndPreview()
+        Assert.Equal("6", CType(Ctl("lblRecords"), Label).Text)
+        Click("btnMoveLast_Click")
+        Assert.Equal(5, Result.CurrentRowIndex)
+        Assert.Equal("6", CType(Ctl("txtRecCount"), TextBox).Text)
+        Assert.Equal("F000H11", CType(Ctl("txtFileNo"), TextBox).Text)
+        Assert.True(Result.IsSelected(5))
+        Click("btnMovePrev_Click")
+        Assert.Equal("5", CType(Ctl("txtRecCount"), TextBox).Text)
+        Click("btnMoveFirst_Click")
+        Assert.Equal(0, Result.CurrentRowIndex)
+        Click("btnMoveNext_Click")
+        Assert.Equal("2", CType(Ctl("txtRecCount"), TextBox).Text)
+        Assert.Equal("第1問 問2", CType(Ctl("txtSetsumon"), TextBox).Text)
+        Assert.False(Result.IsSelected(0))
+    End Sub
+
+    <Fact>
+    Public Sub J11_CheckColumnClickButtonsAndContextMenu()
+        Press("grdResult", 1, 0)
+        Assert.Equal({False, True, False, False, False, False}, Checks(Result))
+        Press("grdResult", 1, 0)
+        Assert.False(CBool(Result(1, 0)))
+        Click("btnAllChecked_Click")
+        Assert.True(Checks(Result).All(Function(b) b))
+        Click("btnAllUnChecked_Click")
+        Assert.True(Checks(Result).All(Function(b) Not b))
+        ' Context menu, single row: the current row.
+        Press("grdResult", 3, 2)
+        Click("conMenuResult_CheckOn_Click")
+        Assert.Equal({False, False, False, True, False, False}, Checks(Result))
+        Click("conMenuResult_CheckOff_Click")
+        Assert.False(CBool(Result(3, 0)))
+        ' Context menu, selected rows.
+        Result.Select(1)
+        Result.Select(4)
+        Dim sel As Boolean() = Enumerable.Range(0, 6).Select(Function(i) Result.IsSelected(i)).ToArray()
+        Click("conMenuResult_AllCheckOn_Click")
+        Assert.Equal(sel, Checks(Result))
+        Assert.Equal({True, True, False}, {sel(1), sel(4), sel(5)})
+        Click("conMenuResult_AllCheckOff_Click")
+        Assert.True(Checks(Result).All(Function(b) Not b))
+    End Sub
+
+    <Fact>
+    Public Sub J11_CheckedRowsHeaderDoubleClickAndDragGoIntoTheTray()
+        PutRows0And2()
+        Assert.Equal({"1/10100", "2/20100"}, Keys(Tray))
+        Assert.True(Checks(Tray).All(Function(b) b))
+        ' A double-click on the row header of row 4.
+        DoubleClickRowHeader(4)
+        Assert.Equal({"1/10100", "2/20100", "4/10100"}, Keys(Tray))
+        ' A drag from row 5 dropped on the tray (the press arms it; the move names the grid it comes from).
+        Mouse(Result, "OnMouseDown", CellPoint(Result, 5, 2))
+        SetField("pv_sWhichDragFrom", "Result")
+        Invoke("grdWel_DragDrop", Tray, New DragEventArgs(New DataObject(DataFormats.Text, "5"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Assert.Equal({"1/10100", "2/20100", "4/10100", "4/10200"}, Keys(Tray))
+    End Sub
+
+    <Fact>
+    Public Sub J11_ARowAlreadyInTheTrayIsRefusedWithItsMessage()
+        PutRows0And2()
+        DoubleClickRowHeader(0)
+        Assert.Equal({"すでに追加されています"}, m_box.Texts.ToArray())
+        ' Two checked rows, one of them new: one message, only the new row added.
+        Press("grdResult", 3, 0)
+        m_box.Texts.Clear()
+        Click("btnPutTray_Click")
+        Assert.Equal({"重複している問題があります。" & vbCrLf & "重複していない問題のみ追加します。"}, m_box.Texts.ToArray())
+        Assert.Equal({"1/10100", "2/20100", "3/10100"}, Keys(Tray))
+    End Sub
+
+    <Fact>
+    Public Sub J12_TrayUpDownDragClearAndContextMenuChecks()
+        PutRows0And2()
+        DoubleClickRowHeader(4)
+        Press("grdWel", 2, 2)
+        Click("btnUp_Click")
+        Assert.Equal({"1/10100", "4/10100", "2/20100"}, Keys(Tray))
+        Assert.Equal(1, Tray.CurrentRowIndex)
+        Assert.Equal("F000H11", CType(Ctl("txtFileNo"), TextBox).Text)
+        Click("btnDown_Click")
+        Assert.Equal({"1/10100", "2/20100", "4/10100"}, Keys(Tray))
+        ' Drag row 0 onto row 2.
+        Press("grdWel", 0, 2, 2)
+        Assert.Equal({"2/20100", "4/10100", "1/10100"}, Keys(Tray))
+        Assert.Equal(2, Tray.CurrentRowIndex)
+        ' Context menu on selected rows.
+        Tray.Select(0)
+        Tray.Select(1)
+        Dim sel As Boolean() = Enumerable.Range(0, 3).Select(Function(i) Tray.IsSelected(i)).ToArray()
+        Click("conMenuWel_AllCheckOff_Click")
+        Assert.Equal(sel.Select(Function(b) Not b).ToArray(), Checks(Tray))
+        Assert.Equal({True, True}, {sel(0), sel(1)})
+        Click("conMenuWel_AllCheckOn_Click")
+        Assert.Equal({True, True, True}, Checks(Tray))
+        ' Clear asks first.
+        m_box.Answer = DialogResult.No
+        Click("btnWelClear_Click")
+        Assert.Equal({"トレイにある問題を削除しますか？"}, m_box.Texts.ToArray())
+        Assert.Equal(3, Keys(Tray).Length)
+        m_box.Answer = DialogResult.Yes
+        Click("btnWelClear_Click")
+        Assert.Empty(Keys(Tray))
+    End Sub
+
+    <Fact>
+    Public Sub J13_PreviewShowsTheCurrentRowOfEitherGrid()
+        Press("grdResult", 3, 2)
+        Assert.Equal("2011年 追試験 日本史B", CType(Ctl("txtPreTitle"), TextBox).Text)
+        Assert.Equal("M000H41", CType(Ctl("txtFileNo"), TextBox).Text)
+        Assert.Equal("第1問 問1", CType(Ctl("txtSetsumon"), TextBox).Text)
+        Assert.Equal("大宝律令", CType(Ctl("txtMondaiNaiyou"), TextBox).Text)
+        Assert.Equal("要復習", CType(Ctl("txtMemo"), TextBoxBase).Text)
+        Assert.Equal("大宝律令の制定により、律令国家の仕組みが整った。", CType(Ctl("txtKaniHyouji"), RichTextBox).Text)
+        Assert.NotEqual("", CType(Ctl("txtBunrui1"), TextBox).Text)
+        Assert.NotEqual("", CType(Ctl("txtBunrui2"), TextBox).Text)
+        PutRows0And2()
+        Press("grdWel", 1, 2)
+        Assert.Equal("M000H22", CType(Ctl("txtFileNo"), TextBox).Text)
+        Assert.Equal("史料問題", CType(Ctl("txtBikou"), TextBoxBase).Text)
+    End Sub
+
+    <Fact>
+    Public Sub J13_WordsOfAQuestionTextSearchAreHighlighted()
+        CType(Ctl("cboFreeWord"), ComboBox).Text = "土器"
+        Click("btnGo_Click")
+        Dim t As RichTextBoxExLib.clsRichTextBoxEx = CType(Ctl("txtKaniHyouji"), RichTextBoxExLib.clsRichTextBoxEx)
+        Assert.Equal("土器", t.Keyword)
+        t.Select(t.Text.IndexOf("土器"), 2)
+        Assert.Equal(Color.Red.ToArgb(), t.SelectionColor.ToArgb())
+        t.Select(0, 2)
+        Assert.Equal(t.ForeColor.ToArgb(), t.SelectionColor.ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub J13_LockButtonsMakeTheBoxesWritableAndEditsAreSaved()
+        Dim memo As TextBoxBase = CType(Ctl("txtMemo"), TextBoxBase)
+        PutRows0And2()
+        Press("grdResult", 2, 2)
+        Click("btnLockMemo_Click")
+        Assert.False(memo.ReadOnly)
+        Assert.Equal(Color.LightYellow, memo.BackColor)
+        memo.Text = "新しいメモ"
+        Click("txtMemo_LostFocus")
+        ' The memo column of both grids follows.
+        Assert.Equal("新しいメモ", Result(2, 3))
+        Assert.Equal("新しいメモ", Tray(1, 3))
+        Click("btnLockMemo_Click")
+        Assert.True(memo.ReadOnly)
+        Assert.Equal(Color.White, memo.BackColor)
+        Click("btnLockBikou_Click")
+        CType(Ctl("txtBikou"), TextBoxBase).Text = "備考を書いた"
+        Click("txtBikou_LostFocus")
+        ' The simple display is also saved when the window closes.
+        Click("btnLockKaniHyouji_Click")
+        Assert.False(CType(Ctl("txtKaniHyouji"), RichTextBox).ReadOnly)
+        CType(Ctl("txtKaniHyouji"), RichTextBox).Text = "書き換えた問題文"
+        m_form.Close()
+        m_form.Dispose()
+        pb_bClosingForm = False
+
+        m_form = OpenMain()
+        Press("grdResult", 2, 2)
+        Assert.Equal("新しいメモ", CType(Ctl("txtMemo"), TextBoxBase).Text)
+        Assert.Equal("備考を書いた", CType(Ctl("txtBikou"), TextBoxBase).Text)
+        Assert.Equal("書き換えた問題文", CType(Ctl("txtKaniHyouji"), RichTextBox).Text)
+        Assert.Equal("新しいメモ", Result(2, 3))
+    End Sub
+
+    <Fact>
+    Public Sub J13_PaneHidesAndShowsAndTheSimpleDisplayEnlarges()
+        Dim pane As Control = CType(Ctl("PanelRight"), Control)
+        Dim tabs As Control = CType(Ctl("TabCtrPreview"), Control)
+        Click("btnPreviewControl_Click")
+        Assert.False(pane.Visible)
+        Click("MenuEPreview_Click")
+        Assert.True(pane.Visible)
+        Dim bShown As Boolean = tabs.Visible
+        Click("btnSizeKaniHyouji_Click")
+        Assert.Equal(Not bShown, tabs.Visible)
+        Click("txtKaniHyouji_DoubleClick")
+        Assert.Equal(bShown, tabs.Visible)
+        Click("MenuEMaxMin_Click")
+        Assert.Equal(Not bShown, tabs.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub J13_SimpleDisplayContextMenuEdits()
+        Dim t As RichTextBox = CType(Ctl("txtKaniHyouji"), RichTextBox)
+        Click("btnLockKaniHyouji_Click")
+        Dim s As String = t.Text
+        t.Select(0, 2)
+        Click("conMenuKaniHyouji_Copy_Click")
+        Click("conMenuKaniHyouji_Delete_Click")
+        Assert.Equal(s.Substring(2), t.Text)
+        Click("conMenuKaniHyouji_Paste_Click")
+        Assert.Equal(s, t.Text)
+        t.Select(0, 2)
+        Click("conMenuKaniHyouji_Cut_Click")
+        Assert.Equal(s.Substring(2), t.Text)
+        Click("conMenuKaniHyouji_Undo_Click")
+        Assert.Equal(s, t.Text)
+        Click("conMenuKaniHyouji_SelectAll_Click")
+        Assert.Equal(t.TextLength, t.SelectionLength)
+    End Sub
+
+    <Fact>
+    Public Sub J19_ResultExportWritesHeaderAndOneLinePerRow()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "ct2012z1-tests", "result.csv")
+        File.Delete(sFile)
+        ' The save dialog (Mono's) is answered with the file name.
+        Dim dlg As FileDialog = CType(Ctl("SaveFileDialog"), FileDialog)
+        Dim fName As ComboBox = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), ComboBox)
+        Dim bSave As Button = CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Button)
+        Using tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    If Not bSave.Visible Then Exit Sub
+                                    tm.Stop()
+                                    fName.Text = sFile
+                                    bSave.PerformClick()
+                                End Sub
+            tm.Start()
+            Click("btnExpResult_Click")
+        End Using
+        Dim lines As String() = File.ReadAllLines(sFile)
+        Assert.Equal("""年度・科目"",""設問番号"",""メモ"",""単元・内容"",""分類１"",""分類２"",""分類３"",""分類４"",""分類５""", lines(0))
+        Assert.Equal(7, lines.Length)
+        Assert.StartsWith("""2011年 本試験 日本史B"",""第1問 問1"",""頻出テーマ"",""縄文文化"",""", lines(1))
+        Assert.StartsWith("""2005年 本試験 日本史A"",""第1問 問2"",", lines(6))
+    End Sub
+
+    ' The rules the tray rests on.
+    <Fact>
+    Public Sub Rule_DuplicateCheckNeedsBothKeys()
+        PutRows0And2()
+        Assert.False(CBool(Invoke("CheckDoubleBooking", "1", "10100")))
+        Assert.True(CBool(Invoke("CheckDoubleBooking", "1", "20100")))
+        Assert.True(CBool(Invoke("CheckDoubleBooking", "2", "10100")))
+    End Sub
+
+    <Fact>
+    Public Sub Rule_SwapRecordMovesOneRowAndShiftsTheOthers()
+        PutRows0And2()
+        DoubleClickRowHeader(4)
+        SwapRecord(2, 0, Tray, UBound(pb_sMappingNameTbl))
+        Assert.Equal({"4/10100", "1/10100", "2/20100"}, Keys(Tray))
+        SwapRecord(0, 2, Tray, UBound(pb_sMappingNameTbl))
+        Assert.Equal({"1/10100", "2/20100", "4/10100"}, Keys(Tray))
+    End Sub
+
+End Class
