@@ -123,6 +123,7 @@ Public Class DocumentTests
     <Fact>
     Public Sub MissingFileDisablesItsButtonAndOpeningItNamesTheFile()
         File.Delete(DataPath("Data", "PDF", "H", "F000", "F000H10.pdf"))
+        m_form.grdResult.UnSelect(m_form.grdResult.CurrentRowIndex)   ' as the paging buttons do before a move
         m_form.grdResult.CurrentCell = New DataGridCell(4, 1)   ' F000H11
         Application.DoEvents()
         Assert.False(m_form.btnShowPDF.Enabled)
@@ -160,6 +161,7 @@ Public Class DocumentTests
 
     <Fact>
     Public Sub ClosingSavesTheUnlockedSimpleDisplay()
+        m_form.grdResult.UnSelect(m_form.grdResult.CurrentRowIndex)   ' as the paging buttons do before a move
         m_form.grdResult.CurrentCell = New DataGridCell(1, 1)
         Application.DoEvents()
         m_form.btnLockKaniHyouji.PerformClick()
@@ -169,6 +171,7 @@ Public Class DocumentTests
 
         Using f As New frmMain()
             f.Show()
+            f.grdResult.UnSelect(f.grdResult.CurrentRowIndex)   ' as the paging buttons do before a move
             f.grdResult.CurrentCell = New DataGridCell(1, 1)
             Application.DoEvents()
             Assert.Equal("書き換えた問題文", f.txtKaniHyouji.Text)

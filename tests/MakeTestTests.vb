@@ -110,16 +110,16 @@ Public Class MakeTestTests
         End Try
     End Sub
 
-    ' The rows of TestLogIndex in TestKey order, as "TestID FileNo MondaiID", read through the program's
-    ' Jet stand-in.
+    ' The rows of TestLogIndex made today (the sample's own history is older), in TestKey order, as
+    ' "TestID FileNo MondaiID", read through the program's Jet stand-in.
     Private Shared Function History() As String()
         Dim asm As Assembly = GetType(frmMain).Assembly
         Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"))
         conn.ConnectionString = CreateDBConnStr()
-        Dim da As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), "SELECT TestID,FileNo,MondaiID FROM TestLogIndex ORDER BY TestKey", conn)
+        Dim da As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), "SELECT TestID,FileNo,MondaiID,Date FROM TestLogIndex ORDER BY TestKey", conn)
         Dim ds As New DataSet
         da.Fill(ds, "t")
-        Return ds.Tables("t").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0) & " " & r(1) & " " & r(2))).ToArray()
+        Return ds.Tables("t").Rows.Cast(Of DataRow)().Where(Function(r) CStr(r(3)).StartsWith(Today.ToString("yyyy/MM/dd"))).Select(Function(r) CStr(r(0) & " " & r(1) & " " & r(2))).ToArray()
     End Function
 
     <Fact>
@@ -128,7 +128,7 @@ Public Class MakeTestTests
         Try
             MakeTest(f, Sub(w) Order(w, 0))
             MakeTest(f, Sub(w) Order(w, 0))
-            Assert.Equal({"1 M000H22 20100", "1 M000H41 10100", "2 M000H22 20100", "2 M000H41 10100"}, History())
+            Assert.Equal({"4 M000H22 20100", "4 M000H41 10100", "5 M000H22 20100", "5 M000H41 10100"}, History())
             Dim tv As TreeView = f.tvHistory
             Assert.Equal(Today.ToString("yyyy/MM/dd"), tv.Nodes(tv.Nodes.Count - 1).Text)
             Assert.Equal(2, tv.Nodes(tv.Nodes.Count - 1).Nodes.Count)
@@ -154,7 +154,7 @@ Public Class MakeTestTests
                          "【解説１】<M000H21> 2011年 本試験 日本史B 第1問 問1 " & vbCrLf &
                          "問1　正解は③。縄文文化に関する基本事項を確認する問題である。" & vbCrLf &
                          "問2　正解は①。旧石器文化に関する基本事項を確認する問題である。" & vbCrLf & vbCrLf, s)
-            Assert.Equal({"1 M000H21 10100", "1 M000H21 10200"}, History())
+            Assert.Equal({"4 M000H21 10100", "4 M000H21 10200"}, History())
         Finally
             f.Dispose()
         End Try
@@ -178,7 +178,7 @@ Public Class MakeTestTests
                          "問2　旧石器時代の遺跡から出土した石器の約80%が打製石器であった。" & vbCrLf & vbCrLf &
                          "【２】<M000H22> 2011年 本試験 日本史B 第2問 問1 " & vbCrLf & vbCrLf &
                          "第2問　次の各問いに答えよ。" & vbCrLf & "問1　執権北条氏の政治について、[史料]を読んで答えよ。" & vbCrLf & vbCrLf, s)
-            Assert.Equal({"1 M000H21 10100", "1 M000H22 20100", "1 M000H21 10200"}, History())
+            Assert.Equal({"4 M000H21 10100", "4 M000H22 20100", "4 M000H21 10200"}, History())
         Finally
             f.Dispose()
         End Try
