@@ -161,18 +161,23 @@ Namespace Global.WordProcessorStandIns
 
     ' ------------------------------------------------------------------ Word
 
-    <System.Runtime.InteropServices.ProgId("Word.Application")>
-    Public Class WordApplication
+    ' What both applications share: the open documents (the one opened last is the current one), the clipboard,
+    ' and the window that shows the current document while the application is visible.
+    Public MustInherit Class WpApplication
         Friend ReadOnly Docs As New List(Of WpDocument)
         Friend Clipboard As String = ""
-        Friend ReadOnly FontNow As New WordFont()
         Private ReadOnly view As New WpView()
+        Private ReadOnly sAppName As String
         Private bVisible As Boolean
         Private iNew As Integer
 
-        Public Sub New()
+        Protected Sub New(ByVal sName As String)
+            sAppName = sName
             view.Closed = Sub() bVisible = False
         End Sub
+
+        ' Where the window puts its caret in the current document.
+        Protected MustOverride Function Caret(ByVal d As WpDocument) As Integer
 
         Public ReadOnly Property Application() As Object
             Get
@@ -180,22 +185,10 @@ Namespace Global.WordProcessorStandIns
             End Get
         End Property
 
-        Public ReadOnly Property Version() As String
-            Get
-                Return "16.0"
-            End Get
-        End Property
-
-        Public ReadOnly Property Build() As String
-            Get
-                Return "16.0.0"
-            End Get
-        End Property
-
         Public ReadOnly Property Caption() As String
             Get
-                If Docs.Count = 0 Then Return "Word"
-                Return Current.Name & " - Word"
+                If Docs.Count = 0 Then Return sAppName
+                Return Current.Name & " - " & sAppName
             End Get
         End Property
 
@@ -218,9 +211,55 @@ Namespace Global.WordProcessorStandIns
             view.Activate()
         End Sub
 
-        Public Sub Quit(Optional ByVal SaveChanges As Object = Nothing, Optional ByVal OriginalFormat As Object = Nothing, Optional ByVal RouteDocument As Object = Nothing)
+        Protected Sub CloseAll()
             Docs.Clear()
             Visible = False
+        End Sub
+
+        Friend ReadOnly Property Current() As WpDocument
+            Get
+                If Docs.Count = 0 Then Throw New InvalidOperationException("文書が開かれていません")
+                Return Docs(Docs.Count - 1)
+            End Get
+        End Property
+
+        Friend Function NewName() As String
+            iNew += 1
+            Return "文書" & iNew
+        End Function
+
+        Friend Sub Redraw()
+            If bVisible Then view.Show(Caption, If(Docs.Count = 0, Nothing, Current), If(Docs.Count = 0, 0, Caret(Current)))
+        End Sub
+    End Class
+
+    <System.Runtime.InteropServices.ProgId("Word.Application")>
+    Public Class WordApplication
+        Inherits WpApplication
+        Friend ReadOnly FontNow As New WordFont()
+
+        Public Sub New()
+            MyBase.New("Word")
+        End Sub
+
+        Protected Overrides Function Caret(ByVal d As WpDocument) As Integer
+            Return d.SelStart
+        End Function
+
+        Public ReadOnly Property Version() As String
+            Get
+                Return "16.0"
+            End Get
+        End Property
+
+        Public ReadOnly Property Build() As String
+            Get
+                Return "16.0.0"
+            End Get
+        End Property
+
+        Public Sub Quit(Optional ByVal SaveChanges As Object = Nothing, Optional ByVal OriginalFormat As Object = Nothing, Optional ByVal RouteDocument As Object = Nothing)
+            CloseAll()
         End Sub
 
         Public ReadOnly Property Documents() As WordDocuments
@@ -247,19 +286,6 @@ Namespace Global.WordProcessorStandIns
             End Get
         End Property
 
-        ' The document opened last is the active one.
-        Friend ReadOnly Property Current() As WpDocument
-            Get
-                If Docs.Count = 0 Then Throw New InvalidOperationException("文書が開かれていません")
-                Return Docs(Docs.Count - 1)
-            End Get
-        End Property
-
-        Friend Function NewName() As String
-            iNew += 1
-            Return "文書" & iNew
-        End Function
-
         Friend Sub Add(ByVal d As WpDocument)
             Docs.Add(d)
             Redraw()
@@ -268,10 +294,6 @@ Namespace Global.WordProcessorStandIns
         Friend Sub Remove(ByVal d As WpDocument)
             Docs.Remove(d)
             Redraw()
-        End Sub
-
-        Friend Sub Redraw()
-            If bVisible Then view.Show(Caption, If(Docs.Count = 0, Nothing, Current), If(Docs.Count = 0, 0, Current.SelStart))
         End Sub
     End Class
 
@@ -518,53 +540,20 @@ Namespace Global.WordProcessorStandIns
 
     <System.Runtime.InteropServices.ProgId("JXW.Application")>
     Public Class TaroApplication
-        Friend ReadOnly Docs As New List(Of WpDocument)
-        Friend Clipboard As String = ""
-        Private ReadOnly view As New WpView()
+        Inherits WpApplication
         Private ReadOnly taroLib As TaroLibrary
-        Private bVisible As Boolean
-        Private iNew As Integer
 
         Public Sub New()
+            MyBase.New("一太郎")
             taroLib = New TaroLibrary(Me)
-            view.Closed = Sub() bVisible = False
         End Sub
 
-        Public ReadOnly Property Application() As Object
-            Get
-                Return Me
-            End Get
-        End Property
-
-        Public ReadOnly Property Caption() As String
-            Get
-                If Docs.Count = 0 Then Return "一太郎"
-                Return Current.Name & " - 一太郎"
-            End Get
-        End Property
-
-        Public Property Visible() As Boolean
-            Get
-                Return bVisible
-            End Get
-            Set(ByVal value As Boolean)
-                bVisible = value
-                If value Then
-                    Redraw()
-                Else
-                    view.Close()
-                End If
-            End Set
-        End Property
-
-        Public Sub Activate()
-            Redraw()
-            view.Activate()
-        End Sub
+        Protected Overrides Function Caret(ByVal d As WpDocument) As Integer
+            Return d.Cursor
+        End Function
 
         Public Sub Quit(Optional ByVal SaveFlag As Object = Nothing)
-            Docs.Clear()
-            Visible = False
+            CloseAll()
         End Sub
 
         Public ReadOnly Property Documents() As TaroDocuments
@@ -578,23 +567,6 @@ Namespace Global.WordProcessorStandIns
                 Return taroLib
             End Get
         End Property
-
-        ' The document opened last is the current one.
-        Friend ReadOnly Property Current() As WpDocument
-            Get
-                If Docs.Count = 0 Then Throw New InvalidOperationException("文書が開かれていません")
-                Return Docs(Docs.Count - 1)
-            End Get
-        End Property
-
-        Friend Function NewName() As String
-            iNew += 1
-            Return "文書" & iNew
-        End Function
-
-        Friend Sub Redraw()
-            If bVisible Then view.Show(Caption, If(Docs.Count = 0, Nothing, Current), If(Docs.Count = 0, 0, Current.Cursor))
-        End Sub
     End Class
 
     Public Class TaroDocuments
