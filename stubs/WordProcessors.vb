@@ -331,7 +331,7 @@ Namespace Global.WordProcessorStandIns
 
     Public Class WordDocument
         Private ReadOnly app As WordApplication
-        Private ReadOnly doc As WpDocument
+        Protected ReadOnly doc As WpDocument
 
         Public Sub New(ByVal oApp As WordApplication, ByVal d As WpDocument)
             app = oApp
@@ -344,13 +344,12 @@ Namespace Global.WordProcessorStandIns
         End Sub
     End Class
 
+    ' The active document's window: closing it closes the document.
     Public Class WordWindow
-        Private ReadOnly app As WordApplication
-        Private ReadOnly doc As WpDocument
+        Inherits WordDocument
 
         Public Sub New(ByVal oApp As WordApplication, ByVal d As WpDocument)
-            app = oApp
-            doc = d
+            MyBase.New(oApp, d)
         End Sub
 
         Public ReadOnly Property View() As WordView
@@ -358,10 +357,6 @@ Namespace Global.WordProcessorStandIns
                 Return New WordView(doc)
             End Get
         End Property
-
-        Public Sub Close(Optional ByVal SaveChanges As Object = Nothing, Optional ByVal RouteDocument As Object = Nothing)
-            app.Remove(doc)
-        End Sub
     End Class
 
     Public Class WordView
