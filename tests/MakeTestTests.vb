@@ -248,7 +248,7 @@ Public Class MakeTestTests
         Try
             Dim dt As DataTable = DirectCast(f.grdWel.DataSource, DataSet).Tables(f.grdWel.DataMember)
             For i As Integer = 0 To iRows - 1
-                dt.Rows.Add(New Object() {i < iChecked, "", "", "", "", "", "", "", "", "", CStr(i), "M000H22", "2011", "", ""})
+                dt.Rows.Add(New Object() {i < iChecked, "", "", "", "", "", "", "", "", "", CStr(i), "20100", "M000H22", "2011", " "})
             Next
             Dim bAlert As Boolean = False, bWizard As Boolean = False
             Using t As New Timer With {.Interval = 100}
