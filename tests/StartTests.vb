@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports Xunit
 
-' Start (J1), first-run wizard (J2), options (J3) and database succession (J4), each through the program's own
+' Start (J1), first-run wizard (J2), options (J3), database succession (J4) and About (J5), each through the program's own
 ' forms as the program opens them. One class: the program keeps its state in module globals.
 Public Class StartTests
 
@@ -226,6 +226,20 @@ Public Class StartTests
         Finally
             f.Dispose()
         End Try
+    End Sub
+
+    ' J5: the About box shows the subject and the registry's INFO values; a blank serial shows 未登録.
+    <Fact>
+    Public Sub About_ShowsRegistryInfoAndUnregisteredForABlankSerial()
+        Install("1")
+        For Each sSerial As String In {"0000-0000-0000-0000", " "}
+            pb_typSubject.sSerialKey = sSerial
+            Using d As New frmAbout
+                d.Show()
+                Assert.Equal({"センターTen2012日本史", "Ver 1.00", "Sample User", "Sample Publisher Ltd.", If(sSerial = " ", "未登録", sSerial)},
+                             {d.lblSubject.Text, d.lblVersion.Text, d.lblName.Text, d.lblHoujin.Text, d.lblSerial.Text})
+            End Using
+        Next
     End Sub
 
 End Class
