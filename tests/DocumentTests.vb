@@ -21,9 +21,7 @@ Public Class DocumentTests
         End If
         Environment.SetEnvironmentVariable("XDG_OPEN_LOG", m_log)
         File.Delete(m_log)
-        m_form = New frmMain()
-        m_form.Show()
-        Application.DoEvents()
+        m_form = ShowMain()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -33,12 +31,8 @@ Public Class DocumentTests
         m_form.Dispose()
     End Sub
 
-    Private Function Invoke(ByVal sName As String, ByVal ParamArray args As Object()) As Object
-        Return GetType(frmMain).GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_form, args)
-    End Function
-
     Private Sub Click(ByVal sHandler As String)
-        Invoke(sHandler, Nothing, EventArgs.Empty)
+        CallPrivate(m_form, sHandler, Nothing, EventArgs.Empty)
     End Sub
 
     Private Function Opened() As String()
@@ -104,7 +98,7 @@ Public Class DocumentTests
 
     <Fact>
     Public Sub TrayRowOpensItsOwnFilesFromItsMenuAndIchitaroWhenChosen()
-        Assert.True(CBool(Invoke("SetTestTrayFromResult", 3)))   ' M000H41, the tray's current row
+        Assert.True(CBool(CallPrivate(m_form, "SetTestTrayFromResult", 3)))   ' M000H41, the tray's current row
         pb_typSubject.sWpApp = WPAPP_ICHITARO
 
         Click("conMenuWel_PDF_Click")
@@ -130,7 +124,7 @@ Public Class DocumentTests
         Assert.True(m_form.btnShowText.Enabled)
 
         Using a As New MsgBoxAnswerer()
-            Assert.False(CBool(Invoke("OpenFilePDF", m_form.grdResult, True)))
+            Assert.False(CBool(CallPrivate(m_form, "OpenFilePDF", m_form.grdResult, True)))
             Assert.Equal({"指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & pb_typSubject.sTestDocDir & "\PDF\H\F000\F000H10.pdf"}, a.Texts)
         End Using
         Assert.Empty(Opened())

@@ -15,7 +15,7 @@ Public Class GridTests
     Public Sub New()
         SampleInstall.Install("1")
         pb_bClosingForm = False
-        m_form = OpenMain()
+        m_form = ShowMain()
         m_box = New MsgBoxAnswerer(DialogResult.OK)
     End Sub
 
@@ -25,19 +25,8 @@ Public Class GridTests
         pb_bClosingForm = False
     End Sub
 
-    Private Shared Function OpenMain() As frmMain
-        Dim f As New frmMain()
-        f.Show()
-        Application.DoEvents()
-        Return f
-    End Function
-
-    Private Function Invoke(ByVal sName As String, ByVal ParamArray args As Object()) As Object
-        Return GetType(frmMain).GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_form, args)
-    End Function
-
     Private Sub Click(ByVal sHandler As String)
-        Invoke(sHandler, Nothing, EventArgs.Empty)
+        CallPrivate(m_form, sHandler, Nothing, EventArgs.Empty)
         Application.DoEvents()
     End Sub
 
@@ -159,7 +148,7 @@ Public Class GridTests
         ' A drag from row 5 dropped on the tray (the press arms it; the move names the grid it comes from).
         Mouse(Result, "OnMouseDown", CellPoint(Result, 5, 2))
         SetField("pv_sWhichDragFrom", "Result")
-        Invoke("grdWel_DragDrop", Tray, New DragEventArgs(New DataObject(DataFormats.Text, "5"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        CallPrivate(m_form, "grdWel_DragDrop", Tray, New DragEventArgs(New DataObject(DataFormats.Text, "5"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
         Assert.Equal({"1/10100", "2/20100", "4/10100", "4/10200"}, Keys(Tray))
     End Sub
 
@@ -266,7 +255,7 @@ Public Class GridTests
         m_form.Dispose()
         pb_bClosingForm = False
 
-        m_form = OpenMain()
+        m_form = ShowMain()
         Press("grdResult", 2, 2)
         Assert.Equal("新しいメモ", CType(Ctl("txtMemo"), TextBoxBase).Text)
         Assert.Equal("備考を書いた", CType(Ctl("txtBikou"), TextBoxBase).Text)
@@ -340,9 +329,9 @@ Public Class GridTests
     <Fact>
     Public Sub Rule_DuplicateCheckNeedsBothKeys()
         PutRows0And2()
-        Assert.False(CBool(Invoke("CheckDoubleBooking", "1", "10100")))
-        Assert.True(CBool(Invoke("CheckDoubleBooking", "1", "20100")))
-        Assert.True(CBool(Invoke("CheckDoubleBooking", "2", "10100")))
+        Assert.False(CBool(CallPrivate(m_form, "CheckDoubleBooking", "1", "10100")))
+        Assert.True(CBool(CallPrivate(m_form, "CheckDoubleBooking", "1", "20100")))
+        Assert.True(CBool(CallPrivate(m_form, "CheckDoubleBooking", "2", "10100")))
     End Sub
 
     <Fact>

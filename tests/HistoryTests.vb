@@ -8,17 +8,10 @@ Public Class HistoryTests
 
     Private Shared Function Start() As frmMain
         SampleInstall.Install("1")
-        Dim f As New frmMain
-        f.Show()
-        Application.DoEvents()
+        Dim f As frmMain = ShowMain()
         f.tvHistory.ExpandAll()
         Return f
     End Function
-
-    ' The form's handlers are Private.
-    Private Shared Sub Run(ByVal f As frmMain, ByVal name As String, ByVal ParamArray args As Object())
-        GetType(frmMain).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, args)
-    End Sub
 
     ' What a mouse press on the node sets (tvHistory_MouseDown), before the context menu or a double-click.
     Private Shared Sub Pick(ByVal f As frmMain, ByVal node As TreeNode)
@@ -28,7 +21,7 @@ Public Class HistoryTests
     End Sub
 
     Private Shared Sub Menu(ByVal f As frmMain, ByVal handler As String)
-        Run(f, handler, Nothing, EventArgs.Empty)
+        CallPrivate(f, handler, Nothing, EventArgs.Empty)
         Application.DoEvents()
     End Sub
 
@@ -96,17 +89,17 @@ Public Class HistoryTests
             Dim tv As TreeView = f.tvHistory
             Dim setNode As TreeNode = tv.Nodes(0).Nodes(0)
             Pick(f, setNode)
-            Run(f, "tvHistory_BeforeLabelEdit", tv, New NodeLabelEditEventArgs(setNode))
-            Run(f, "tvHistory_AfterLabelEdit", tv, New NodeLabelEditEventArgs(setNode, "小テスト"))
+            CallPrivate(f, "tvHistory_BeforeLabelEdit", tv, New NodeLabelEditEventArgs(setNode))
+            CallPrivate(f, "tvHistory_AfterLabelEdit", tv, New NodeLabelEditEventArgs(setNode, "小テスト"))
             Assert.Equal(2, Rows("2012/10/01", "小テスト"))
             Assert.Equal(0, Rows("2012/10/01", "1"))
-            Run(f, "SetHistoryTree")
+            CallPrivate(f, "SetHistoryTree")
             tv.ExpandAll()
             ' Set "2" may not take the same name on that day.
             setNode = tv.Nodes(0).Nodes(1)
             Pick(f, setNode)
-            Run(f, "tvHistory_BeforeLabelEdit", tv, New NodeLabelEditEventArgs(setNode))
-            Run(f, "tvHistory_AfterLabelEdit", tv, New NodeLabelEditEventArgs(setNode, "小テスト"))
+            CallPrivate(f, "tvHistory_BeforeLabelEdit", tv, New NodeLabelEditEventArgs(setNode))
+            CallPrivate(f, "tvHistory_AfterLabelEdit", tv, New NodeLabelEditEventArgs(setNode, "小テスト"))
             Assert.Equal({"同日、同名の名前がすでに登録されています"}, a.Texts)
             Assert.Equal(2, Rows("2012/10/01", "2"))
         End Using

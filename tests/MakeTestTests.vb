@@ -14,18 +14,11 @@ Public Class MakeTestTests
 
     Private Shared Function StartMain(ByVal ParamArray rows As Integer()) As frmMain
         SampleInstall.Install()
-        Dim f As New frmMain
-        f.Show()
-        Application.DoEvents()
+        Dim f As frmMain = ShowMain()
         For Each r As Integer In rows
-            Assert.True(CBool(Run(f, "SetTestTrayFromResult", r)))
+            Assert.True(CBool(CallPrivate(f, "SetTestTrayFromResult", r)))
         Next
         Return f
-    End Function
-
-    ' A Private method of frmMain, called as its handlers call it.
-    Private Shared Function Run(ByVal f As frmMain, ByVal sName As String, ByVal ParamArray args As Object()) As Object
-        Return GetType(frmMain).GetMethod(sName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
     End Function
 
     ' Runs テスト作成 on frmMain; while the wizard is open, prepare(wizard) sets it up, its test button is
@@ -62,7 +55,7 @@ Public Class MakeTestTests
             End Sub
         t.Start()
         tAlert.Start()
-        Run(f, "OpenMakeTest")
+        CallPrivate(f, "OpenMakeTest")
         t.Dispose()
         tAlert.Dispose()
         Return sDoc
@@ -113,13 +106,7 @@ Public Class MakeTestTests
     ' The rows of TestLogIndex made today (the sample's own history is older), in TestKey order, as
     ' "TestID FileNo MondaiID", read through the program's Jet stand-in.
     Private Shared Function History() As String()
-        Dim asm As Assembly = GetType(frmMain).Assembly
-        Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"))
-        conn.ConnectionString = CreateDBConnStr()
-        Dim da As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), "SELECT TestID,FileNo,MondaiID,Date FROM TestLogIndex ORDER BY TestKey", conn)
-        Dim ds As New DataSet
-        da.Fill(ds, "t")
-        Return ds.Tables("t").Rows.Cast(Of DataRow)().Where(Function(r) CStr(r(3)).StartsWith(Today.ToString("yyyy/MM/dd"))).Select(Function(r) CStr(r(0) & " " & r(1) & " " & r(2))).ToArray()
+        Return Sql(pb_sIndexFilePath, "SELECT TestID,FileNo,MondaiID,Date FROM TestLogIndex ORDER BY TestKey").Rows.Cast(Of DataRow)().Where(Function(r) CStr(r(3)).StartsWith(Today.ToString("yyyy/MM/dd"))).Select(Function(r) CStr(r(0) & " " & r(1) & " " & r(2))).ToArray()
     End Function
 
     <Fact>
@@ -260,7 +247,7 @@ Public Class MakeTestTests
                                    End Sub
                 t.Start()
                 Using a As New MsgBoxAnswerer()
-                    Run(f, "OpenMakeTest")
+                    CallPrivate(f, "OpenMakeTest")
                     Assert.Equal(If(sMessage Is Nothing, {}, {sMessage}), a.Texts.ToArray())
                 End Using
             End Using

@@ -43,6 +43,44 @@ Friend Module SampleInstall
         ReadRegistry()
     End Sub
 
+    ''' <summary>Shows the main window as the program starts it (its Load runs).</summary>
+    Friend Function ShowMain() As frmMain
+        Dim f As New frmMain
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Calls a member of a program form that is not Public (its event handlers), as its event would.</summary>
+    Friend Function CallPrivate(ByVal form As Form, ByVal name As String, ByVal ParamArray args As Object()) As Object
+        Return form.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(form, args)
+    End Function
+
+    ' Runs SQL on a database file through the program's own Jet provider (its OleDb classes; the names alone
+    ' would be ambiguous with System.Data's here). A SELECT returns its rows, anything else Nothing.
+    Friend Function Sql(ByVal file As String, ByVal text As String, ByVal ParamArray values As Object()) As DataTable
+        Dim asm As Reflection.Assembly = GetType(frmMain).Assembly
+        Dim cn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"))
+        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file & ";"
+        If text.StartsWith("SELECT") Then
+            Dim da As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), New Object() {text, cn})
+            For Each v As Object In values
+                da.SelectCommand.Parameters.AddWithValue("p", v)
+            Next
+            Dim ds As New DataSet
+            da.Fill(ds, "t")
+            Return ds.Tables("t")
+        End If
+        Dim cmd As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), New Object() {text, cn})
+        For Each v As Object In values
+            cmd.Parameters.AddWithValue("p", v)
+        Next
+        cn.Open()
+        cmd.ExecuteNonQuery()
+        cn.Close()
+        Return Nothing
+    End Function
+
     Friend Function DataPath(ByVal ParamArray parts As String()) As String
         Return Path.Combine(InstallRoot, Path.Combine(parts))
     End Function

@@ -14,10 +14,7 @@ Public Class SearchTests
     Public Sub New()
         SampleInstall.Install("1")
         boxes = New MsgBoxAnswerer()
-        f = New frmMain()
-        f.Tag = "1"
-        f.Show()
-        Application.DoEvents()
+        f = ShowMain()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -25,12 +22,8 @@ Public Class SearchTests
         boxes.Dispose()
     End Sub
 
-    Private Function Run(ByVal name As String, ByVal ParamArray args As Object()) As Object
-        Return GetType(frmMain).GetMethod(name, NF).Invoke(f, args)
-    End Function
-
     Private Sub Click(ByVal handler As String)
-        Run(handler, f, EventArgs.Empty)
+        CallPrivate(f, handler, f, EventArgs.Empty)
     End Sub
 
     Private Sub FreeWord(ByVal word As String)
@@ -205,8 +198,8 @@ Public Class SearchTests
         Dim g As SearchTreeLib.SearchTree = f.grdSearchTree
         Dim at As New MouseEventArgs(MouseButtons.Left, 1, g.TableStyles(0).GridColumnStyles(0).Width + 4, 4, 0)
         g.Select()
-        Run("grdSearchTree_MouseDown", g, at)
-        Run("grdSearchTree_MouseUp", g, at)
+        CallPrivate(f, "grdSearchTree_MouseDown", g, at)
+        CallPrivate(f, "grdSearchTree_MouseUp", g, at)
         Assert.Equal(4, Count())
         Assert.Equal("全レコード|>2006年度～", Steps())
 
@@ -245,7 +238,7 @@ Public Class SearchTests
         Assert.True(f.grdSearchTree.HScrollBarVisible)
         Assert.Equal(baseHeight + f.grdSearchTree.HScrollBarHeight, f.PanelSearchTreeBase.Height)
 
-        Run("GetSearchTreeItem", 1)
+        CallPrivate(f, "GetSearchTreeItem", 1)
         Assert.False(f.grdSearchTree.HScrollBarVisible)
         Assert.Equal(baseHeight, f.PanelSearchTreeBase.Height)
     End Sub
@@ -275,7 +268,7 @@ Public Class SearchTests
         ' The first row's memo is set through the preview's memo box.
         f.txtMemo.ReadOnly = False
         f.txtMemo.Text = "border note"
-        Run("txtMemo_LostFocus", f, EventArgs.Empty)
+        CallPrivate(f, "txtMemo_LostFocus", f, EventArgs.Empty)
         f.rdoMemo.Checked = True
         FreeWord("border")
         Assert.Equal(1, Count())

@@ -14,31 +14,6 @@ Public Class StartTests
         Return form.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(form)
     End Function
 
-    ' Runs SQL on a database file through the program's own Jet provider (its OleDb classes; the names alone
-    ' would be ambiguous with System.Data's here). A SELECT returns its rows, anything else Nothing.
-    Private Shared Function Sql(ByVal file As String, ByVal text As String, ByVal ParamArray values As Object()) As DataTable
-        Dim asm As Assembly = GetType(frmMain).Assembly
-        Dim cn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"))
-        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file & ";"
-        If text.StartsWith("SELECT") Then
-            Dim da As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), New Object() {text, cn})
-            For Each v As Object In values
-                da.SelectCommand.Parameters.AddWithValue("p", v)
-            Next
-            Dim ds As New DataSet
-            da.Fill(ds, "t")
-            Return ds.Tables("t")
-        End If
-        Dim cmd As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), New Object() {text, cn})
-        For Each v As Object In values
-            cmd.Parameters.AddWithValue("p", v)
-        Next
-        cn.Open()
-        cmd.ExecuteNonQuery()
-        cn.Close()
-        Return Nothing
-    End Function
-
     Private Shared Function Memo(ByVal file As String, ByVal column As String, ByVal fileId As Integer, ByVal mondaiId As Integer) As String
         Dim t As DataTable = Sql(file, "SELECT " & column & " FROM MainIndex WHERE FileID=? AND MondaiID=?", fileId, mondaiId)
         Return If(t.Rows.Count = 0, Nothing, "" & t.Rows(0)(0))
