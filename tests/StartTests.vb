@@ -29,18 +29,26 @@ Public Class StartTests
         Return newer
     End Function
 
-    ' J1: frmMain as clsBoot builds it (Tag = command-line option, hidden until Load shows it) opens on the subject.
-    <Fact>
-    Public Sub Start_ShowsSubjectQuestionsAndLargeClassifications()
-        Install("1")
+    ' J1: frmMain as clsBoot builds it (Tag = command-line option, hidden until Load shows it) opens on the subject,
+    ' with no error box; only 日本史 (and 世界史) show the A/B subject buttons.
+    <Theory>
+    <InlineData("1", "日本史", "原始・古代", "中世", True)>
+    <InlineData("5", "倫理", "源流思想", "日本の思想", False)>
+    Public Sub Start_ShowsSubjectQuestionsAndLargeClassifications(ByVal subject As String, ByVal name As String, ByVal large1 As String, ByVal large2 As String, ByVal kamoku As Boolean)
+        Install(subject)
         Dim f As New frmMain With {.Tag = "", .Visible = False}
         Try
-            f.Show()
-            Assert.Equal("センターTen2012日本史", f.Text)
+            Using a As New MsgBoxAnswerer()
+                f.Show()
+                Application.DoEvents()
+                Assert.Empty(a.Texts)
+            End Using
+            Assert.Equal("センターTen2012" & name, f.Text)
             Assert.True(f.Visible)
             Assert.Equal(6, f.GetRecordsCount(Ctl(f, "grdResult")))
             Dim large As ListBox = Ctl(f, "lboxJKDaibunrui")
-            Assert.Equal({"原始・古代", "中世"}, large.Items.Cast(Of String)().ToArray())
+            Assert.Equal({large1, large2}, large.Items.Cast(Of String)().ToArray())
+            Assert.Equal(kamoku, CType(Ctl(f, "btnJKKamoku1"), Button).Visible)
         Finally
             f.Dispose()
         End Try

@@ -1,6 +1,6 @@
 ' Stand-in for the product's installer and its question disc: lays out one install in a folder of its own
 ' (registry values, folders, the five database files made from src/Database/schema.sql, and a small sample of
-' classifications, questions, their documents, templates and previews, and a few made tests of subject 1).
+' classifications, questions of each subject, their documents, templates and previews, and a few made tests of subject 1).
 ' Usage: mono Setup.exe <installFolder> [normal|admin] [--configured] [--succession] [--schema <schema.sql>]
 ' --succession also lays out a newer edition's database IndexTbl_<sub>_v101.mdb beside each one: the same questions, no memos.
 Imports System.IO
@@ -147,7 +147,6 @@ Module Program
     ' large-question digit. MondaiID: large-question digit, then two digits each for middle and small question.
     Private Function SampleQuestions(ByVal s As Integer) As List(Of Question)
         Dim qs As New List(Of Question)
-        If s > 1 Then Return qs
         Dim texts As String()() = {
             New String() {"縄文時代の人々は土器を使い、狩猟・採集の生活を送った。",
                           "旧石器時代の遺跡から出土した石器の約80%が打製石器であった。",
@@ -160,7 +159,25 @@ Module Program
                           "フランス革命の人権宣言について、[史料]を読んで答えよ。",
                           "ローマ帝国の成立とその統治の仕組みについて述べよ。",
                           "地中海世界における交易と都市国家の発展を述べた文を選べ。",
-                          "市民革命がヨーロッパ社会に与えた影響を述べよ。"}}
+                          "市民革命がヨーロッパ社会に与えた影響を述べよ。"},
+            New String() {"職業選択と生き方について述べた文として適当なものを選べ。",
+                          "青年期の自我の確立について、約70%の高校生が悩みを持つという調査がある。",
+                          "地球温暖化対策の国際的な取り組みについて、[資料]を読んで答えよ。",
+                          "メディア・リテラシーの意義について述べた文として正しいものを選べ。",
+                          "情報社会における個人情報の保護について述べよ。",
+                          "地球環境問題と国際社会の協力について述べよ。"},
+            New String() {"日本国憲法の平和主義について述べた文として正しいものを選べ。",
+                          "基本的人権の保障について、約60%の国民が関心を持つという調査がある。",
+                          "需要と供給の関係について、[資料]を読んで答えよ。",
+                          "議院内閣制の仕組みについて述べた文として適当なものを選べ。",
+                          "国会と内閣の関係について述べよ。",
+                          "市場経済の長所と短所について述べよ。"},
+            New String() {"プラトンのイデア論について述べた文として正しいものを選べ。",
+                          "ソクラテスの「無知の知」について、約50%の生徒が誤解しているという調査がある。",
+                          "聖徳太子の十七条憲法について、[史料]を読んで答えよ。",
+                          "孔子の説いた仁と礼について述べた文として適当なものを選べ。",
+                          "中国思想の諸子百家について述べよ。",
+                          "日本における仏教の受容について述べよ。"}}
         Dim n As String() = BunruiNames(s)
         ' FileID, MondaiID, year, ShikenID, paper, large question, theme, MainMemo, ExtraMemo, answer, classifications
         Dim rows As Object()() = {
@@ -175,7 +192,8 @@ Module Program
             Dim year As Integer = CInt(o(2)), shiken As Integer = CInt(o(3)), id As Integer = CInt(o(1))
             Dim yearCode As Char = If(year >= 2008, ChrW(AscW("J"c) + year - 2008), ChrW(AscW("A"c) + year - 2000))
             Dim exam As String = If(shiken < 200, "本試験", "追試験")
-            Dim ab As String = If(shiken Mod 10 = 1, "A", "B")
+            ' Only 日本史 and 世界史 have the A/B subjects.
+            Dim ab As String = If(s > 1, "", If(shiken Mod 10 = 1, "A", "B"))
             qs.Add(New Question With {
                 .FileID = CInt(o(0)), .MondaiID = id, .NendoCode = year, .ShikenID = shiken,
                 .DaimonNo = yearCode & "000" & Subs(s) & o(4) & o(5),
