@@ -650,7 +650,7 @@ Partial Public Class frmMain
     ''' <remarks></remarks>
     Private Sub MenuFOpenText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenText.Click
 
-        OpenDataDir("ﾃｷｽﾄﾌｧｲﾙ (*.TXT)|*.TXT", "TXT")
+        OpenDataDir("ﾃｷｽﾄﾌｧｲﾙ (*.TXT)|*.txt", "TXT")
 
     End Sub
 #End Region

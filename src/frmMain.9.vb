@@ -21,6 +21,7 @@ Partial Public Class frmMain
             Dim dlg As OpenFileDialog
             dlg = Me.OpenFileDialog
             dlg.Filter = sFilter
+            dlg.FileName = ""
             ' Example: sTestDocDir "C:\Doc", sType "PDF" gives "C:\Doc\PDF\" followed by
             ' sSubjectCodeSub. A separator is added only when the base lacks a trailing backslash.
             dlg.InitialDirectory = pb_typSubject.sTestDocDir & IIf(Microsoft.VisualBasic.Right(pb_typSubject.sTestDocDir, 1) = "\", "", "\") & sType & "\" & pb_typSubject.sSubjectCodeSub
@@ -63,6 +64,7 @@ Partial Public Class frmMain
             Dim dlg As OpenFileDialog
             dlg = Me.OpenFileDialog
             dlg.Filter = "すべてのﾌｧｲﾙ (*.*)|*.*"
+            dlg.FileName = ""
             ' Starts in the "Utilities" folder under sInstallDir, with the same trailing-backslash
             ' rule as OpenDataDir.
             dlg.InitialDirectory = pb_typSubject.sInstallDir & IIf(Microsoft.VisualBasic.Right(pb_typSubject.sInstallDir, 1) = "\", "", "\") & "Utilities"

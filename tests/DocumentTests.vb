@@ -132,7 +132,7 @@ Public Class DocumentTests
 
     <Fact>
     Public Sub FileMenuDialogsStartInTheirFoldersAndHandTheChosenFileToOpener()
-        Dim dirs As New List(Of String)
+        Dim dirs As New List(Of String), names As New List(Of String), listed As New List(Of Integer)
         Dim sPick As String = DataPath("Data", "PDF", "H", "M000", "M000H20.pdf")
         ' Picks the file in the open dialog as a user would type it and press Open.
         Using t As New Timer With {.Interval = 100}
@@ -140,6 +140,9 @@ Public Class DocumentTests
                                    Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal)
                                    If f Is Nothing Then Return
                                    dirs.Add(m_form.OpenFileDialog.InitialDirectory)
+                                   names.Add(m_form.OpenFileDialog.FileName)
+                                   ' The files its filter lists, matched by case as Mono's dialog matches them.
+                                   listed.Add(Directory.GetFiles(dirs.Last().Replace("\", "/"), m_form.OpenFileDialog.Filter.Split("|"c)(1), SearchOption.AllDirectories).Length)
                                    f.ActiveControl.Text = sPick
                                    CType(f.AcceptButton, IButtonControl).PerformClick()
                                End Sub
@@ -150,6 +153,8 @@ Public Class DocumentTests
         End Using
         Dim sData As String = pb_typSubject.sTestDocDir & "\"
         Assert.Equal({sData & "PDF\H", sData & "Word\H", sData & "Ichitaro\H", sData & "TXT\H", pb_typSubject.sInstallDir & "\Utilities"}, dirs)
+        Assert.Equal(Enumerable.Repeat("", 5), names)
+        Assert.DoesNotContain(0, listed.Take(4))
         Assert.Equal(Enumerable.Repeat(sPick, 5), Opened())
     End Sub
 
