@@ -524,10 +524,10 @@ Partial Public Class frmMain
             tb1 = CType(grdResult.DataSource, DataSet).Tables(grdResult.DataMember)
             tb2 = CType(grdWel.DataSource, DataSet).Tables(grdWel.DataMember)
 
-            ' iGridRow indexes the DataTable's Rows directly. This holds only while the grid shows
-            ' the table's rows in their stored order.
             Select Case pv_iActiveGrid
                 Case 0
+                    ' The result grid may be sorted: the table's row is the one the grid shows at iGridRow.
+                    iGridRow = tb1.Rows.IndexOf(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List(iGridRow).Row)
                     ' Column pb_sMappingNameTbl(3) holds the memo. Columns 10 and 11 hold the keys
                     ' used to find the same question in the other grid.
                     tb1.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)

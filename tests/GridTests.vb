@@ -264,6 +264,21 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub J13_MemoSavedAfterSortingShowsOnTheRowShown()
+        ' A click on the 年度・科目 header sorts the 2005 rows (the table's last two) to the top.
+        Dim r As Rectangle = Result.GetCellBounds(0, 1)
+        Dim header As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y - 5, 0)
+        Mouse(Result, "OnMouseDown", header)
+        Mouse(Result, "OnMouseUp", header)
+        Press("grdResult", 1, 2)
+        Assert.Equal("F000H11", CType(Ctl("txtFileNo"), TextBox).Text)
+        Click("btnLockMemo_Click")
+        CType(Ctl("txtMemo"), TextBoxBase).Text = "並べ替え後のメモ"
+        Click("txtMemo_LostFocus")
+        Assert.Equal("並べ替え後のメモ", Result(1, 3))
+    End Sub
+
+    <Fact>
     Public Sub J13_PaneHidesAndShowsAndTheSimpleDisplayEnlarges()
         Dim pane As Control = CType(Ctl("PanelRight"), Control)
         Dim tabs As Control = CType(Ctl("TabCtrPreview"), Control)
