@@ -51,6 +51,33 @@ Namespace Global.DataGridExLib
             m_bUnbound = False
         End Sub
 
+        ' Windows forgets the selected rows when the grid is bound to another table; Mono keeps their numbers.
+        ' A row added to the new table once it has rows then fails inside Mono's list change notice (it clears
+        ' the old selection by those numbers, past its new rows), so the grid never shows the added rows.
+        Public Shadows Sub SetDataBinding(ByVal dataSource As Object, ByVal dataMember As String)
+            If Not (dataSource Is m_oBoundSource AndAlso dataMember = m_sBoundMember) Then ResetSelection()
+            MyBase.SetDataBinding(dataSource, dataMember)
+        End Sub
+
+        ' Windows draws a read-only check column from its data. Mono's DataGridBoolColumn draws the current cell
+        ' from the value it held when the cell's edit began, and a click on it flips that value (also in a
+        ' read-only column) and starts changing the cell. So a value set here starts the edit of the current
+        ' cell again from the new value, and a read-only column never starts changing.
+        Default Public Overloads Property Item(ByVal rowIndex As Integer, ByVal columnIndex As Integer) As Object
+            Get
+                Return MyBase.Item(rowIndex, columnIndex)
+            End Get
+            Set(ByVal value As Object)
+                MyBase.Item(rowIndex, columnIndex) = value
+                If CurrentCell.Equals(New DataGridCell(rowIndex, columnIndex)) Then BeginEdit(TableStyles(0).GridColumnStyles(columnIndex), rowIndex)
+            End Set
+        End Property
+
+        Protected Overrides Sub ColumnStartedEditing(ByVal bounds As Rectangle)
+            If TableStyles(0).GridColumnStyles(CurrentCell.ColumnNumber).ReadOnly Then Exit Sub
+            MyBase.ColumnStartedEditing(bounds)
+        End Sub
+
         ' Mono's DataGrid draws itself without raising Paint; raised here after drawing, as on Windows.
         Public Shadows Event Paint As PaintEventHandler
 

@@ -85,6 +85,15 @@ Public Class GridTests
         Return New MouseEventArgs(MouseButtons.Left, 1, x, r.Y + r.Height \ 2, 0)
     End Function
 
+    ' Whether the grid, drawn as on the screen, shows the check box of a row ticked (the tick's dark pixels).
+    Private Shared Function DrawnTicked(ByVal g As DataGrid, ByVal iRow As Integer) As Boolean
+        Dim r As Rectangle = g.GetCellBounds(iRow, 0)
+        Using bmp As New Bitmap(g.Width, g.Height)
+            g.DrawToBitmap(bmp, New Rectangle(Point.Empty, g.Size))
+            Return Enumerable.Range(r.X, r.Width).Any(Function(x) Enumerable.Range(r.Y, r.Height).Any(Function(y) bmp.GetPixel(x, y).GetBrightness() < 0.3))
+        End Using
+    End Function
+
     ' Checked rows 0 and 2 put into the tray with the button.
     Private Sub PutRows0And2()
         Press("grdResult", 0, 0)
@@ -135,6 +144,21 @@ Public Class GridTests
         Assert.Equal({True, True, False}, {sel(1), sel(4), sel(5)})
         Click("conMenuResult_AllCheckOff_Click")
         Assert.True(Checks(Result).All(Function(b) Not b))
+    End Sub
+
+    <Fact>
+    Public Sub J11_J12_ACheckClickIsDrawnAtOnce()
+        Press("grdResult", 1, 0)
+        Assert.True(DrawnTicked(Result, 1))
+        Press("grdResult", 1, 0)
+        Assert.False(DrawnTicked(Result, 1))
+        Press("grdResult", 1, 0)
+        Assert.True(DrawnTicked(Result, 1))
+        ' A click on a ticked box in the tray clears it, on the screen and for the make-test wizard.
+        PutRows0And2()
+        Press("grdWel", 1, 0)
+        Assert.False(DrawnTicked(Tray, 1))
+        Assert.Equal({True, False, True}, Checks(Tray))
     End Sub
 
     <Fact>

@@ -84,6 +84,23 @@ Public Class HistoryTests
     End Sub
 
     <Fact>
+    Public Sub QuestionsSentToATrayClearedWithARowSelectedAreAllShown()
+        Using f As frmMain = Start(), a As New MsgBoxAnswerer(DialogResult.Yes)
+            Pick(f, f.tvHistory.Nodes(0))
+            Menu(f, "conMenuTrVw_Kakunou_Click")
+            f.grdWel.Select(3)
+            Menu(f, "btnWelClear_Click")
+            ' The set "3", two questions, into the cleared tray: the grid shows both, and the tray's own
+            ' selection check gives no error box.
+            Pick(f, f.tvHistory.Nodes(1))
+            CallPrivate(f, "conMenuTrVw_Kakunou_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(2, f.grdWel.VisibleRowCount)
+            CallPrivate(f, "IsOtherSelectedTray", 1)
+            Assert.Equal({"トレイにある問題を削除しますか？"}, a.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RenamingASetRenamesItInTheDatabase_ANameUsedThatDayIsRefused()
         Using f As frmMain = Start(), a As New MsgBoxAnswerer(DialogResult.OK)
             Dim tv As TreeView = f.tvHistory
