@@ -86,12 +86,27 @@ Namespace Global.DataGridExLib
             End Set
         End Property
 
-        ' Mono starts editing the current cell when the grid gets focus, also when its list is empty; the
-        ' first row added to the list then fails inside Mono (ending that edit) and the grid never shows
-        ' the row. An empty grid is left not editing.
+        ' Mono starts editing the current cell when the grid gets the focus and ends that edit when it loses it,
+        ' also when its list is empty: with no row there it throws (a click on the empty tray, or the next one
+        ' elsewhere, ended the program), and a first row added after such an edit was never shown. On Windows
+        ' an empty grid only takes and gives the focus; here it is not edited (nor are Enter and Leave raised
+        ' for it; nothing handles them).
         Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            If ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then Exit Sub
             MyBase.OnEnter(e)
-            If ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then CancelEditing()
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            If ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then Exit Sub
+            MyBase.OnLeave(e)
+        End Sub
+
+        ' On Windows a left click on a cell clears the row selection once the MouseDown handlers have run;
+        ' Mono's grid keeps it. With a redraw pending (after a memo save or a message box) Mono paints while
+        ' it is still moving the current cell, so the Paint handlers selected the row being left as well.
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            If e.Button = MouseButtons.Left AndAlso HitTest(e.X, e.Y).Type = HitTestType.Cell Then ResetSelection()
         End Sub
 
         ' As on Windows, selecting a row that is already selected does not redraw it (Mono redraws it,
@@ -106,6 +121,24 @@ Namespace Global.DataGridExLib
         ' redraw the whole grid, and the Paint handlers (which suspend and resume) would never stop.
         Public Overloads Sub ResumeLayout()
             MyBase.ResumeLayout(False)
+        End Sub
+
+        ' On Windows the grid gets no MouseMove while its DoDragDrop runs. Mono hands it a queued move after the
+        ' drop is sent but before the target has it, and the MouseMove handler, seeing its drag still armed,
+        ' started a second drag, which made the first drop lost and took the next click for its own drop.
+        Private m_bDragging As Boolean
+
+        Public Shadows Function DoDragDrop(ByVal data As Object, ByVal allowedEffects As DragDropEffects) As DragDropEffects
+            m_bDragging = True
+            Try
+                Return MyBase.DoDragDrop(data, allowedEffects)
+            Finally
+                m_bDragging = False
+            End Try
+        End Function
+
+        Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+            If Not m_bDragging Then MyBase.OnMouseMove(e)
         End Sub
 
         ' After a drag the program reorders the bound rows; Windows redraws them, Mono kept the old row values.

@@ -153,6 +153,27 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub J11_NoMouseMoveReachesTheGridWhileItsDragRuns()
+        ' A real drag (Mono's loop). Inside it the grid gets the move Mono hands it before a drop is done
+        ' (there the program started a second drag, and the drop was lost); two Esc keys end the drag(s).
+        Dim p As MouseEventArgs = CellPoint(Result, 5, 2)
+        Dim iMoves As Integer
+        Dim post As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethods(BindingFlags.NonPublic Or BindingFlags.Static).First(Function(m) m.Name = "PostMessage" AndAlso m.GetParameters().Length = 4)
+        Dim inDrag As Action = Sub()
+                                   For i As Integer = 1 To 2
+                                       post.Invoke(Nothing, {Result.Handle, [Enum].ToObject(post.GetParameters()(1).ParameterType, &H100), New IntPtr(27), IntPtr.Zero})
+                                   Next
+                                   GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Result, {p})
+                               End Sub
+        Mouse(Result, "OnMouseDown", p)
+        AddHandler Result.MouseMove, Sub() iMoves += 1
+        Using tm As New Threading.Timer(Sub() Result.BeginInvoke(inDrag), Nothing, 500, Threading.Timeout.Infinite)
+            Mouse(Result, "OnMouseMove", p)
+        End Using
+        Assert.Equal(1, iMoves)
+    End Sub
+
+    <Fact>
     Public Sub J11_ARowAlreadyInTheTrayIsRefusedWithItsMessage()
         PutRows0And2()
         DoubleClickRowHeader(0)
@@ -163,6 +184,13 @@ Public Class GridTests
         Click("btnPutTray_Click")
         Assert.Equal({"重複している問題があります。" & vbCrLf & "重複していない問題のみ追加します。"}, m_box.Texts.ToArray())
         Assert.Equal({"1/10100", "2/20100", "3/10100"}, Keys(Tray))
+    End Sub
+
+    <Fact>
+    Public Sub J12_TheEmptyTrayTakesAndGivesTheFocus()
+        ' As clicks on it and then on the result grid do (Mono's grid threw at each, and the program ended).
+        Assert.True(Tray.Focus())
+        Assert.True(Result.Focus())
     End Sub
 
     <Fact>
@@ -214,6 +242,19 @@ Public Class GridTests
         Press("grdWel", 1, 2)
         Assert.Equal("M000H22", CType(Ctl("txtFileNo"), TextBox).Text)
         Assert.Equal("史料問題", CType(Ctl("txtBikou"), TextBoxBase).Text)
+    End Sub
+
+    <Fact>
+    Public Sub J13_AClickAfterAMemoSaveLeavesOnlyTheClickedRowSelected()
+        Press("grdResult", 2, 2)
+        Click("btnLockMemo_Click")
+        CType(Ctl("txtMemo"), TextBoxBase).Text = "新しいメモ"
+        ' The click on row 4 takes the focus (the memo is saved, the grid edits again), then presses.
+        CallPrivate(m_form, "txtMemo_LostFocus", Nothing, EventArgs.Empty)
+        Result.Focus()
+        Press("grdResult", 4, 2)
+        Assert.Equal({4}, Enumerable.Range(0, 6).Where(Function(i) Result.IsSelected(i)).ToArray())
+        Assert.Equal("F000H11", CType(Ctl("txtFileNo"), TextBox).Text)
     End Sub
 
     <Fact>
