@@ -91,7 +91,7 @@ Public Class clsBoot
             ' users are blocked too.
             mutexObject = New Mutex(False, mutexName)
 
-        Catch ex As ApplicationException
+        Catch ex As Exception When TypeOf ex Is ApplicationException OrElse TypeOf ex Is UnauthorizedAccessException
             'ミューテックスオブジェクトをすでに使っている場合
             MsgBox("センターTen2012日本史／世界史／現代社会／政治・経済／倫理は２つ同時には起動できません。", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "エラー")
 

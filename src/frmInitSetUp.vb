@@ -208,7 +208,10 @@ Public Class frmInitSetUp
                 End If
             End If
 
+            ' The picture shown before is released once the new one is loaded.
+            Dim imgBefore As Image = pBoxFormat.Image
             pBoxFormat.Image = Image.FromFile(sStr)
+            If imgBefore IsNot Nothing Then imgBefore.Dispose()
         Catch ex As Exception
             MessageBox.Show("frmOption:lstSelectFormat_SelectedIndexChanged：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -502,6 +502,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             sErrMsg = Err.Description
+            oDbConnection.Close()
             Return Err.Number
 
         End Try
@@ -535,6 +536,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             sErrMsg = Err.Description
+            oDbConnection.Close()
             Return Err.Number
 
         End Try
@@ -629,6 +631,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             sErrMsg = Err.Description
+            oDbConnection.Close()
             Return Err.Number
 
         End Try

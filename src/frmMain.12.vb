@@ -188,6 +188,11 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
+            MessageBox.Show("frmMain:btnJKNendoExec_Click：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' A condition appended above is taken back: the query returns to the current tree step.
+            pb_sSQLstring = pb_sSQLHistory(pb_iSearchTreeIndex)
+            SetWhereHistory(pb_sSQLstring)
         End Try
 
         '============================================
@@ -654,7 +659,13 @@ Partial Public Class frmMain
             Catch ex As Exception
             End Try
 
-            Call UpdateTestLogIndex(tmpHistoryIndex, sAddPath, sErr)
+            ' When the log keeps the old name, the tree keeps it too.
+            Dim sResult As String = UpdateTestLogIndex(tmpHistoryIndex, sAddPath, sErr)
+            If sResult <> "" Then
+                e.CancelEdit = True
+                MessageBox.Show("frmMain:tvHistory_AfterLabelEdit：" & sResult & vbNewLine & sErr, "Error",
+                      MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
 
         Catch ex As Exception
             MessageBox.Show("frmMain:tvHistory_AfterLabelEdit：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",

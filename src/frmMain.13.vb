@@ -19,10 +19,10 @@ Partial Public Class frmMain
             Dim tv2 As TreeNode
             Dim tv3 As TreeNode
 
-            For Each tv1 In tvHistory.Nodes
+            For Each tv1 In New ArrayList(tvHistory.Nodes)
                 Dim iCount2 As Integer = 0
 
-                For Each tv2 In tv1.Nodes
+                For Each tv2 In New ArrayList(tv1.Nodes)
                     Dim iCount3 As Integer = 0
 
                     For Each tv3 In tv2.Nodes
@@ -234,6 +234,7 @@ Partial Public Class frmMain
             .ReadOnly = True
         End With
         tsTableStyle.GridColumnStyles.Add(tsColumnStyle)
+        g.Dispose()
 
         With grdSearchTree   'SearchTree
             .TableStyles.Clear()
@@ -326,6 +327,7 @@ Partial Public Class frmMain
                     End If
 
                 Next
+                g.Dispose()
             End With
         Catch ex As Exception
             MessageBox.Show("frmMain:SetColorSearchTree：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -390,6 +392,7 @@ Partial Public Class frmMain
                     End With
                     tsTableStyle.GridColumnStyles.Add(tsColumnStyle)
                 Next
+                g.Dispose()
 
                 With .TableStyles
                     .Clear()
@@ -519,6 +522,7 @@ Partial Public Class frmMain
                         .TableStyles(0).GridColumnStyles(CStr(iCount)).Width = CInt(g.MeasureString(pv_sSTColumn(iCount), .HeaderFont).Width + 5)
                     End If
                 Next
+                g.Dispose()
             End With
         Catch ex As Exception
         End Try

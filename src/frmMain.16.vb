@@ -148,7 +148,7 @@ Partial Public Class frmMain
             iMostDownRow = hInfo.Row
             iMostDownCol = hInfo.Column
             If e.Button <> MouseButtons.Left Then Exit Sub
-            If iMostDownRow < 0 Then Exit Sub
+            If iMostDownRow < 0 Or pv_iWelMouseDownRow < 0 Then Exit Sub
 
             ' Releasing on a different row than the press counts as a drag, and those two rows are
             ' passed to SwapRecord. Example: press on row 1, release on row 4.
@@ -234,12 +234,12 @@ Partial Public Class frmMain
                 MsgBox("ドラッグ＆ドロップのコピー先が不正です", MsgBoxStyle.Exclamation, "エラー")
             End If
 
-            ' erase previous drag operation content
-            pv_sWhichDragFrom = ""
-
         Catch ex As Exception
             MessageBox.Show("frmMain:grdWel_DragDrop：" & Err.Number & ControlChars.CrLf & Err.Description, _
                 "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+        Finally
+            ' erase previous drag operation content
+            pv_sWhichDragFrom = ""
         End Try
 
     End Sub

@@ -73,7 +73,8 @@ Partial Public Class frmMain
                 txtBikou.Text = oRow(10) & ""
 
                 ' An empty ExamText always clears the keyword. Non-empty text is also blanked when
-                ' bExist is False.
+                ' bExist is False; the blank box then stands for no edit and is not saved over it.
+                pv_bExamTextHidden = Not bExist And Trim(oRow(3) & "") <> ""
                 If Trim(oRow(3) & "") = "" Then
                     txtKaniHyouji.Keyword = ""
                 End If
@@ -189,6 +190,11 @@ Partial Public Class frmMain
                 'Wp解答(All)ボタン
                 With btnShowWpAppAns
                     .BackgroundImage = imgShowWpAppAns.Images(0)
+                    .Enabled = False
+                End With
+                'Wp解説ボタン
+                With btnShowWpAppExp
+                    .BackgroundImage = imgShowWpAppExp.Images(0)
                     .Enabled = False
                 End With
                 'Wp解説(All)ボタン
@@ -555,6 +561,8 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show("frmMain:txtMemo_LostFocus：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            oFileDB.Close()
+            Me.ResumeLayout()
         Finally
         End Try
     End Sub
@@ -581,7 +589,7 @@ Partial Public Class frmMain
 
         Dim iGridRow As Integer     'データグリッドの表示行
 
-        If txtKaniHyouji.ReadOnly Then
+        If txtKaniHyouji.ReadOnly Or (pv_bExamTextHidden And Trim(txtKaniHyouji.Text) = "") Then
             Exit Sub
         End If
 
@@ -633,6 +641,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show("frmMain:txtKaniHyouji_LostFocus：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            oFileDB.Close()
         Finally
         End Try
 
@@ -695,6 +704,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             MessageBox.Show("frmMain:txtBikou_LostFocus：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            oFileDB.Close()
         Finally
         End Try
 

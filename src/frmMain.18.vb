@@ -57,16 +57,14 @@ Partial Public Class frmMain
                 ' Each script gets the same report path after >>. The preceding Using block has
                 ' already closed the file, so the script and this method never hold it open
                 ' together.
-                Dim p As Process = System.Diagnostics.Process.Start(sExec, ">> """ + sPath + """")
-                p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                Dim p As Process = System.Diagnostics.Process.Start(New ProcessStartInfo(sExec, ">> """ + sPath + """") With {.WindowStyle = ProcessWindowStyle.Hidden})
                 ' Waiting for the script to exit keeps its output ahead of the next section and
                 ' stops two writers from using the file at once.
                 p.WaitForExit()
 
                 'Internet Explorer
                 sExec = pb_typSubject.sInstallDir + IsAppendSeparator(pb_typSubject.sInstallDir) + "getiev.cmd"
-                p = System.Diagnostics.Process.Start(sExec, ">> """ + sPath + """")
-                p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                p = System.Diagnostics.Process.Start(New ProcessStartInfo(sExec, ">> """ + sPath + """") With {.WindowStyle = ProcessWindowStyle.Hidden})
                 p.WaitForExit()
 #End If
 

@@ -27,8 +27,8 @@ Partial Public Class frmMain
         Dim cn As New OleDbConnection
 
         ' The preview text can only have been edited while unlocked, so a read-only box means
-        ' there is nothing to save.
-        If txtKaniHyouji.ReadOnly Then
+        ' there is nothing to save; nor does the blank box of a hidden question text.
+        If txtKaniHyouji.ReadOnly Or (pv_bExamTextHidden And Trim(txtKaniHyouji.Text) = "") Then
             Exit Sub
         End If
 
@@ -76,6 +76,8 @@ Partial Public Class frmMain
             cn.Close()
 
         Catch ex As Exception
+            cn.Close()
+            MessageBox.Show("frmMain:frmMain_FormClosing：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -151,6 +153,8 @@ Partial Public Class frmMain
             '英数字半角と数式の表示間隔があいてしまう問題への対応
             txtKaniHyouji.LanguageOption = RichTextBoxLanguageOptions.UIFonts
 
+            ' The subject buttons get their texts before the tooltips are made from them.
+            SetSubjectJK()
             InitToolTips()
 
             '結果グリッドの初期設定
@@ -195,7 +199,6 @@ Partial Public Class frmMain
             End With
 
             SetDaibunruiWord()
-            SetSubjectJK()
             ' ロード終了処理
             Me.Visible = True
             frmMain_Activated(Me, EventArgs.Empty)

@@ -304,9 +304,10 @@ EndLine7:
 					Dim finfo As System.IO.FileInfo = New System.IO.FileInfo(pb_sIndexFilePath)
 					If finfo.Length > 1 Then
 						' Data in the current file takes priority over any earlier edition found
-						' in the registry: the source and program name are reset to the current
-						' version.
+						' in the registry: the source, program name and version are reset to the
+						' current version.
 						pb_sOldProgramName = "センターTen2012"
+						pb_sOldIndexFileVersion = ""
 						pb_sOldIndexFilePath = pb_sIndexFilePath
 						Dim ff As New frmSucceedDB()
 						ff.ShowDialog()

@@ -95,8 +95,8 @@ Partial Public Class frmMain
                 sInsText = sDocName & "0" & vbCrLf
                 sInsText = sInsText & GetStringFromDataGrid(grdData, Row, 1)
                 sInsText = sInsText & vbCrLf & vbCrLf
+                Dim newApp As Object = Nothing
                 Try
-                    Dim newApp As Object
                     If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                         newApp = CreateObject("Word.Application")
                         With newApp
@@ -188,7 +188,11 @@ Partial Public Class frmMain
 
                 Catch ex As Exception
                     ' Any error in this block, not only a failed CreateObject, returns False with
-                    ' this message.
+                    ' this message. An application already started is quit without saving.
+                    Try
+                        If newApp IsNot Nothing Then newApp.Application.Quit(If(pb_typSubject.sWpApp.ToLower = "Word".ToLower, 0, 3))
+                    Catch
+                    End Try
                     OpenFileDOCAll = False
                     Cursor.Current = sr
                     MsgBox("指定されたワープロソフトがインストールされていません", MsgBoxStyle.Exclamation, "エラー")

@@ -150,6 +150,12 @@ Partial Public Class frmMain
 
                     bRtn = False
 
+                    ' An application already started is quit, so it does not stay running hidden.
+                    Try
+                        If objWp IsNot Nothing Then objWp.Quit()
+                    Catch
+                    End Try
+
                     ' カーソルを元に戻す
                     Cursor.Current = csrPre
 
@@ -295,6 +301,12 @@ Partial Public Class frmMain
                 Catch ex As Exception
 
                     bRtn = False
+
+                    ' An application already started is quit, so it does not stay running hidden.
+                    Try
+                        If objWp IsNot Nothing Then objWp.Quit()
+                    Catch
+                    End Try
 
                     ' カーソルを元に戻す
                     Cursor.Current = csrPre
@@ -447,6 +459,12 @@ Partial Public Class frmMain
                 Catch ex As Exception
 
                     bRtn = False
+
+                    ' An application already started is quit, so it does not stay running hidden.
+                    Try
+                        If objWp IsNot Nothing Then objWp.Quit()
+                    Catch
+                    End Try
 
                     ' カーソルを元に戻す
                     Cursor.Current = csrPre

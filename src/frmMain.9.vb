@@ -582,18 +582,19 @@ Partial Public Class frmMain
             For i = 0 To iRowCnt - 1
                 With wTable.Rows(i)
                     ' Uses pb_sMappingNameTbl(1) to (9) in the same order as the nine header
-                    ' columns; index 0 is not used. Every field is wrapped in double quotes. With
-                    ' an empty table only the header line is written.
+                    ' columns; index 0 is not used. Every field is wrapped in double quotes, with
+                    ' each quote inside doubled. With an empty table only the header line is
+                    ' written.
                     sTmp = _
-                        """" & .Item(pb_sMappingNameTbl(1)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(2)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(3)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(4)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(5)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(6)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(7)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(8)) & """" & "," & _
-                        """" & .Item(pb_sMappingNameTbl(9)) & """"
+                        """" & Replace(.Item(pb_sMappingNameTbl(1)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(2)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(3)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(4)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(5)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(6)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(7)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(8)) & "", """", """""") & """" & "," & _
+                        """" & Replace(.Item(pb_sMappingNameTbl(9)) & "", """", """""") & """"
                 End With
                 wsw.WriteLine(sTmp)
             Next i
@@ -603,8 +604,9 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             ' The caller treats any non-empty return as failure and shows it; an empty string
-            ' means success.
+            ' means success. The file is closed, so it is not left locked.
             sResult = Err.Number & ":" & Err.Description
+            If wfs IsNot Nothing Then wfs.Close()
         End Try
 
         Return (sResult)

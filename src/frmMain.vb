@@ -190,6 +190,8 @@ Partial Public Class frmMain
 
     'プレビュー用参照元データと行番号
     Private pv_grdPrevDataBef As DataGridExLib.clsDataGridEx
+    ' True while the preview hides the stored question text of a question without files.
+    Private pv_bExamTextHidden As Boolean
     'フラグ
 
     'tipsメッセージ

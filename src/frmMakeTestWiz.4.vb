@@ -203,13 +203,13 @@ Partial Public Class frmMakeTestWiz
                                 '終了前にプログレスバーを非表示にする
                                 pbarShinchoku.Value = 0
 
-                                ' A missing item file ends the build. The application is quit,
-                                ' nothing more is pasted and no history row is written. Errors
-                                ' from Quit are ignored so the exit still happens.
+                                ' A missing item file ends the build. The application is quit
+                                ' without saving, nothing more is pasted and no history row is
+                                ' written. Errors from Quit are ignored so the exit still happens.
                                 If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
 
                                     Try
-                                        objNewWP.Application.Quit()
+                                        objNewWP.Application.Quit(0)
                                     Catch ex As Exception
                                     End Try
 
@@ -217,7 +217,7 @@ Partial Public Class frmMakeTestWiz
                                     Exit Sub
                                 Else
                                     Try
-                                        objNewWP.Quit()
+                                        objNewWP.Quit(3)
                                     Catch ex As Exception
                                     End Try
 
@@ -321,7 +321,7 @@ Partial Public Class frmMakeTestWiz
                                     If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
 
                                         Try
-                                            objNewWP.Application.Quit()
+                                            objNewWP.Application.Quit(0)
                                         Catch ex As Exception
                                         End Try
 
@@ -329,7 +329,7 @@ Partial Public Class frmMakeTestWiz
                                         Exit Sub
                                     Else
                                         Try
-                                            objNewWP.Quit()
+                                            objNewWP.Quit(3)
                                         Catch ex As Exception
                                         End Try
 
@@ -396,7 +396,7 @@ Partial Public Class frmMakeTestWiz
                                 If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
 
                                     Try
-                                        objNewWP.Application.Quit()
+                                        objNewWP.Application.Quit(0)
                                     Catch ex As Exception
                                     End Try
 
@@ -404,7 +404,7 @@ Partial Public Class frmMakeTestWiz
                                     Exit Sub
                                 Else
                                     Try
-                                        objNewWP.Quit()
+                                        objNewWP.Quit(3)
                                     Catch ex As Exception
                                     End Try
 
@@ -492,7 +492,7 @@ Partial Public Class frmMakeTestWiz
                                     If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
 
                                         Try
-                                            objNewWP.Application.Quit()
+                                            objNewWP.Application.Quit(0)
                                         Catch ex As Exception
                                         End Try
 
@@ -500,7 +500,7 @@ Partial Public Class frmMakeTestWiz
                                         Exit Sub
                                     Else
                                         Try
-                                            objNewWP.Quit()
+                                            objNewWP.Quit(3)
                                         Catch ex As Exception
                                         End Try
 
@@ -571,7 +571,7 @@ Partial Public Class frmMakeTestWiz
                                     If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
 
                                         Try
-                                            objNewWP.Application.Quit()
+                                            objNewWP.Application.Quit(0)
                                         Catch ex As Exception
                                         End Try
 
@@ -579,7 +579,7 @@ Partial Public Class frmMakeTestWiz
                                         Exit Sub
                                     Else
                                         Try
-                                            objNewWP.Quit()
+                                            objNewWP.Quit(3)
                                         Catch ex As Exception
                                         End Try
 
@@ -648,7 +648,7 @@ Partial Public Class frmMakeTestWiz
                                     If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
 
                                         Try
-                                            objNewWP.Application.Quit()
+                                            objNewWP.Application.Quit(0)
                                         Catch ex As Exception
                                         End Try
 
@@ -656,7 +656,7 @@ Partial Public Class frmMakeTestWiz
                                         Exit Sub
                                     Else
                                         Try
-                                            objNewWP.Quit()
+                                            objNewWP.Quit(3)
                                         Catch ex As Exception
                                         End Try
 
@@ -743,10 +743,9 @@ Partial Public Class frmMakeTestWiz
             End If
 
         Catch excError As Exception
-            ' bIsWordWpApp becomes True once the application object exists and the template is
-            ' open, for either application. So the Catch closes only an application that was
-            ' started.
-            If bIsWordWpApp Then
+            ' The Catch closes an application that was started, also when opening the template
+            ' failed, for either application.
+            If objNewWP IsNot Nothing Then
 
                 If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
 

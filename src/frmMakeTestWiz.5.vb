@@ -171,9 +171,11 @@ Partial Public Class frmMakeTestWiz
             objConn.Close()
 
         Catch ex As Exception
+            ' A failure is passed on to the caller, which shows it instead of なし.
+            Throw
         End Try
 
-        ' Any failure returns "", which the caller shows as なし.
+        ' "" means the question has no remarks, which the caller shows as なし.
         Return sRet
     End Function
 

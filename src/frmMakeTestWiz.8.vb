@@ -107,7 +107,7 @@ Partial Public Class frmMakeTestWiz
 
                 htIndex.sSetName = iTestID.ToString + ""
                 htIndex.sNendoCode = CStr(dtDataTable.Rows(i).Item(12) & "")
-                htIndex.sMondaiNo = Strings.Right(dtDataTable.Rows(i).Item(11), 1)
+                htIndex.sMondaiNo = Strings.Right(dtDataTable.Rows(i).Item(11) & "", 1)
 
                 sNextRenban = AddTestLogIndex(htIndex, sErrMsg)
                 If sNextRenban <> "" Then
@@ -120,8 +120,10 @@ Partial Public Class frmMakeTestWiz
 
             '2006/06/05②START
         Catch ex As Exception
-            ' After an exception the function returns whatever sReturn held, which is empty unless
-            ' an error code was already set.
+            ' After an exception the error is shown and its code and message are returned, as
+            ' for a failed lookup, so the caller does not take the history as written.
+            sReturn = CStr(Err.Number)
+            sErrMsg = Err.Description
             MessageBox.Show("frmMakeTestWiz:AddHistoryTable：" & Err.Number & vbCrLf & Err.Description, _
                             "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -156,8 +158,11 @@ AddHistoryTable_err:
                     sBmpPath = pb_typSubject.sTempDir & "\カスタム設定.bmp"
                 End If
             End If
-            ' Image.FromFile keeps the file open until the Image is disposed.
+            ' Image.FromFile keeps the file open until the Image is disposed, so the picture shown
+            ' before is released once the new one is loaded.
+            Dim imgBefore As System.Drawing.Image = pBoxFormat.Image
             pBoxFormat.Image = System.Drawing.Image.FromFile(sBmpPath)
+            If imgBefore IsNot Nothing Then imgBefore.Dispose()
         Catch ex As Exception
             MessageBox.Show("frmOption:lstSelectFormat_SelectedIndexChanged：" & Err.Number & vbCrLf & Err.Description, _
                             "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

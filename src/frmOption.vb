@@ -255,7 +255,10 @@ Partial Public Class frmOption
                     sFormatImgPath = pb_typSubject.sTempDir & "\カスタム設定.bmp"
                 End If
             End If
+            ' The picture shown before is released once the new one is loaded.
+            Dim imgBefore As System.Drawing.Image = pBoxFormat.Image
             pBoxFormat.Image = System.Drawing.Image.FromFile(sFormatImgPath)
+            If imgBefore IsNot Nothing Then imgBefore.Dispose()
         Catch ex As Exception
             MessageBox.Show("frmOption:lstSelectFormat_SelectedIndexChanged：" & Err.Number & ControlChars.NewLine & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

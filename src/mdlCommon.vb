@@ -246,7 +246,7 @@ Module mdlCommon
             ' messages are processed before the lookup.
             sWinText = oApplication.Caption
             Application.DoEvents()
-            lHwnd = WIN32API_FindWindow(0, sWinText)
+            lHwnd = WIN32API_FindWindow(vbNullString, sWinText)
             ' The window is made topmost, keeping its size and position; any failure is ignored.
             WIN32API_SetWindowPos(lHwnd, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOREPOSITION Or SWP_NOMOVE Or SWP_NOSIZE)
 
@@ -1001,17 +1001,17 @@ Module mdlCommon
                     sDummy = .iTestKey.ToString & ","
                     sDummy = sDummy & .iTestID.ToString & ","
                     sDummy = sDummy & .dateDate.ToString(FORMAT_DATETIME) & ","
-                    ' Values are written between quotes without escaping, and divideHistoryData
-                    ' ends each value at the next quote character.
-                    sDummy = sDummy & """" & .sFileNo & ""","
-                    sDummy = sDummy & """" & .sNyushiInfo & ""","
-                    sDummy = sDummy & """" & .sMondai & ""","
-                    sDummy = sDummy & """" & .sMondaiThema & ""","
-                    sDummy = sDummy & """" & .sFindItems & ""","
-                    sDummy = sDummy & """" & .sTestMemo.Trim & ""","
-                    sDummy = sDummy & """" & .sMondaiID & ""","
-                    sDummy = sDummy & """" & .sSetName & ""","
-                    sDummy = sDummy & """" & .sMondaiNo & """"
+                    ' Values are written between quotes with each quote inside doubled, and
+                    ' divideHistoryData ends each value at the next quote that is not doubled.
+                    sDummy = sDummy & """" & Replace(.sFileNo, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sNyushiInfo, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sMondai, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sMondaiThema, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sFindItems, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sTestMemo.Trim, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sMondaiID, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sSetName, """", """""") & ""","
+                    sDummy = sDummy & """" & Replace(.sMondaiNo, """", """""") & """"
                     sw.WriteLine(sDummy)
                 End With
             Next iSeq
@@ -1159,6 +1159,9 @@ CONTINUE_RECORD:
 
         Catch e As Exception
             ImportHistory = Err.Number & ":" & Err.Description
+        Finally
+            ' The reader is closed on every way out, the early exits included.
+            If sr IsNot Nothing Then sr.close()
         End Try
 
     End Function
@@ -1263,21 +1266,22 @@ CONTINUE_RECORD:
             iSTR = iETR + 1
 
             ' From here every field is quoted. iSTR sits on the opening quote, the value ends at
-            ' the next quote after it, and iETR + 2 lands on the next opening quote past the
-            ' comma. Example: for "ab","cd" starting at 0, the value is ab at 1..2, the closing
-            ' quote is at 3 and the next field starts at 5.
-            iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-            typHistory.sFileNo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+            ' the next quote after it that is not doubled, and iETR + 2 lands on the next opening
+            ' quote past the comma. Example: for "ab","cd" starting at 0, the value is ab at 1..2,
+            ' the closing quote is at 3 and the next field starts at 5. A doubled quote inside a
+            ' value is read back as one quote.
+            iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+            typHistory.sFileNo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
             iETR = iETR + 1
             iSTR = iETR + 1
 
-            iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-            typHistory.sNyushiInfo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+            iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+            typHistory.sNyushiInfo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
             iETR = iETR + 1
             iSTR = iETR + 1
 
-            iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-            typHistory.sMondai = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+            iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+            typHistory.sMondai = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
             iETR = iETR + 1
             iSTR = iETR + 1
 
@@ -1285,36 +1289,36 @@ CONTINUE_RECORD:
             ' 0 goes straight on to FindItems.
             If iFileVersion = 1 Then
 
-                iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-                typHistory.sMondaiThema = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+                iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+                typHistory.sMondaiThema = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
                 iETR = iETR + 1
                 iSTR = iETR + 1
             End If
 
-            iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-            typHistory.sFindItems = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+            iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+            typHistory.sFindItems = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
             iETR = iETR + 1
             iSTR = iETR + 1
 
-            iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-            typHistory.sTestMemo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+            iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+            typHistory.sTestMemo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
             iETR = iETR + 1
             iSTR = iETR + 1
 
             Select Case iFileVersion
                 Case 1
-                    iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-                    typHistory.sMondaiID = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+                    iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+                    typHistory.sMondaiID = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
                     iETR = iETR + 1
                     iSTR = iETR + 1
 
-                    iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-                    typHistory.sSetName = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+                    iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+                    typHistory.sSetName = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
                     iETR = iETR + 1
                     iSTR = iETR + 1
 
-                    iETR = sBuffer.IndexOf(Chr(&H22), iSTR + 1)
-                    typHistory.sMondaiNo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1)
+                    iETR = IndexOfCloseQuote(sBuffer, iSTR + 1)
+                    typHistory.sMondaiNo = sBuffer.Substring(iSTR + 1, iETR - iSTR - 1).Replace("""""", """")
                     iETR = iETR + 1
                     iSTR = iETR + 1
                 ' Version 0 lines end after the memo and have no set name, so the TestID text is
@@ -1325,12 +1329,27 @@ CONTINUE_RECORD:
             End Select
 
         Catch e As Exception
-            ' On a parse error the message is shown and the partly filled structure is still
-            ' returned; fields not reached stay Nothing or zero.
+            ' On a parse error the message is shown and the error is passed on, so the partly
+            ' filled line is never stored.
             MessageBox.Show("mdlCommon:divideHistoryData：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
 
         divideHistoryData = typHistory
+
+    End Function
+    '***********************************************************************************************
+    '　戻り値    ：iStart 以降で値を閉じる引用符の位置（"" は値の中の " として読み飛ばす。無ければ -1）
+    '***********************************************************************************************
+    Private Function IndexOfCloseQuote(ByVal sBuffer As String, ByVal iStart As Integer) As Integer
+
+        Dim iPos As Integer = sBuffer.IndexOf(Chr(&H22), iStart)
+
+        Do While 0 <= iPos AndAlso iPos + 1 < sBuffer.Length AndAlso sBuffer.Chars(iPos + 1) = Chr(&H22)
+            iPos = sBuffer.IndexOf(Chr(&H22), iPos + 2)
+        Loop
+
+        IndexOfCloseQuote = iPos
 
     End Function
     '***********************************************************************************************

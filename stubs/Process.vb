@@ -63,6 +63,13 @@ Namespace Global.System.Diagnostics
             Return p
         End Function
 
+        Public Shared Function Start(ByVal startInfo As ProcessStartInfo) As Process
+            Dim p As New Process()
+            p.m_real.StartInfo = startInfo
+            p.Start()
+            Return p
+        End Function
+
     End Class
 
 End Namespace

@@ -175,6 +175,18 @@ Public Class DocumentTests
             Application.DoEvents()
             Assert.Equal("書き換えた問題文", f.txtKaniHyouji.Text)
         End Using
+
+        ' A save that fails (the database file has gone) is reported.
+        Using f As New frmMain(), a As New MsgBoxAnswerer()
+            f.Show()
+            Application.DoEvents()
+            f.btnLockKaniHyouji.PerformClick()
+            f.txtKaniHyouji.Text = "保存できない問題文"
+            File.Move(DataPath("Database", "IndexTbl_H.mdb"), DataPath("Database", "moved.mdb"))
+            f.Close()
+            pb_bClosingForm = False
+            Assert.Single(a.Texts, Function(s) s.StartsWith("frmMain:frmMain_FormClosing："))
+        End Using
     End Sub
 
     <Fact>

@@ -329,6 +329,21 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub J13_StoredTextOfAQuestionWithoutFilesIsNeitherShownNorSavedOver()
+        Dim sDB As String = DataPath("Database", "IndexTbl_H.mdb")
+        Dim sStored As String = CStr(Sql(sDB, "SELECT ExamText FROM MainIndex WHERE FileID=3").Rows(0)(0))
+        For Each sFile As String In Directory.GetFiles(DataPath("Data"), "M000H4*", SearchOption.AllDirectories)
+            File.Delete(sFile)
+        Next
+        Press("grdResult", 3, 2)
+        Assert.Equal("", m_form.txtKaniHyouji.Text)
+        ' Unlocked and left blank, it writes nothing.
+        m_form.btnLockKaniHyouji.PerformClick()
+        Click("txtKaniHyouji_LostFocus")
+        Assert.Equal(sStored, Sql(sDB, "SELECT ExamText FROM MainIndex WHERE FileID=3").Rows(0)(0))
+    End Sub
+
+    <Fact>
     Public Sub J13_MemoSavedAfterSortingShowsOnTheRowShown()
         ' A click on the 年度・科目 header sorts the 2005 rows (the table's last two) to the top.
         Dim r As Rectangle = Result.GetCellBounds(0, 1)

@@ -135,15 +135,16 @@ Public Class HistoryTests
             Menu(f, "conMenuTrVw_DeleteNode_Click")
             Assert.Equal({"M000H22"}, History().Where(Function(h) h.sSetName = "1").Select(Function(h) h.sFileNo))
             Assert.Equal(1, tv.Nodes(0).Nodes(0).Nodes.Count)
-            ' Set "2".
-            Pick(f, tv.Nodes(0).Nodes(1))
+            ' Set "1", the first of its date: the date stays with set "2".
+            Pick(f, tv.Nodes(0).Nodes(0))
             Menu(f, "conMenuTrVw_DeleteNode_Click")
-            Assert.Equal(0, Rows("2012/10/01", "2"))
-            Assert.Equal({"1"}, tv.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Assert.Equal(0, Rows("2012/10/01", "1"))
+            Assert.Equal({"2012/10/01", "2012/10/05"}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Assert.Equal({"2"}, tv.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             ' The date 2012/10/05.
             Pick(f, tv.Nodes(1))
             Menu(f, "conMenuTrVw_DeleteNode_Click")
-            Assert.Equal(1, History().Length)
+            Assert.Equal(2, History().Length)
             Assert.Equal({"2012/10/01"}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         End Using
     End Sub
@@ -152,6 +153,8 @@ Public Class HistoryTests
     Public Sub ExportThenImportGivesTheSameSetsUnderNewKeys()
         Dim csv As String = SampleInstall.DataPath("history.csv")
         Using f As frmMain = Start(), a As New MsgBoxAnswerer(DialogResult.OK), d As New FileDialogAnswerer
+            ' A memo with quotes (and a comma after one) comes back as it was.
+            Sql(DataPath("Database", "IndexTbl_H.mdb"), "UPDATE TestLogIndex SET TestMemo=? WHERE TestKey=1", "「""要注意"", 再出題」")
             f.SaveFileDialog.FileName = csv
             Menu(f, "btnExpHistry_Click")
             Assert.True(File.Exists(csv))
