@@ -56,11 +56,7 @@ Namespace Global.System.Diagnostics
         End Function
 
         Public Shared Function Start(ByVal fileName As String, ByVal arguments As String) As Process
-            Dim p As New Process()
-            p.StartInfo.FileName = fileName
-            p.StartInfo.Arguments = arguments
-            p.Start()
-            Return p
+            Return Start(New ProcessStartInfo(fileName, arguments))
         End Function
 
         Public Shared Function Start(ByVal startInfo As ProcessStartInfo) As Process
