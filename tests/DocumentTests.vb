@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-' Opening documents and outside programs (J14, J15, J20, J22) and the system information report (J21), from a
+' Opening documents and outside programs and the system information report, from a
 ' shown frmMain on the sample install. What the desktop opener was handed is read from the stand-in opener's
 ' record; what the word processor built is read from the window it shows (caption and text).
 Public Class DocumentTests

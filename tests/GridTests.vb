@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports Xunit
 
-' The result grid (J11), the test tray (J12), the preview (J13) and the result export (J19), driven through
+' The result grid, the test tray, the preview and the result export, driven through
 ' frmMain's own handlers on a shown frmMain over the sample install (subject 1: six questions, FileID/MondaiID
 ' 1/10100, 1/10200, 2/20100, 3/10100, 4/10100, 4/10200 in the start order).
 Public Class GridTests
@@ -102,7 +102,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J11_PagingButtonsMoveTheCurrentRowCounterAndPreview()
+    Public Sub PagingButtonsMoveTheCurrentRowCounterAndPreview()
         Assert.Equal("6", CType(Ctl("lblRecords"), Label).Text)
         Click("btnMoveLast_Click")
         Assert.Equal(5, Result.CurrentRowIndex)
@@ -120,7 +120,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J11_CheckColumnClickButtonsAndContextMenu()
+    Public Sub CheckColumnClickButtonsAndContextMenu()
         Press("grdResult", 1, 0)
         Assert.Equal({False, True, False, False, False, False}, Checks(Result))
         Press("grdResult", 1, 0)
@@ -147,7 +147,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J11_J12_ACheckClickIsDrawnAtOnce()
+    Public Sub ACheckClickIsDrawnAtOnce()
         Press("grdResult", 1, 0)
         Assert.True(DrawnTicked(Result, 1))
         Press("grdResult", 1, 0)
@@ -162,7 +162,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J11_CheckedRowsHeaderDoubleClickAndDragGoIntoTheTray()
+    Public Sub CheckedRowsHeaderDoubleClickAndDragGoIntoTheTray()
         PutRows0And2()
         Assert.Equal({"1/10100", "2/20100"}, Keys(Tray))
         Assert.True(Checks(Tray).All(Function(b) b))
@@ -177,7 +177,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J11_NoMouseMoveReachesTheGridWhileItsDragRuns()
+    Public Sub NoMouseMoveReachesTheGridWhileItsDragRuns()
         ' A real drag (Mono's loop). Inside it the grid gets the move Mono hands it before a drop is done
         ' (there the program started a second drag, and the drop was lost); two Esc keys end the drag(s).
         Dim p As MouseEventArgs = CellPoint(Result, 5, 2)
@@ -198,7 +198,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J11_ARowAlreadyInTheTrayIsRefusedWithItsMessage()
+    Public Sub ARowAlreadyInTheTrayIsRefusedWithItsMessage()
         PutRows0And2()
         DoubleClickRowHeader(0)
         Assert.Equal({"すでに追加されています"}, m_box.Texts.ToArray())
@@ -211,14 +211,14 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J12_TheEmptyTrayTakesAndGivesTheFocus()
+    Public Sub TheEmptyTrayTakesAndGivesTheFocus()
         ' As clicks on it and then on the result grid do (Mono's grid threw at each, and the program ended).
         Assert.True(Tray.Focus())
         Assert.True(Result.Focus())
     End Sub
 
     <Fact>
-    Public Sub J12_TrayUpDownDragClearAndContextMenuChecks()
+    Public Sub TrayUpDownDragClearAndContextMenuChecks()
         PutRows0And2()
         DoubleClickRowHeader(4)
         Press("grdWel", 2, 2)
@@ -252,7 +252,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_PreviewShowsTheCurrentRowOfEitherGrid()
+    Public Sub PreviewShowsTheCurrentRowOfEitherGrid()
         Press("grdResult", 3, 2)
         Assert.Equal("2011年 追試験 日本史B", CType(Ctl("txtPreTitle"), TextBox).Text)
         Assert.Equal("M000H41", CType(Ctl("txtFileNo"), TextBox).Text)
@@ -269,7 +269,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_AClickAfterAMemoSaveLeavesOnlyTheClickedRowSelected()
+    Public Sub AClickAfterAMemoSaveLeavesOnlyTheClickedRowSelected()
         Press("grdResult", 2, 2)
         Click("btnLockMemo_Click")
         CType(Ctl("txtMemo"), TextBoxBase).Text = "新しいメモ"
@@ -282,7 +282,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_WordsOfAQuestionTextSearchAreHighlighted()
+    Public Sub WordsOfAQuestionTextSearchAreHighlighted()
         CType(Ctl("cboFreeWord"), ComboBox).Text = "土器"
         Click("btnGo_Click")
         Dim t As RichTextBoxExLib.clsRichTextBoxEx = CType(Ctl("txtKaniHyouji"), RichTextBoxExLib.clsRichTextBoxEx)
@@ -294,7 +294,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_LockButtonsMakeTheBoxesWritableAndEditsAreSaved()
+    Public Sub LockButtonsMakeTheBoxesWritableAndEditsAreSaved()
         Dim memo As TextBoxBase = CType(Ctl("txtMemo"), TextBoxBase)
         PutRows0And2()
         Press("grdResult", 2, 2)
@@ -329,7 +329,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_StoredTextOfAQuestionWithoutFilesIsNeitherShownNorSavedOver()
+    Public Sub StoredTextOfAQuestionWithoutFilesIsNeitherShownNorSavedOver()
         Dim sDB As String = DataPath("Database", "IndexTbl_H.mdb")
         Dim sStored As String = CStr(Sql(sDB, "SELECT ExamText FROM MainIndex WHERE FileID=3").Rows(0)(0))
         For Each sFile As String In Directory.GetFiles(DataPath("Data"), "M000H4*", SearchOption.AllDirectories)
@@ -344,7 +344,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_MemoSavedAfterSortingShowsOnTheRowShown()
+    Public Sub MemoSavedAfterSortingShowsOnTheRowShown()
         ' A click on the 年度・科目 header sorts the 2005 rows (the table's last two) to the top.
         Dim r As Rectangle = Result.GetCellBounds(0, 1)
         Dim header As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y - 5, 0)
@@ -359,7 +359,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_PaneHidesAndShowsAndTheSimpleDisplayEnlarges()
+    Public Sub PaneHidesAndShowsAndTheSimpleDisplayEnlarges()
         Dim pane As Control = CType(Ctl("PanelRight"), Control)
         Dim tabs As Control = CType(Ctl("TabCtrPreview"), Control)
         Click("btnPreviewControl_Click")
@@ -376,7 +376,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J13_SimpleDisplayContextMenuEdits()
+    Public Sub SimpleDisplayContextMenuEdits()
         Dim t As RichTextBox = CType(Ctl("txtKaniHyouji"), RichTextBox)
         Click("btnLockKaniHyouji_Click")
         Dim s As String = t.Text
@@ -396,7 +396,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J19_ResultExportWritesHeaderAndOneLinePerRow()
+    Public Sub ResultExportWritesHeaderAndOneLinePerRow()
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "ct2012z1-tests", "result.csv")
         File.Delete(sFile)
         ' The save dialog (Mono's) is answered with the file name.

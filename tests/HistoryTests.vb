@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-' J17 history tree and J18 history CSV, on the sample install's history of subject 1 (stubs/Setup):
+' The history tree and the history CSV, on the sample install's history of subject 1 (stubs/Setup):
 ' 2012/10/01 set "1" (M000H21/10100, M000H22/20100) and set "2" (F000H11/10100, M000H41/10100),
 ' 2012/10/05 set "3" (M000H21/10200, F000H11/10200). Each test starts the main window as the program does.
 Public Class HistoryTests

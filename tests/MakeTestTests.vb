@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports Xunit
 
-' J16 make a test: frmMain's OpenMakeTest with rows put into the tray as the tray button does, the wizard
+' Making a test: frmMain's OpenMakeTest with rows put into the tray as the tray button does, the wizard
 ' driven while its ShowDialog runs, the document read from the Word stand-in's window, the history from
 ' TestLogIndex and the history tree.
 Public Class MakeTestTests

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports Xunit
 
-' The search jobs J6-J10 through frmMain's own handlers on the sample install (subject 1, six questions:
+' The search jobs through frmMain's own handlers on the sample install (subject 1, six questions:
 ' 2011 main exam B x3, 2011 supplementary B x1, 2005 main exam A x2; memos on two).
 Public Class SearchTests
     Implements IDisposable
@@ -49,7 +49,7 @@ Public Class SearchTests
     <InlineData("rdoMondai", "問題文 [", "約80%", 1)>
     <InlineData("rdoMemo", "メモ・備考 [", "要復習", 1)>
     <InlineData("rdoBunrui", "検索分類名 [", "律令", 2)>
-    Public Sub J6_FreeWordSearchInEachModeNarrowsAddsAStepAndKeepsTheWord(ByVal mode As String, ByVal label As String, ByVal word As String, ByVal hits As Integer)
+    Public Sub FreeWordSearchInEachModeNarrowsAddsAStepAndKeepsTheWord(ByVal mode As String, ByVal label As String, ByVal word As String, ByVal hits As Integer)
         Dim rdo As RadioButton = CType(GetType(frmMain).GetProperty(mode, NF).GetValue(f), RadioButton)
         rdo.Checked = True
         FreeWord(word)
@@ -61,7 +61,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J6_FreeWordsAreMatchedLiterallyAndAQuotedPhraseAsOne()
+    Public Sub FreeWordsAreMatchedLiterallyAndAQuotedPhraseAsOne()
         FreeWord("%")
         Assert.Equal(1, Count())
         Click("btnClearJoken_Click")
@@ -86,7 +86,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J6_EmptyBoxAndMoreThanFiveWordsAreRefusedButAQuotedPhraseIsNot()
+    Public Sub EmptyBoxAndMoreThanFiveWordsAreRefusedButAQuotedPhraseIsNot()
         FreeWord("　 ")
         FreeWord("a b c d e f")
         Assert.Equal({"語句を入力して検索してください。", "キーワードは5個以下で指定してください。"}, boxes.Texts)
@@ -98,7 +98,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J6_KeywordHistoryKeepsTwentyNewestFirstOrIn50OnOrder()
+    Public Sub KeywordHistoryKeepsTwentyNewestFirstOrIn50OnOrder()
         For i As Integer = 1 To 20
             FreeWord("kw" & i.ToString("00"))
         Next
@@ -117,7 +117,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J7_CategoryButtonsNarrowStepByStep()
+    Public Sub CategoryButtonsNarrowStepByStep()
         Click("btnJKKamoku1_Click")
         Assert.Equal(2, Count())
         Click("btnClearJoken_Click")
@@ -144,7 +144,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J8_ClassificationListsFillTheNextAndRunWithOrAndNot()
+    Public Sub ClassificationListsFillTheNextAndRunWithOrAndNot()
         f.lboxJKDaibunrui.SelectedIndex = 0
         Assert.Equal({"原始社会", "律令国家"}, f.lboxJKCyubunrui.Items.Cast(Of String)())
         f.lboxJKCyubunrui.SelectedIndex = 0
@@ -165,7 +165,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J9_YearBoxesRunAndAllOnOffSetEveryBox()
+    Public Sub YearBoxesRunAndAllOnOffSetEveryBox()
         f.chkJKNendo2011.Checked = True
         Click("btnJKNendoExec_Click")
         Assert.Equal(4, Count())
@@ -188,7 +188,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J10_TreeStepBackForwardAndClearWithBothButtons()
+    Public Sub TreeStepBackForwardAndClearWithBothButtons()
         Click("btnJKKatei1_Click")
         Click("btnJKShiken1_Click")
         Click("btnJKMemo1_Click")
@@ -225,7 +225,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub J10_TreePanelGrowsByTheScrollBarWhileStepsOverflow()
+    Public Sub TreePanelGrowsByTheScrollBarWhileStepsOverflow()
         Dim baseHeight As Integer = f.PanelSearchTreeBase.Height
         Click("btnJKKamoku2_Click")
         Click("btnJKKatei1_Click")

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports Xunit
 
-' Start (J1), first-run wizard (J2), options (J3), database succession (J4) and About (J5), each through the program's own
+' Start, first-run wizard, options, database succession and About, each through the program's own
 ' forms as the program opens them. One class: the program keeps its state in module globals.
 Public Class StartTests
 
@@ -29,7 +29,7 @@ Public Class StartTests
         Return newer
     End Function
 
-    ' J1: frmMain as clsBoot builds it (Tag = command-line option, hidden until Load shows it) opens on the subject,
+    ' frmMain as clsBoot builds it (Tag = command-line option, hidden until Load shows it) opens on the subject,
     ' with no error box; only 日本史 (and 世界史) show the A/B subject buttons.
     <Theory>
     <InlineData("1", "日本史", "原始・古代", "中世", True)>
@@ -54,7 +54,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' J2: on an install without settings the wizard's four pages end in the HKCU values of its choices.
+    ' On an install without settings the wizard's four pages end in the HKCU values of its choices.
     <Fact>
     Public Sub Wizard_Finish_WritesChosenSettings()
         Install("1", configured:=False)
@@ -86,7 +86,7 @@ Public Class StartTests
         Assert.Equal("11011100000", Microsoft.Win32.Registry.GetValue(REG_HKCU, "TestOutputInfo", Nothing))
     End Sub
 
-    ' J3: Options shows the stored settings, OK saves the changed ones and asks the main window to refresh.
+    ' Options shows the stored settings, OK saves the changed ones and asks the main window to refresh.
     <Fact>
     Public Sub Options_ShowsChangesAndSavesSettings()
         Install("1")
@@ -113,7 +113,7 @@ Public Class StartTests
         Assert.Equal("no", pb_typSubject.sTestMakeRecord)
     End Sub
 
-    ' J3: OK with none of 問題/解答/解説 checked refuses and stays open, saving nothing.
+    ' OK with none of 問題/解答/解説 checked refuses and stays open, saving nothing.
     <Fact>
     Public Sub Options_NoOutputItem_RefusesAndKeepsSettings()
         Install("1")
@@ -137,7 +137,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' J3 (admin): a folder without question data is refused; a data folder is written to HKLM through CTRegTool.
+    ' Options (admin): a folder without question data is refused; a data folder is written to HKLM through CTRegTool.
     <Fact>
     Public Sub Options_Admin_WritesDataFolderThroughRegTool()
         Install("1", "admin")
@@ -168,7 +168,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' J4: frmSucceedDB's three pages copy 備考 and メモ into the newer file by FileID and MondaiID.
+    ' frmSucceedDB's three pages copy 備考 and メモ into the newer file by FileID and MondaiID.
     <Fact>
     Public Sub Succession_Finish_CopiesMemosWhereRowsMatch()
         Install("1")
@@ -192,7 +192,7 @@ Public Class StartTests
         Assert.Null(Memo(newer, "MainMemo", 3, 10100))
     End Sub
 
-    ' J4 at the start: SetDBFileName finds IndexTbl_H_v1NN.mdb and the newer file replaces the current one, which
+    ' Succession at the start: SetDBFileName finds IndexTbl_H_v1NN.mdb and the newer file replaces the current one, which
     ' the main window then lists (an empty current file holds nothing to carry over, so no wizard is shown).
     <Fact>
     Public Sub Succession_AtStart_ReplacesCurrentFileWithNewerOne()
@@ -211,7 +211,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' J5: the About box shows the subject and the registry's INFO values; a blank serial shows 未登録.
+    ' The About box shows the subject and the registry's INFO values; a blank serial shows 未登録.
     <Fact>
     Public Sub About_ShowsRegistryInfoAndUnregisteredForABlankSerial()
         Install("1")
