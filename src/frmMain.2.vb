@@ -1,5 +1,3 @@
-Imports CommonLib
-Imports CommonLib.WordAplCls
 Imports SearchTreeLib
 Imports Microsoft.Win32
 Imports System.Data.OleDb

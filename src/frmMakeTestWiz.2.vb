@@ -6,8 +6,6 @@ Imports System.Runtime.InteropServices
 Imports Microsoft.VisualBasic.FileIO
 Imports System.Drawing.Printing
 
-Imports CT2012Z1.CT2012Z1Common
-Imports CT2012Z1.CT2012Z1Common.CT2012Z1Common
 
 Partial Public Class frmMakeTestWiz
     Inherits System.Windows.Forms.Form

@@ -1,10 +1,7 @@
 Imports CT2012Z1.mdlCommon
-Imports CT2012Z1.mdlFileManager
-Imports CT2012Z1.mdlMakeTestWiz
 Imports System.Data.OleDb
 Imports System.Management
 Imports Microsoft.VisualBasic.FileIO
-Imports CT2012Z1.DSTorikeshi
 
 Partial Public Class frmMakeTestWiz
     Inherits System.Windows.Forms.Form

@@ -2,13 +2,9 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Reflection
-Imports CASTCommon
-Imports CASTCommon.Singleton
-Imports CASTCommon.Constant
 Imports System.Management
 Imports System.Data.OleDb
 Imports System.Windows.Forms.ToolTip
-Imports Microsoft.Office.Interop
 
 Partial Public Class frmMakeTestWiz
     Inherits System.Windows.Forms.Form
