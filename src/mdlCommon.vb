@@ -1588,7 +1588,7 @@ SUB_EXIT:
             ' DataDir is read from the machine-wide key, so it is written through an external tool
             ' only for admin users with a data-folder box. And evaluates both sides, so sUserLevel
             ' must not be Nothing; SetConfigOption sets a default.
-            If Not IsNothing(typConfigOption.txtDataDir) And CType(pb_typSubject.sUserLevel.ToLower(), String) = USERMODE_ADMIN Then
+            If Not IsNothing(typConfigOption.txtDataDir) And pb_typSubject.sUserLevel.ToLower() = USERMODE_ADMIN Then
 
                 Dim sDir As String = Trim(typConfigOption.txtDataDir.Text)
                 ' A trailing backslash is dropped before saving.
@@ -1803,7 +1803,7 @@ SUB_EXIT:
             regkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\LANRILOR\CT2012\" & pb_typSubject.sSubjectNameEN)
             ' The user level is written back lowercased, which the admin check above compares
             ' against.
-            regkey.SetValue("UserLevel", CType(pb_typSubject.sUserLevel.ToLower(), String))
+            regkey.SetValue("UserLevel", pb_typSubject.sUserLevel.ToLower())
             regkey.Close()
 
         Catch e As Exception
@@ -1839,7 +1839,7 @@ SUB_EXIT:
             ' The template folder and extension follow the processor choice, compared
             ' case-insensitively; anything else uses the Word folder.
             If Not IsNothing(sWpApp) Then
-                If CType(sWpApp.ToLower, String) = CType(WPAPP_ICHITARO.ToLower, String) Then
+                If sWpApp.ToLower = WPAPP_ICHITARO.ToLower Then
                     sDummy = sTmplPath & "\Ichitaro\*.jtt"
                 Else
                     sDummy = sTmplPath & "\Word\*.dot"
@@ -1887,10 +1887,10 @@ SUB_EXIT:
 
             ' Only the matching button is set; an unknown stored value leaves both unchecked.
             If Not IsNothing(pb_typSubject.sWpApp) Then
-                If CType(pb_typSubject.sWpApp.ToLower, String) = CType(WPAPP_WORD.ToLower, String) Then
-                    typConfigOption.rdoWord.Checked = CType(pb_typSubject.sWpApp.ToLower, String) = CType(WPAPP_WORD.ToLower, String)
+                If pb_typSubject.sWpApp.ToLower = WPAPP_WORD.ToLower Then
+                    typConfigOption.rdoWord.Checked = pb_typSubject.sWpApp.ToLower = WPAPP_WORD.ToLower
                 Else
-                    typConfigOption.rdoIchitaro.Checked = CType(pb_typSubject.sWpApp.ToLower, String) = CType(WPAPP_ICHITARO.ToLower, String)
+                    typConfigOption.rdoIchitaro.Checked = pb_typSubject.sWpApp.ToLower = WPAPP_ICHITARO.ToLower
                 End If
             Else
                 typConfigOption.rdoWord.Checked = True
@@ -1904,15 +1904,15 @@ SUB_EXIT:
 
             If Not IsNothing(pb_typSubject.sTestMakeOption) Then
                 If Not IsNothing(typConfigOption.rdoAuto) Then
-                    typConfigOption.rdoAuto.Checked = CType(pb_typSubject.sTestMakeOption.ToLower, String) = "auto"
-                    typConfigOption.rdoManual.Checked = CType(pb_typSubject.sTestMakeOption.ToLower, String) = "manual"
+                    typConfigOption.rdoAuto.Checked = pb_typSubject.sTestMakeOption.ToLower = "auto"
+                    typConfigOption.rdoManual.Checked = pb_typSubject.sTestMakeOption.ToLower = "manual"
                 End If
             Else
                 pb_typSubject.sTestMakeOption = "Auto"
             End If
 
             If Not IsNothing(pb_typSubject.sTestMakeRecord) Then
-                typConfigOption.chkHistory.Checked = CType(pb_typSubject.sTestMakeRecord.ToLower, String) = "yes"
+                typConfigOption.chkHistory.Checked = pb_typSubject.sTestMakeRecord.ToLower = "yes"
             Else
                 typConfigOption.chkHistory.Checked = True
             End If
@@ -1932,8 +1932,8 @@ SUB_EXIT:
             End If
 
             If Not IsNothing(pb_typSubject.iTestMondaiUnit) Then
-                typConfigOption.rdoUnitDai.Checked = CType(pb_typSubject.iTestMondaiUnit, Integer) = 0
-                typConfigOption.rdoUnitChuu.Checked = CType(pb_typSubject.iTestMondaiUnit, Integer) = 1
+                typConfigOption.rdoUnitDai.Checked = pb_typSubject.iTestMondaiUnit = 0
+                typConfigOption.rdoUnitChuu.Checked = pb_typSubject.iTestMondaiUnit = 1
             Else
                 typConfigOption.rdoUnitChuu.Checked = True
             End If
@@ -1944,9 +1944,9 @@ SUB_EXIT:
 
 
             If Not IsNothing(pb_typSubject.iTestMondaiOrder) Then
-                typConfigOption.rdoKougo.Checked = CType(pb_typSubject.iTestMondaiOrder, Integer) = 0
-                typConfigOption.rdoToiSonota.Checked = CType(pb_typSubject.iTestMondaiOrder, Integer) = 1
-                typConfigOption.rdoBetubetu.Checked = CType(pb_typSubject.iTestMondaiOrder, Integer) = 2
+                typConfigOption.rdoKougo.Checked = pb_typSubject.iTestMondaiOrder = 0
+                typConfigOption.rdoToiSonota.Checked = pb_typSubject.iTestMondaiOrder = 1
+                typConfigOption.rdoBetubetu.Checked = pb_typSubject.iTestMondaiOrder = 2
             Else
                 typConfigOption.rdoKougo.Checked = True
             End If
