@@ -2001,17 +2001,17 @@ SUB_EXIT:
             Select Case iLayout
 
                 Case 1
-                    .Text = " 【問題１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解答１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解説１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【問題２】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解答２】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解説２】 " & Chr(&HD) & Chr(&HA) & _
+                    .Text = " 【問題１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解答１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解説１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【問題２】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解答２】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解説２】 " & vbCrLf & _
                     " 〓 〓 〓 〓 〓 〓 〓 〓 〓 "
 
                     ' Find selects the first match only, so each label must occur exactly once in
@@ -2030,17 +2030,17 @@ SUB_EXIT:
                     .SelectionColor = Color.Red
 
                 Case 2
-                    .Text = " 【問題１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【問題２】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解答１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解説１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解答２】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解説２】 " & Chr(&HD) & Chr(&HA) & _
+                    .Text = " 【問題１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【問題２】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解答１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解説１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解答２】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解説２】 " & vbCrLf & _
                     " 〓 〓 〓 〓 〓 〓 〓 〓 〓 "
 
                     .Find("【問題１】")
@@ -2057,17 +2057,17 @@ SUB_EXIT:
                     .SelectionColor = Color.Red
 
                 Case 3
-                    .Text = " 【問題１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【問題２】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解答１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解答２】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解説１】 " & Chr(&HD) & Chr(&HA) & _
-                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & Chr(&HD) & Chr(&HA) & _
-                    " 【解説２】 " & Chr(&HD) & Chr(&HA) & _
+                    .Text = " 【問題１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【問題２】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解答１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解答２】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解説１】 " & vbCrLf & _
+                    " 〓 〓 〓 〓 〓 〓 〓 〓 〓 " & vbCrLf & _
+                    " 【解説２】 " & vbCrLf & _
                     " 〓 〓 〓 〓 〓 〓 〓 〓 〓 "
 
                     .Find("【問題１】")
