@@ -1343,10 +1343,10 @@ CONTINUE_RECORD:
     '***********************************************************************************************
     Private Function IndexOfCloseQuote(ByVal sBuffer As String, ByVal iStart As Integer) As Integer
 
-        Dim iPos As Integer = sBuffer.IndexOf(Chr(&H22), iStart)
+        Dim iPos As Integer = sBuffer.IndexOf(ControlChars.Quote, iStart)
 
-        Do While 0 <= iPos AndAlso iPos + 1 < sBuffer.Length AndAlso sBuffer.Chars(iPos + 1) = Chr(&H22)
-            iPos = sBuffer.IndexOf(Chr(&H22), iPos + 2)
+        Do While 0 <= iPos AndAlso iPos + 1 < sBuffer.Length AndAlso sBuffer.Chars(iPos + 1) = ControlChars.Quote
+            iPos = sBuffer.IndexOf(ControlChars.Quote, iPos + 2)
         Loop
 
         IndexOfCloseQuote = iPos
