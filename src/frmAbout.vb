@@ -11,7 +11,7 @@ Public Class frmAbout
 
         lblVersion.Text = "Ver " & pb_typSubject.sProductVersion
 
-        lblCopyright.Text = "Copyright(C)1995-2012" & Chr(13) & Chr(10) & "Sample Publishing Co., Ltd." & Chr(13) & Chr(10) & "Allright reserved."
+        lblCopyright.Text = "Copyright(C)1995-2012" & vbCrLf & "Sample Publishing Co., Ltd." & vbCrLf & "Allright reserved."
 
         'User information
         lblName.Text = pb_typSubject.sUserName
@@ -26,11 +26,11 @@ Public Class frmAbout
         ' longer text may be cut off.
         s = "本製品は著作権により保護されていますので、許諾契約の範囲外で製品のすべてまたは一部を"
         s = s & "他人に譲渡・販売・複製したりネットワーク上でご使用になることはできません。"
-        s = s & Chr(13) & Chr(10)
-        s = s & Chr(13) & Chr(10)
+        s = s & vbCrLf
+        s = s & vbCrLf
         s = s & "本製品はテスト作成や教材研究等のための教師用ソフトであり、コンピュータ室などで生徒向けにはご利用になれません。"
-        s = s & Chr(13) & Chr(10)
-        s = s & Chr(13) & Chr(10)
+        s = s & vbCrLf
+        s = s & vbCrLf
         s = s & "その他、使用条件などについては、製品CD-ROMパッケージ裏面か、ＰＤＦマニュアル内のソフトウェア使用許諾契約をご覧ください。"
         s = s & ""
 
