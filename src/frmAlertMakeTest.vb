@@ -29,7 +29,7 @@ Public Class frmAlertMakeTest
     ''' <summary>
     ''' Any close is cancelled until a button sets bFinished, so set it before calling Close.
     ''' </summary>
-    Private Sub frmAlertWebUpdate_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmAlertMakeTest_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         If bFinished = True Then
             e.Cancel = False
         Else

@@ -751,11 +751,8 @@ Module mdlCommon
                 typHistory(iSeq).sMondai = CType(myRow(7), String)
                 typHistory(iSeq).sMondaiNo = CType(myRow(8), String)
                 typHistory(iSeq).sFindItems = CType(myRow(9), String)
-                ' GRDCOL_FILEID is used here only as the ordinal 10, which is TestMemo in this
-                ' SELECT, and GRDCOL_MONDAIID as 11 for SetName. Reordering the SELECT changes
-                ' what these read.
-                typHistory(iSeq).sTestMemo = CType(myRow(GRDCOL_FILEID), String)
-                typHistory(iSeq).sSetName = CType(myRow(GRDCOL_MONDAIID) & "", String)
+                typHistory(iSeq).sTestMemo = CType(myRow(10), String)
+                typHistory(iSeq).sSetName = myRow(11) & ""
             Next iSeq
 
             myCN.Close()
