@@ -92,9 +92,9 @@ Partial Public Class frmMain
                 ByVal e As System.EventArgs) _
             Handles MyBase.Load
 
-        Dim bTestDocDirOK As Boolean = False
+        Dim bTestDocDirNG As Boolean = False
         Dim iRecordCount As Integer
-        Dim sVolatureLabel As String
+        Dim sVolumeLabel As String
 
         Try
             ' An empty test document folder setting skips the whole folder check.
@@ -117,11 +117,11 @@ Partial Public Class frmMain
                             End If
                             ' Dir with FileAttribute.Volume returns the volume label of the drive
                             ' root, not a file name.
-                            sVolatureLabel = Dir(Directory.GetDirectoryRoot(pb_typSubject.sTestDocDir), FileAttribute.Volume)
+                            sVolumeLabel = Dir(Directory.GetDirectoryRoot(pb_typSubject.sTestDocDir), FileAttribute.Volume)
                             ' Only the first 8 characters of the label are compared, so labels
                             ' with a suffix after "CT2012Z1" are also accepted.
-                            If 8 <= sVolatureLabel.Length AndAlso _
-                               Strings.Left(sVolatureLabel, 8) = "CT2012Z1" Then
+                            If 8 <= sVolumeLabel.Length AndAlso _
+                               Strings.Left(sVolumeLabel, 8) = "CT2012Z1" Then
                                 Exit While
                             End If
                         End While
@@ -131,7 +131,7 @@ Partial Public Class frmMain
                                "エラー")
                         ' True here means the folder was not found on another drive; it makes Load
                         ' open the option dialog at the very end.
-                        bTestDocDirOK = True
+                        bTestDocDirNG = True
                     End If
                 End If
             End If
@@ -213,7 +213,7 @@ Partial Public Class frmMain
 
             ' Runs last, after the start-up form is closed, so the option dialog opens over the
             ' fully loaded main window.
-            If bTestDocDirOK Then
+            If bTestDocDirNG Then
                 MenuTOption.PerformClick()
             End If
 
