@@ -59,11 +59,11 @@ Partial Public Class frmMain
                 Case 0
                     ' Columns 10 and 11 of the grid hold FileID and MondaiID, which together
                     ' select the MainIndex row to update.
-                    sSQL = sSQL + "WHERE FileID=" + GetStringFromDataGrid(grdResult, iRow, 10)
-                    sSQL = sSQL + " AND MondaiID=" + GetStringFromDataGrid(grdResult, iRow, 11)
+                    sSQL = sSQL + "WHERE FileID=" + GetStringFromDataGrid(grdResult, iRow, GRDCOL_FILEID)
+                    sSQL = sSQL + " AND MondaiID=" + GetStringFromDataGrid(grdResult, iRow, GRDCOL_MONDAIID)
                 Case 1
-                    sSQL = sSQL + "WHERE FileID=" + GetStringFromDataGrid(grdWel, iRow, 10)
-                    sSQL = sSQL + " AND MondaiID=" + GetStringFromDataGrid(grdWel, iRow, 11)
+                    sSQL = sSQL + "WHERE FileID=" + GetStringFromDataGrid(grdWel, iRow, GRDCOL_FILEID)
+                    sSQL = sSQL + " AND MondaiID=" + GetStringFromDataGrid(grdWel, iRow, GRDCOL_MONDAIID)
             End Select
 
             cn.ConnectionString = CreateDBConnStr()
