@@ -31,7 +31,7 @@ Partial Public Class frmMain
             '科目音源ファイル名を取得
             Dim sStartDate As String
             Dim sTempString As String
-            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, 12)
+            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO)
             ' The year folder is the first four characters. A value shorter than four throws, and
             ' the outer Catch reports it.
             sStartDate = sTempString.Substring(0, 4)
@@ -115,7 +115,7 @@ Partial Public Class frmMain
             Dim sTempString As String
             ' Only the first six characters form the PDF name, so a cell value shorter than six
             ' characters throws here and the outer Catch returns False.
-            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, 12).Substring(0, 6)
+            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO).Substring(0, 6)
             sStartDate = sTempString.Substring(0, 4)
 
             Dim sTestDocDir As String
@@ -196,7 +196,7 @@ Partial Public Class frmMain
             ' テキストファイル名を取得
             Dim sStartDate As String
             Dim sTempString As String
-            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, 12)
+            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO)
             sStartDate = sTempString.Substring(0, 4)
 
             Dim sTestDocDir As String

@@ -35,7 +35,7 @@ Partial Public Class frmMain
             ' Only the first six characters of column 12 are used, since the stored relative path
             ' differs from the folder layout. A shorter value throws here and is reported by the
             ' outer Catch.
-            sDocName = GetStringFromDataGrid(grdData, Row, 12).Substring(0, 6) ''ファイル相対パスが異なる為 
+            sDocName = GetStringFromDataGrid(grdData, Row, GRDCOL_DAIMONNO).Substring(0, 6) ''ファイル相対パスが異なる為 
             sDocfilename = sDocName.Substring(0, 4)                           '' "1310/11/"
             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                 ' A fifth character of "N" selects the shared N folder instead of the subject-code
@@ -93,7 +93,7 @@ Partial Public Class frmMain
                 End If
                 ' The heading uses the 0 suffix, which the file loops never open.
                 sInsText = sDocName & "0" & vbCrLf
-                sInsText = sInsText & GetStringFromDataGrid(grdData, Row, 1)
+                sInsText = sInsText & GetStringFromDataGrid(grdData, Row, GRDCOL_NYUSHIINFO)
                 sInsText = sInsText & vbCrLf & vbCrLf
                 Dim newApp As Object = Nothing
                 Try

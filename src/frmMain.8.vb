@@ -46,7 +46,7 @@ Partial Public Class frmMain
 
             ' Column 12 holds the document name and column 11 the subject code of the current row.
             iRow = grdData.CurrentCell.RowNumber
-            strFileName = GetStringFromDataGrid(grdData, iRow, 12)
+            strFileName = GetStringFromDataGrid(grdData, iRow, GRDCOL_DAIMONNO)
             ' The name must have at least five characters, since the folder check reads the fifth.
             ' A shorter value throws and is reported by the outer catch, which returns False.
             strBnrCode = strFileName.Substring(0, 4)
@@ -218,7 +218,7 @@ Partial Public Class frmMain
             iRow = grdData.CurrentCell.RowNumber
             ' The name needs at least six characters. The answer file is those six plus "0a", e.g.
             ' "1234N5xyz" gives "\WORD\N\1234\1234N50a.doc".
-            strFileName = GetStringFromDataGrid(grdData, iRow, 12).Substring(0, 6)
+            strFileName = GetStringFromDataGrid(grdData, iRow, GRDCOL_DAIMONNO).Substring(0, 6)
             strBnrCode = strFileName.Substring(0, 4)
             strKmkCode = GetStringFromDataGrid(grdData, iRow, 11)
 
@@ -366,7 +366,7 @@ Partial Public Class frmMain
 
 
             iRow = grdData.CurrentCell.RowNumber
-            strFileName = GetStringFromDataGrid(grdData, iRow, 12)
+            strFileName = GetStringFromDataGrid(grdData, iRow, GRDCOL_DAIMONNO)
             ' Same path as the question file. The explanation is found inside that document by the
             ' bookmark jump below.
             strBnrCode = strFileName.Substring(0, 4)
@@ -524,7 +524,7 @@ Partial Public Class frmMain
             iRow = grdData.CurrentCell.RowNumber
             ' The name needs at least six characters, e.g. "123456789" gives "1234560.htm" in the
             ' folder "\INFO\" + sSubjectCodeSub + "\1234".
-            strFileName = GetStringFromDataGrid(grdData, iRow, 12).Substring(0, 6) & "0"
+            strFileName = GetStringFromDataGrid(grdData, iRow, GRDCOL_DAIMONNO).Substring(0, 6) & "0"
             strBnrCode = strFileName.Substring(0, 4)
 
             'パスを組み立て
