@@ -30,24 +30,24 @@ Partial Public Class frmMain
 
             '科目音源ファイル名を取得
             Dim sStartDate As String
-            Dim sTempString As String
-            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO)
+            Dim sFileName As String
+            sFileName = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO)
             ' The year folder is the first four characters. A value shorter than four throws, and
             ' the outer Catch reports it.
-            sStartDate = sTempString.Substring(0, 4)
+            sStartDate = sFileName.Substring(0, 4)
 
-            Dim sTestDocDir As String
+            Dim sFilePath As String
             ' The sound path never checks for "N" and always uses the subject code folder.
-            sTestDocDir = pb_typSubject.sTestDocDir & "\VOICE\" & pb_typSubject.sSubjectCodeSub
-            sTestDocDir &= "\" & sStartDate & "\" & sTempString & ".mp3"
+            sFilePath = pb_typSubject.sTestDocDir & "\VOICE\" & pb_typSubject.sSubjectCodeSub
+            sFilePath &= "\" & sStartDate & "\" & sFileName & ".mp3"
             '（音源ファイルの存在をチェック）
-            If Not System.IO.File.Exists(sTestDocDir) Then
+            If Not System.IO.File.Exists(sFilePath) Then
                 blnRtn = False
                 If bOpen Then
                     ' The saved cursor is restored before each message box so the wait cursor is
                     ' not shown while the dialog waits.
                     System.Windows.Forms.Cursor.Current = crs
-                    MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sTestDocDir, _
+                    MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sFilePath, _
                     MsgBoxStyle.Exclamation, "エラー")
                 End If
             Else
@@ -58,7 +58,7 @@ Partial Public Class frmMain
                     Try
                         ' This opens the file through its shell association. It throws when no
                         ' application is registered for .mp3.
-                        System.Diagnostics.Process.Start(sTestDocDir)
+                        System.Diagnostics.Process.Start(sFilePath)
                     Catch ex As Exception
                         blnRtn = False
 
@@ -112,30 +112,30 @@ Partial Public Class frmMain
 
             'PDFファイル名を取得
             Dim sStartDate As String
-            Dim sTempString As String
+            Dim sFileName As String
             ' Only the first six characters form the PDF name, so a cell value shorter than six
             ' characters throws here and the outer Catch returns False.
-            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO).Substring(0, 6)
-            sStartDate = sTempString.Substring(0, 4)
+            sFileName = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO).Substring(0, 6)
+            sStartDate = sFileName.Substring(0, 4)
 
-            Dim sTestDocDir As String
+            Dim sFilePath As String
             ' A fifth character of "N" selects the shared PDF\N folder instead of the subject code
             ' folder. For example, "2012N1" gives PDF\N\2012\2012N10.pdf.
-            If Not "N" = sTempString.Substring(4, 1) Then
-                sTestDocDir = pb_typSubject.sTestDocDir & "\PDF\" & pb_typSubject.sSubjectCodeSub
+            If Not "N" = sFileName.Substring(4, 1) Then
+                sFilePath = pb_typSubject.sTestDocDir & "\PDF\" & pb_typSubject.sSubjectCodeSub
             Else
-                sTestDocDir = pb_typSubject.sTestDocDir & "\PDF\N"
+                sFilePath = pb_typSubject.sTestDocDir & "\PDF\N"
             End If
 
             ' "0" is always appended after the six-character prefix, so the PDF name is seven
             ' characters plus ".pdf".
-            sTestDocDir &= "\" & sStartDate & "\" & sTempString & "0.pdf"
+            sFilePath &= "\" & sStartDate & "\" & sFileName & "0.pdf"
             '（PDFファイルの存在をチェック）
-            If Not System.IO.File.Exists(sTestDocDir) Then
+            If Not System.IO.File.Exists(sFilePath) Then
                 blnRtn = False
                 If bOpen Then
                     System.Windows.Forms.Cursor.Current = crs
-                    MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sTestDocDir, _
+                    MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sFilePath, _
                     MsgBoxStyle.Exclamation, "エラー")
                 End If
             Else
@@ -144,7 +144,7 @@ Partial Public Class frmMain
 
                 If bOpen Then
                     Try
-                        System.Diagnostics.Process.Start(sTestDocDir)
+                        System.Diagnostics.Process.Start(sFilePath)
                     Catch ex As Exception
                         blnRtn = False
 
@@ -195,26 +195,26 @@ Partial Public Class frmMain
             ' 「テキストファイル」を開く場合
             ' テキストファイル名を取得
             Dim sStartDate As String
-            Dim sTempString As String
-            sTempString = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO)
-            sStartDate = sTempString.Substring(0, 4)
+            Dim sFileName As String
+            sFileName = GetStringFromDataGrid(grdData, intCurRowNo, GRDCOL_DAIMONNO)
+            sStartDate = sFileName.Substring(0, 4)
 
-            Dim sTestDocDir As String
+            Dim sFilePath As String
             ' Here the full cell value is used, so a value shorter than five characters throws on
             ' this check, unlike the PDF path.
-            If Not "N" = sTempString.Substring(4, 1) Then
-                sTestDocDir = pb_typSubject.sTestDocDir & "\TXT\" & pb_typSubject.sSubjectCodeSub
+            If Not "N" = sFileName.Substring(4, 1) Then
+                sFilePath = pb_typSubject.sTestDocDir & "\TXT\" & pb_typSubject.sSubjectCodeSub
             Else
-                sTestDocDir = pb_typSubject.sTestDocDir & "\TXT\N"
+                sFilePath = pb_typSubject.sTestDocDir & "\TXT\N"
             End If
 
-            sTestDocDir &= "\" & sStartDate & "\" & sTempString & ".txt"
+            sFilePath &= "\" & sStartDate & "\" & sFileName & ".txt"
             '（テキストファイルの存在をチェック）
-            If Not System.IO.File.Exists(sTestDocDir) Then
+            If Not System.IO.File.Exists(sFilePath) Then
                 blnRtn = False
                 If bOpen Then
                     System.Windows.Forms.Cursor.Current = crs
-                    MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sTestDocDir, _
+                    MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sFilePath, _
                     MsgBoxStyle.Exclamation, "エラー")
                 End If
             Else
@@ -224,7 +224,7 @@ Partial Public Class frmMain
                     Try
                         ' If no application can open the text file, the error is ignored and the
                         ' function still returns True.
-                        System.Diagnostics.Process.Start(sTestDocDir)
+                        System.Diagnostics.Process.Start(sFilePath)
                     Catch ex As Exception
                         'テキストファイルの場合、アプリがインストールされていない
                         ' 発生した場合、処理はスキップ。（エラーにしない）
