@@ -27,7 +27,7 @@ Partial Public Class frmMain
         Dim iEnd As Integer
 
         OpenFileDOCAll = True
-        Dim sr As Cursor = Cursor.Current
+        Dim crs As Cursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
         Try
             Row = grdData.CurrentCell.RowNumber
@@ -74,7 +74,7 @@ Partial Public Class frmMain
                 If Not bOpen Then Exit Try
                 ' The cursor is restored before the dialog so the wait cursor does not stay up
                 ' while the message is open.
-                Cursor.Current = sr
+                Cursor.Current = crs
                 MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sFmtName, MsgBoxStyle.Exclamation, "エラー")
                 Exit Try
             End If
@@ -87,7 +87,7 @@ Partial Public Class frmMain
                 End If
                 If Not File.Exists(sWord) Then
                     OpenFileDOCAll = False
-                    Cursor.Current = sr
+                    Cursor.Current = crs
                     MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sWord, MsgBoxStyle.Exclamation, "エラー")
                     Exit Try
                 End If
@@ -194,16 +194,16 @@ Partial Public Class frmMain
                     Catch
                     End Try
                     OpenFileDOCAll = False
-                    Cursor.Current = sr
+                    Cursor.Current = crs
                     MsgBox("指定されたワープロソフトがインストールされていません", MsgBoxStyle.Exclamation, "エラー")
                 End Try
             End If
         Catch ex As Exception
             OpenFileDOCAll = False
-            Cursor.Current = sr
+            Cursor.Current = crs
             MessageBox.Show("frmMain:OpenFileDOCAll：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Cursor.Current = sr
+        Cursor.Current = crs
     End Function
 
 
