@@ -27,9 +27,7 @@ Partial Public Class frmMain
             dlg.InitialDirectory = pb_typSubject.sTestDocDir & IIf(Microsoft.VisualBasic.Right(pb_typSubject.sTestDocDir, 1) = "\", "", "\") & sType & "\" & pb_typSubject.sSubjectCodeSub
 
             ' ﾀﾞｲｱﾛｸﾞ・ボックスを表示する 
-            Dim btnresult As DialogResult
-            btnresult = dlg.ShowDialog()
-            If btnresult = Windows.Forms.DialogResult.OK Then
+            If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' Me.OpenFileDialog is the same object as dlg. The chosen file opens in whatever
                 ' program Windows associates with it.
                 Process.Start(OpenFileDialog.FileName)
@@ -70,9 +68,7 @@ Partial Public Class frmMain
             dlg.InitialDirectory = pb_typSubject.sInstallDir & IIf(Microsoft.VisualBasic.Right(pb_typSubject.sInstallDir, 1) = "\", "", "\") & "Utilities"
 
             ' ﾀﾞｲｱﾛｸﾞ・ボックスを表示する 
-            Dim btnresult As DialogResult
-            btnresult = dlg.ShowDialog()
-            If btnresult = Windows.Forms.DialogResult.OK Then
+            If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Process.Start(OpenFileDialog.FileName)
             End If
 
@@ -338,14 +334,12 @@ Partial Public Class frmMain
     Private Sub MenuTInstData_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuTInstData.Click
         'テスト問題のインストールが選択された時の処理
 
-        Dim iResWa As Int32
         Dim strConvFile As String
         Try
 
             ' The copy tool is launched only after the user confirms with OK; Cancel leaves
             ' everything as it was.
-            iResWa = MsgBox("問題のインストールを行うためには一度プログラムを終了します。", MsgBoxStyle.OkCancel, "メッセージ")
-            If iResWa = MsgBoxResult.Ok Then
+            If MsgBox("問題のインストールを行うためには一度プログラムを終了します。", MsgBoxStyle.OkCancel, "メッセージ") = MsgBoxResult.Ok Then
                 ' コピーツールを開く
                 '-- Z1:短答式1回目、Z2:短答式2回目
                 Try
