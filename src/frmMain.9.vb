@@ -625,13 +625,13 @@ Partial Public Class frmMain
             '条件設定テーブルの初期化
             '選択科目の変更など
             InitSQL()
-            Dim iRecodsCount As Int32
-            iRecodsCount = GetRecords(grdResult)
+            Dim iRecordCount As Int32
+            iRecordCount = GetRecords(grdResult)
             ' DoEvents lets pending painting run before the preview is filled.
             System.Windows.Forms.Application.DoEvents()
             ' 結果のプレビューを表示
             ShowRecords()
-            If iRecodsCount = 0 Then
+            If iRecordCount = 0 Then
                 MsgBox("該当するデータが１件もありません", MsgBoxStyle.Exclamation, "エラー")
             End If
             ' AddSQLhistory runs with pb_iSearchTreeIndex at -1, and the index is set back to 0
