@@ -27,7 +27,7 @@ Partial Public Class frmMain
         Dim iEnd As Integer
 
         OpenFileDOCAll = True
-        Dim sr As Cursor = Cursor.Current
+        Dim crs As Cursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
         Try
             Row = grdData.CurrentCell.RowNumber
@@ -35,7 +35,7 @@ Partial Public Class frmMain
             ' Only the first six characters of column 12 are used, since the stored relative path
             ' differs from the folder layout. A shorter value throws here and is reported by the
             ' outer Catch.
-            sDocName = GetStringFromDataGrid(grdData, Row, 12).Substring(0, 6) ''ファイル相対パスが異なる為 
+            sDocName = GetStringFromDataGrid(grdData, Row, GRDCOL_DAIMONNO).Substring(0, 6) ''ファイル相対パスが異なる為 
             sDocfilename = sDocName.Substring(0, 4)                           '' "1310/11/"
             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                 ' A fifth character of "N" selects the shared N folder instead of the subject-code
@@ -74,7 +74,7 @@ Partial Public Class frmMain
                 If Not bOpen Then Exit Try
                 ' The cursor is restored before the dialog so the wait cursor does not stay up
                 ' while the message is open.
-                Cursor.Current = sr
+                Cursor.Current = crs
                 MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sFmtName, MsgBoxStyle.Exclamation, "エラー")
                 Exit Try
             End If
@@ -87,13 +87,13 @@ Partial Public Class frmMain
                 End If
                 If Not File.Exists(sWord) Then
                     OpenFileDOCAll = False
-                    Cursor.Current = sr
+                    Cursor.Current = crs
                     MsgBox("指定されたファイルは存在しません" & vbCrLf & "ファイル名：" & sWord, MsgBoxStyle.Exclamation, "エラー")
                     Exit Try
                 End If
                 ' The heading uses the 0 suffix, which the file loops never open.
                 sInsText = sDocName & "0" & vbCrLf
-                sInsText = sInsText & GetStringFromDataGrid(grdData, Row, 1)
+                sInsText = sInsText & GetStringFromDataGrid(grdData, Row, GRDCOL_NYUSHIINFO)
                 sInsText = sInsText & vbCrLf & vbCrLf
                 Dim newApp As Object = Nothing
                 Try
@@ -194,16 +194,16 @@ Partial Public Class frmMain
                     Catch
                     End Try
                     OpenFileDOCAll = False
-                    Cursor.Current = sr
+                    Cursor.Current = crs
                     MsgBox("指定されたワープロソフトがインストールされていません", MsgBoxStyle.Exclamation, "エラー")
                 End Try
             End If
         Catch ex As Exception
             OpenFileDOCAll = False
-            Cursor.Current = sr
+            Cursor.Current = crs
             MessageBox.Show("frmMain:OpenFileDOCAll：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Cursor.Current = sr
+        Cursor.Current = crs
     End Function
 
 
