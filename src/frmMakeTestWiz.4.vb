@@ -48,7 +48,7 @@ Partial Public Class frmMakeTestWiz
         End If
 
         'コントロールからユニットモードのデフォルト値を取得する
-        pv_bIsUnitDaimon = CBool(rdoUnitDai.Checked)
+        pv_bIsUnitDaimon = rdoUnitDai.Checked
 
         'ユニット大問モードをユーザー設定値に変更する
         pb_nIsDaimonCancel = 0
