@@ -22,11 +22,11 @@ Partial Public Class frmMakeTestWiz
         Dim nMaxIdx As Integer
         Dim nParIdx As Integer
         Dim strTmpFilePath As String
-        Dim strResult As String
+        Dim strDocFilePath As String
         Dim strErrorMsg As String
         Dim objNewWP As Object = Nothing
         Dim nCarRet As Integer
-        Dim strTmpValue As String = ""
+        Dim strMondaiID As String = ""
         Dim strErrTitle As String = ""
         Dim bIsWordWpApp As Boolean = False
         Dim cusorCurrent As Cursor = Nothing
@@ -189,10 +189,10 @@ Partial Public Class frmMakeTestWiz
                         If bIsInUnitDaimon = False Then
 
                             'ドキュメントファイルパスを取得
-                            strResult = GetDocFilePath(nIdx, strTmpValue)
+                            strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                             'ドキュメントファイル存在チェック
-                            If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                            If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                 ' The cursor is restored before the message, or the wait cursor
                                 ' set above would stay after the exit.
@@ -231,10 +231,10 @@ Partial Public Class frmMakeTestWiz
                                     If IsMakeThis(nMaxIdx, nIdx, 0) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Word(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -245,10 +245,10 @@ Partial Public Class frmMakeTestWiz
                                     If IsMakeThis(nMaxIdx, nIdx, 1) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Word(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -259,10 +259,10 @@ Partial Public Class frmMakeTestWiz
                                     If IsMakeThis(nMaxIdx, nIdx, 2) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Word(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -306,10 +306,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -340,10 +340,10 @@ Partial Public Class frmMakeTestWiz
                                     If IsMakeThis(nMaxIdx, nIdx, 0) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Word(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
 
@@ -381,10 +381,10 @@ Partial Public Class frmMakeTestWiz
                         If bIsInUnitDaimon = False Then
 
                             'ドキュメントファイルパスを取得
-                            strResult = GetDocFilePath(nIdx, strTmpValue)
+                            strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                             'ドキュメントファイル存在チェック
-                            If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                            If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                 Cursor.Current = cusorCurrent
 
@@ -419,10 +419,10 @@ Partial Public Class frmMakeTestWiz
                                     If IsMakeThis(nMaxIdx, nIdx, 1) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Word(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -433,10 +433,10 @@ Partial Public Class frmMakeTestWiz
                                     If IsMakeThis(nMaxIdx, nIdx, 2) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Word(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -477,10 +477,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -514,10 +514,10 @@ Partial Public Class frmMakeTestWiz
                                         If IsMakeThis(nMaxIdx, nIdx, 0) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　問題
-                                                CopyAndPaste_Word(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                             Else
                                                 'テンプレートファイルにコピー＆ペースト　問題
-                                                CopyAndPaste_Ichitaro(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                             End If
                                         End If
                                     End If
@@ -556,10 +556,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -593,10 +593,10 @@ Partial Public Class frmMakeTestWiz
                                         If IsMakeThis(nMaxIdx, nIdx, 1) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　解答
-                                                CopyAndPaste_Word(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                             Else
                                                 'テンプレートファイルにコピー＆ペースト　解答
-                                                CopyAndPaste_Ichitaro(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                             End If
                                         End If
                                     End If
@@ -633,10 +633,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -670,10 +670,10 @@ Partial Public Class frmMakeTestWiz
                                         If IsMakeThis(nMaxIdx, nIdx, 2) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　解説
-                                                CopyAndPaste_Word(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                             Else
                                                 'テンプレートファイルにコピー＆ペースト　解説
-                                                CopyAndPaste_Ichitaro(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                             End If
                                         End If
                                     End If
