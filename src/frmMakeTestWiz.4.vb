@@ -19,7 +19,7 @@ Partial Public Class frmMakeTestWiz
         Dim bIsInUnitDaimon As Boolean
 
         Dim nIdx As Integer
-        Dim nMaxIdx As Integer
+        Dim nRowCount As Integer
         Dim nParIdx As Integer
         Dim strTmpFilePath As String
         Dim strDocFilePath As String
@@ -101,7 +101,7 @@ Partial Public Class frmMakeTestWiz
             End If
 
             '選択された項目の数を取得
-            nMaxIdx = CType(grdTestList.DataSource, DataSet).Tables(grdTestList.DataMember).Rows.Count()
+            nRowCount = CType(grdTestList.DataSource, DataSet).Tables(grdTestList.DataMember).Rows.Count()
 
             'テンプレートファイルパスを取得
             If Microsoft.VisualBasic.Right(pb_typSubject.sTempDir, 1) = "\" Then
@@ -165,7 +165,7 @@ Partial Public Class frmMakeTestWiz
 
                     ' nIdx is a row of the grid as shown (a drag may have reordered it), and every
                     ' read below, the repeated-parent check included, takes that row of the grid.
-                    For nIdx = 0 To nMaxIdx - 1
+                    For nIdx = 0 To nRowCount - 1
                         '連続データの確認
                         ''ユニット大問モードの場合
 
@@ -228,7 +228,7 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoToi.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 0) Then
+                                    If IsMakeThis(nRowCount, nIdx, 0) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　問題
                                             CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
@@ -242,7 +242,7 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoAns.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 1) Then
+                                    If IsMakeThis(nRowCount, nIdx, 1) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解答
                                             CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
@@ -256,7 +256,7 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoExp.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 2) Then
+                                    If IsMakeThis(nRowCount, nIdx, 2) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解説
                                             CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
@@ -275,7 +275,7 @@ Partial Public Class frmMakeTestWiz
                             End If
                         End If
                         '進捗バー更新
-                        pbarShinchoku.Value = ((nIdx + 1) * 100) / nMaxIdx
+                        pbarShinchoku.Value = ((nIdx + 1) * 100) / nRowCount
                     Next nIdx
 
                 Case rdoToiSonota.Checked
@@ -286,7 +286,7 @@ Partial Public Class frmMakeTestWiz
                         'ここからデータの数分ループ　1件ごとに処理
                         nCarRet = 0
 
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -337,7 +337,7 @@ Partial Public Class frmMakeTestWiz
                                         Exit Sub
                                     End If
                                 Else
-                                    If IsMakeThis(nMaxIdx, nIdx, 0) Then
+                                    If IsMakeThis(nRowCount, nIdx, 0) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　問題
                                             CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
@@ -352,16 +352,16 @@ Partial Public Class frmMakeTestWiz
                             End If
                         Next nIdx
                         '進捗バー更新
-                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3)
+                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3)
                     End If
 
                     'ここからデータの数分ループ　1件ごとに処理
                     nCarRet = 0
 
-                    ' The bar was set once after the question pass, when nIdx equals nMaxIdx. With
+                    ' The bar was set once after the question pass, when nIdx equals nRowCount. With
                     ' 4 rows that gives (5*100/4)/3 ≈ 41.7, shown as 42. This pass moves it from
                     ' 33 to 100: with 4 rows, nIdx 1 gives (2*100/4)*2/3+33 ≈ 66.
-                    For nIdx = 0 To nMaxIdx - 1
+                    For nIdx = 0 To nRowCount - 1
                         '連続データの確認
                         ''ユニット大問モードの場合
 
@@ -416,7 +416,7 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoAns.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 1) Then
+                                    If IsMakeThis(nRowCount, nIdx, 1) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解答
                                             CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
@@ -430,7 +430,7 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoExp.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 2) Then
+                                    If IsMakeThis(nRowCount, nIdx, 2) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解説
                                             CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
@@ -445,7 +445,7 @@ Partial Public Class frmMakeTestWiz
                             End If
                         End If
                         '進捗バー更新
-                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) * 2 / 3) + 33
+                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) * 2 / 3) + 33
                     Next nIdx
 
                 Case rdoBetubetu.Checked
@@ -457,7 +457,7 @@ Partial Public Class frmMakeTestWiz
                         ' Each pass fills one third of the bar: questions 0 to 33, answers 33 to
                         ' 66, explanations 66 to 100. With 3 rows, nIdx 2 in the answer pass gives
                         ' (3*100/3)/3+33 ≈ 66.3, shown as 66.
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -511,7 +511,7 @@ Partial Public Class frmMakeTestWiz
                                     '情報をチェックする
                                     If chkInfoToi.Checked = True Then
                                         '追加する項目かチェックする
-                                        If IsMakeThis(nMaxIdx, nIdx, 0) Then
+                                        If IsMakeThis(nRowCount, nIdx, 0) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　問題
                                                 CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
@@ -526,7 +526,7 @@ Partial Public Class frmMakeTestWiz
                                 End If
                             End If
                             '進捗バー更新
-                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3)
+                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3)
                         Next nIdx
                     End If
 
@@ -536,7 +536,7 @@ Partial Public Class frmMakeTestWiz
                         'ここからデータの数分ループ　1件ごとに処理
                         nCarRet = 0
 
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -590,7 +590,7 @@ Partial Public Class frmMakeTestWiz
                                     '情報をチェックする
                                     If chkInfoAns.Checked = True Then
                                         '追加する項目かチェックする
-                                        If IsMakeThis(nMaxIdx, nIdx, 1) Then
+                                        If IsMakeThis(nRowCount, nIdx, 1) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　解答
                                                 CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
@@ -605,7 +605,7 @@ Partial Public Class frmMakeTestWiz
                                 End If
                             End If
                             '進捗バー更新
-                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3) + 33
+                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3) + 33
                         Next nIdx
                     End If
 
@@ -613,7 +613,7 @@ Partial Public Class frmMakeTestWiz
                         'ここからデータの数分ループ　1件ごとに処理
                         nCarRet = 0
 
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -667,7 +667,7 @@ Partial Public Class frmMakeTestWiz
                                     '情報をチェックする
                                     If chkInfoExp.Checked = True Then
                                         '追加する項目かチェックする
-                                        If IsMakeThis(nMaxIdx, nIdx, 2) Then
+                                        If IsMakeThis(nRowCount, nIdx, 2) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　解説
                                                 CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
@@ -682,7 +682,7 @@ Partial Public Class frmMakeTestWiz
                                 End If
                             End If
                             '進捗バー更新
-                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3) + 66
+                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3) + 66
                         Next nIdx
                     End If
             End Select
