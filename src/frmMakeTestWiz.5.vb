@@ -8,7 +8,7 @@ Partial Public Class frmMakeTestWiz
         Dim sDaimonNo As String = mdlCommon.GetStringFromDataGrid(Me.grdTestList, iRow, 11)     '11 = DaimonNo
         ' DaimonNo needs at least 5 characters: the first 4 name the subfolder, and the 5th picks
         ' the folder layout. A shorter value throws here or at the Substring(4, 1) checks.
-        Dim sFileName As String = sDaimonNo.Substring(0, 4)
+        Dim sSubFolder As String = sDaimonNo.Substring(0, 4)
         sMondaiID = mdlCommon.GetStringFromDataGrid(Me.grdTestList, iRow, 10)     '10 = MondaiID
 
         ' This compare ignores case. Any sWpApp other than Word falls through to the Ichitaro .jtd
@@ -17,15 +17,15 @@ Partial Public Class frmMakeTestWiz
             ' If the 5th character is "N", the subject-code folder is replaced by a shared N
             ' folder. Example: "ABCDN1" gives sTestDocDir\WORD\N\ABCD\ABCDN1.doc.
             If "N" <> sDaimonNo.Substring(4, 1) Then
-                sRet = pb_typSubject.sTestDocDir & "\WORD\" & pb_typSubject.sSubjectCodeSub & "\" & sFileName & "\" & sDaimonNo & ".doc"
+                sRet = pb_typSubject.sTestDocDir & "\WORD\" & pb_typSubject.sSubjectCodeSub & "\" & sSubFolder & "\" & sDaimonNo & ".doc"
             Else
-                sRet = pb_typSubject.sTestDocDir & "\WORD\N\" & sFileName & "\" & sDaimonNo & ".doc"
+                sRet = pb_typSubject.sTestDocDir & "\WORD\N\" & sSubFolder & "\" & sDaimonNo & ".doc"
             End If
         Else
             If "N" <> sDaimonNo.Substring(4, 1) Then
-                sRet = pb_typSubject.sTestDocDir & "\ICHITARO\" & pb_typSubject.sSubjectCodeSub & "\" & sFileName & "\" & sDaimonNo & ".jtd"
+                sRet = pb_typSubject.sTestDocDir & "\ICHITARO\" & pb_typSubject.sSubjectCodeSub & "\" & sSubFolder & "\" & sDaimonNo & ".jtd"
             Else
-                sRet = pb_typSubject.sTestDocDir & "\ICHITARO\N\" & sFileName & "\" & sDaimonNo & ".jtd"
+                sRet = pb_typSubject.sTestDocDir & "\ICHITARO\N\" & sSubFolder & "\" & sDaimonNo & ".jtd"
             End If
         End If
 
