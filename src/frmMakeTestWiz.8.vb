@@ -48,7 +48,7 @@ Partial Public Class frmMakeTestWiz
         Dim iTestKey As Integer
         Dim i As Integer
         Dim dateNow As Date
-        Dim sNextRenban As String
+        Dim sErrNo As String
 
         htIndex = New HistoryIndex
         sReturn = ""
@@ -63,16 +63,16 @@ Partial Public Class frmMakeTestWiz
 
             ' A non-empty return from these lookups is an error code; it is passed back unchanged
             ' and nothing is written.
-            sNextRenban = GetMaxTestRenban(iTestKey, sErrMsg)
-            If sNextRenban <> "" Then
-                sReturn = sNextRenban
+            sErrNo = GetMaxTestRenban(iTestKey, sErrMsg)
+            If sErrNo <> "" Then
+                sReturn = sErrNo
                 GoTo AddHistoryTable_err
             End If
 
             '新しいTestIDの取得
-            sNextRenban = GetMaxTestID(iTestID, sErrMsg)
-            If sNextRenban <> "" Then
-                sReturn = sNextRenban
+            sErrNo = GetMaxTestID(iTestID, sErrMsg)
+            If sErrNo <> "" Then
+                sReturn = sErrNo
                 GoTo AddHistoryTable_err
             End If
             ' Every row of this test shares one new TestID and one timestamp, while each row takes
@@ -109,11 +109,11 @@ Partial Public Class frmMakeTestWiz
                 htIndex.sNendoCode = CStr(dtDataTable.Rows(i).Item(12) & "")
                 htIndex.sMondaiNo = Strings.Right(dtDataTable.Rows(i).Item(11) & "", 1)
 
-                sNextRenban = AddTestLogIndex(htIndex, sErrMsg)
-                If sNextRenban <> "" Then
+                sErrNo = AddTestLogIndex(htIndex, sErrMsg)
+                If sErrNo <> "" Then
                     ' Rows logged before the failing one are not removed here; the return is the
                     ' code, a colon, then the message.
-                    sReturn = sNextRenban & ":" & sErrMsg
+                    sReturn = sErrNo & ":" & sErrMsg
                     GoTo AddHistoryTable_err
                 End If
             Next i
