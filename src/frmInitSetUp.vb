@@ -26,9 +26,9 @@ Public Class frmInitSetUp
         MyBase.New()
         InitializeComponent()
 
-        Dim iHandle As IntPtr
-        iHandle = GetSystemMenu(Me.Handle, 0)
-        RemoveMenu(iHandle, SC_CLOSE, MF_BYCOMMAND)
+        Dim hMenu As IntPtr
+        hMenu = GetSystemMenu(Me.Handle, 0)
+        RemoveMenu(hMenu, SC_CLOSE, MF_BYCOMMAND)
     End Sub
 
     ''' <summary>

@@ -24,11 +24,11 @@ Partial Public Class frmOption
         InitializeComponent()
 
 #Region " システムメニューから ×(閉じる) メニュー項目を削除 "
-        Dim iFollowMenu As System.IntPtr
+        Dim hMenu As System.IntPtr
         ' Removing Close from the system menu also greys out the title bar ×. With the Closing
         ' handler, the form can only be closed through OK or Cancel.
-        iFollowMenu = GetSystemMenu(Me.Handle, 0)
-        RemoveMenu(iFollowMenu, SC_CLOSE, MF_BYCOMMAND)
+        hMenu = GetSystemMenu(Me.Handle, 0)
+        RemoveMenu(hMenu, SC_CLOSE, MF_BYCOMMAND)
 #End Region
 
     End Sub

@@ -17,10 +17,10 @@ Public Class frmSucceedDB
 		'
         '********** コントロールBOX非表示 **********
 
-            Dim ret As IntPtr = frmSucceedDB.GetSystemMenu(Me.Handle, 0)
+            Dim hMenu As IntPtr = frmSucceedDB.GetSystemMenu(Me.Handle, 0)
 		    ' Removing the Close item from the system menu greys out the [×] button. The Closing
 		    ' handler below still blocks Alt+F4 and other close requests.
-		    frmSucceedDB.RemoveMenu(ret, SC_CLOSE, MF_BYCOMMAND)
+		    frmSucceedDB.RemoveMenu(hMenu, SC_CLOSE, MF_BYCOMMAND)
 
         '********** コントロールBOX非表示 **********
 
