@@ -185,7 +185,7 @@ Public Class frmInitSetUp
         Try
             sDotName = lstSelectFormat.SelectedItem
             Dim iLen As Integer
-            Dim sStr As String
+            Dim sBmpPath As String
             ' Cutting 4 characters removes ".dot". For example, "A4縦.dot" (7 characters) becomes
             ' "A4縦" and then "A4縦.bmp". With no selection the length is 0, Mid fails, and the
             ' catch shows the error.
@@ -193,24 +193,24 @@ Public Class frmInitSetUp
             ' The separator is added only when sTempDir lacks a trailing backslash, so the path
             ' never gets a doubled one.
             If Strings.Right(pb_typSubject.sTempDir, 1) = "\" Then
-                sStr = pb_typSubject.sTempDir & Mid(sDotName, 1, iLen - 4) & ".bmp"
+                sBmpPath = pb_typSubject.sTempDir & Mid(sDotName, 1, iLen - 4) & ".bmp"
             Else
-                sStr = pb_typSubject.sTempDir & "\" & Mid(sDotName, 1, iLen - 4) & ".bmp"
+                sBmpPath = pb_typSubject.sTempDir & "\" & Mid(sDotName, 1, iLen - 4) & ".bmp"
             End If
 
             ' Templates without a matching preview bitmap, such as user-added ones, fall back to
             ' the custom preview.
-            If Not File.Exists(sStr) Then
+            If Not File.Exists(sBmpPath) Then
                 If Strings.Right(pb_typSubject.sTempDir, 1) = "\" Then
-                    sStr = pb_typSubject.sTempDir & "カスタム設定.bmp"
+                    sBmpPath = pb_typSubject.sTempDir & "カスタム設定.bmp"
                 Else
-                    sStr = pb_typSubject.sTempDir & "\カスタム設定.bmp"
+                    sBmpPath = pb_typSubject.sTempDir & "\カスタム設定.bmp"
                 End If
             End If
 
             ' The picture shown before is released once the new one is loaded.
             Dim imgBefore As Image = pBoxFormat.Image
-            pBoxFormat.Image = Image.FromFile(sStr)
+            pBoxFormat.Image = Image.FromFile(sBmpPath)
             If imgBefore IsNot Nothing Then imgBefore.Dispose()
         Catch ex As Exception
             MessageBox.Show("frmOption:lstSelectFormat_SelectedIndexChanged：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
