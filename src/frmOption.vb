@@ -235,15 +235,15 @@ Partial Public Class frmOption
         Try
             Dim iLenFile As Integer
             Dim sFormatImgPath As String
-            Dim sFormatImgFile As String
-            sFormatImgFile = CType(lstSelectFormat.SelectedItem, String)
-            iLenFile = Len(sFormatImgFile)
+            Dim sFormatFile As String
+            sFormatFile = CType(lstSelectFormat.SelectedItem, String)
+            iLenFile = Len(sFormatFile)
             If Microsoft.VisualBasic.Right(pb_typSubject.sTempDir, 1) = "\" Then
                 ' The last four characters (the ".dot" extension) are replaced, so "A4縦.dot" gives
                 ' "A4縦.bmp" in sTempDir.
-                sFormatImgPath = pb_typSubject.sTempDir & Mid(sFormatImgFile, 1, iLenFile - 4) & ".bmp"
+                sFormatImgPath = pb_typSubject.sTempDir & Mid(sFormatFile, 1, iLenFile - 4) & ".bmp"
             Else
-                sFormatImgPath = pb_typSubject.sTempDir & "\" & Mid(sFormatImgFile, 1, iLenFile - 4) & ".bmp"
+                sFormatImgPath = pb_typSubject.sTempDir & "\" & Mid(sFormatFile, 1, iLenFile - 4) & ".bmp"
             End If
             If IO.File.Exists(sFormatImgPath) = False Then
                 'ビットマップファイルがない場合
