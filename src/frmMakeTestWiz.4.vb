@@ -16,14 +16,14 @@ Partial Public Class frmMakeTestWiz
         Dim bIsInUnitDaimon As Boolean
 
         Dim nIdx As Integer
-        Dim nMaxIdx As Integer
+        Dim nRowCount As Integer
         Dim nParIdx As Integer
         Dim strTmpFilePath As String
-        Dim strResult As String
+        Dim strDocFilePath As String
         Dim strErrorMsg As String
         Dim objNewWP As Object = Nothing
         Dim nCarRet As Integer
-        Dim strTmpValue As String = ""
+        Dim strMondaiID As String = ""
         Dim strErrTitle As String = ""
         Dim bIsWordWpApp As Boolean = False
         Dim cusorCurrent As Cursor = Nothing
@@ -45,7 +45,7 @@ Partial Public Class frmMakeTestWiz
         End If
 
         'コントロールからユニットモードのデフォルト値を取得する
-        pv_bIsUnitDaimon = CBool(rdoUnitDai.Checked)
+        pv_bIsUnitDaimon = rdoUnitDai.Checked
 
         'ユニット大問モードをユーザー設定値に変更する
         pb_nIsDaimonCancel = 0
@@ -98,7 +98,7 @@ Partial Public Class frmMakeTestWiz
             End If
 
             '選択された項目の数を取得
-            nMaxIdx = CType(grdTestList.DataSource, DataSet).Tables(grdTestList.DataMember).Rows.Count()
+            nRowCount = CType(grdTestList.DataSource, DataSet).Tables(grdTestList.DataMember).Rows.Count()
 
             'テンプレートファイルパスを取得
             If Microsoft.VisualBasic.Right(pb_typSubject.sTempDir, 1) = "\" Then
@@ -162,7 +162,7 @@ Partial Public Class frmMakeTestWiz
 
                     ' nIdx is a row of the grid as shown (a drag may have reordered it), and every
                     ' read below, the repeated-parent check included, takes that row of the grid.
-                    For nIdx = 0 To nMaxIdx - 1
+                    For nIdx = 0 To nRowCount - 1
                         '連続データの確認
                         ''ユニット大問モードの場合
 
@@ -186,10 +186,10 @@ Partial Public Class frmMakeTestWiz
                         If bIsInUnitDaimon = False Then
 
                             'ドキュメントファイルパスを取得
-                            strResult = GetDocFilePath(nIdx, strTmpValue)
+                            strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                             'ドキュメントファイル存在チェック
-                            If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                            If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                 ' The cursor is restored before the message, or the wait cursor
                                 ' set above would stay after the exit.
@@ -225,13 +225,13 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoToi.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 0) Then
+                                    If IsMakeThis(nRowCount, nIdx, 0) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Word(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -239,13 +239,13 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoAns.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 1) Then
+                                    If IsMakeThis(nRowCount, nIdx, 1) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Word(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -253,13 +253,13 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoExp.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 2) Then
+                                    If IsMakeThis(nRowCount, nIdx, 2) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Word(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -272,7 +272,7 @@ Partial Public Class frmMakeTestWiz
                             End If
                         End If
                         '進捗バー更新
-                        pbarShinchoku.Value = ((nIdx + 1) * 100) / nMaxIdx
+                        pbarShinchoku.Value = ((nIdx + 1) * 100) / nRowCount
                     Next nIdx
 
                 Case rdoToiSonota.Checked
@@ -283,7 +283,7 @@ Partial Public Class frmMakeTestWiz
                         'ここからデータの数分ループ　1件ごとに処理
                         nCarRet = 0
 
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -303,10 +303,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -334,13 +334,13 @@ Partial Public Class frmMakeTestWiz
                                         Exit Sub
                                     End If
                                 Else
-                                    If IsMakeThis(nMaxIdx, nIdx, 0) Then
+                                    If IsMakeThis(nRowCount, nIdx, 0) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Word(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　問題
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
 
@@ -349,16 +349,16 @@ Partial Public Class frmMakeTestWiz
                             End If
                         Next nIdx
                         '進捗バー更新
-                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3)
+                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3)
                     End If
 
                     'ここからデータの数分ループ　1件ごとに処理
                     nCarRet = 0
 
-                    ' The bar was set once after the question pass, when nIdx equals nMaxIdx. With
+                    ' The bar was set once after the question pass, when nIdx equals nRowCount. With
                     ' 4 rows that gives (5*100/4)/3 ≈ 41.7, shown as 42. This pass moves it from
                     ' 33 to 100: with 4 rows, nIdx 1 gives (2*100/4)*2/3+33 ≈ 66.
-                    For nIdx = 0 To nMaxIdx - 1
+                    For nIdx = 0 To nRowCount - 1
                         '連続データの確認
                         ''ユニット大問モードの場合
 
@@ -378,10 +378,10 @@ Partial Public Class frmMakeTestWiz
                         If bIsInUnitDaimon = False Then
 
                             'ドキュメントファイルパスを取得
-                            strResult = GetDocFilePath(nIdx, strTmpValue)
+                            strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                             'ドキュメントファイル存在チェック
-                            If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                            If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                 Cursor.Current = cusorCurrent
 
@@ -413,13 +413,13 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoAns.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 1) Then
+                                    If IsMakeThis(nRowCount, nIdx, 1) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Word(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解答
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -427,13 +427,13 @@ Partial Public Class frmMakeTestWiz
                                 '情報をチェックする
                                 If chkInfoExp.Checked = True Then
                                     '追加する項目かチェックする
-                                    If IsMakeThis(nMaxIdx, nIdx, 2) Then
+                                    If IsMakeThis(nRowCount, nIdx, 2) Then
                                         If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Word(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         Else
                                             'テンプレートファイルにコピー＆ペースト　解説
-                                            CopyAndPaste_Ichitaro(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                            CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                         End If
                                     End If
                                 End If
@@ -442,7 +442,7 @@ Partial Public Class frmMakeTestWiz
                             End If
                         End If
                         '進捗バー更新
-                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) * 2 / 3) + 33
+                        pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) * 2 / 3) + 33
                     Next nIdx
 
                 Case rdoBetubetu.Checked
@@ -454,7 +454,7 @@ Partial Public Class frmMakeTestWiz
                         ' Each pass fills one third of the bar: questions 0 to 33, answers 33 to
                         ' 66, explanations 66 to 100. With 3 rows, nIdx 2 in the answer pass gives
                         ' (3*100/3)/3+33 ≈ 66.3, shown as 66.
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -474,10 +474,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -508,13 +508,13 @@ Partial Public Class frmMakeTestWiz
                                     '情報をチェックする
                                     If chkInfoToi.Checked = True Then
                                         '追加する項目かチェックする
-                                        If IsMakeThis(nMaxIdx, nIdx, 0) Then
+                                        If IsMakeThis(nRowCount, nIdx, 0) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　問題
-                                                CopyAndPaste_Word(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Word(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                             Else
                                                 'テンプレートファイルにコピー＆ペースト　問題
-                                                CopyAndPaste_Ichitaro(strResult, objNewWP, 0, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 0, nIdx, nCarRet, strMondaiID)
                                             End If
                                         End If
                                     End If
@@ -523,7 +523,7 @@ Partial Public Class frmMakeTestWiz
                                 End If
                             End If
                             '進捗バー更新
-                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3)
+                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3)
                         Next nIdx
                     End If
 
@@ -533,7 +533,7 @@ Partial Public Class frmMakeTestWiz
                         'ここからデータの数分ループ　1件ごとに処理
                         nCarRet = 0
 
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -553,10 +553,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -587,13 +587,13 @@ Partial Public Class frmMakeTestWiz
                                     '情報をチェックする
                                     If chkInfoAns.Checked = True Then
                                         '追加する項目かチェックする
-                                        If IsMakeThis(nMaxIdx, nIdx, 1) Then
+                                        If IsMakeThis(nRowCount, nIdx, 1) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　解答
-                                                CopyAndPaste_Word(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Word(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                             Else
                                                 'テンプレートファイルにコピー＆ペースト　解答
-                                                CopyAndPaste_Ichitaro(strResult, objNewWP, 1, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 1, nIdx, nCarRet, strMondaiID)
                                             End If
                                         End If
                                     End If
@@ -602,7 +602,7 @@ Partial Public Class frmMakeTestWiz
                                 End If
                             End If
                             '進捗バー更新
-                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3) + 33
+                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3) + 33
                         Next nIdx
                     End If
 
@@ -610,7 +610,7 @@ Partial Public Class frmMakeTestWiz
                         'ここからデータの数分ループ　1件ごとに処理
                         nCarRet = 0
 
-                        For nIdx = 0 To nMaxIdx - 1
+                        For nIdx = 0 To nRowCount - 1
                             '連続データの確認
                             ''ユニット大問モードの場合
 
@@ -630,10 +630,10 @@ Partial Public Class frmMakeTestWiz
                             If bIsInUnitDaimon = False Then
 
                                 'ドキュメントファイルパスを取得
-                                strResult = GetDocFilePath(nIdx, strTmpValue)
+                                strDocFilePath = GetDocFilePath(nIdx, strMondaiID)
 
                                 'ドキュメントファイル存在チェック
-                                If strResult = "" Or Dir(strResult, FileAttribute.Normal) = "" Then
+                                If strDocFilePath = "" Or Dir(strDocFilePath, FileAttribute.Normal) = "" Then
 
                                     Cursor.Current = cusorCurrent
 
@@ -664,13 +664,13 @@ Partial Public Class frmMakeTestWiz
                                     '情報をチェックする
                                     If chkInfoExp.Checked = True Then
                                         '追加する項目かチェックする
-                                        If IsMakeThis(nMaxIdx, nIdx, 2) Then
+                                        If IsMakeThis(nRowCount, nIdx, 2) Then
                                             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
                                                 'テンプレートファイルにコピー＆ペースト　解説
-                                                CopyAndPaste_Word(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Word(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                             Else
                                                 'テンプレートファイルにコピー＆ペースト　解説
-                                                CopyAndPaste_Ichitaro(strResult, objNewWP, 2, nIdx, nCarRet, strTmpValue)
+                                                CopyAndPaste_Ichitaro(strDocFilePath, objNewWP, 2, nIdx, nCarRet, strMondaiID)
                                             End If
                                         End If
                                     End If
@@ -679,7 +679,7 @@ Partial Public Class frmMakeTestWiz
                                 End If
                             End If
                             '進捗バー更新
-                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nMaxIdx) / 3) + 66
+                            pbarShinchoku.Value = ((((nIdx + 1) * 100) / nRowCount) / 3) + 66
                         Next nIdx
                     End If
             End Select

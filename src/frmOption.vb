@@ -24,11 +24,11 @@ Partial Public Class frmOption
         InitializeComponent()
 
 #Region " システムメニューから ×(閉じる) メニュー項目を削除 "
-        Dim iFollowMenu As System.IntPtr
+        Dim hMenu As System.IntPtr
         ' Removing Close from the system menu also greys out the title bar ×. With the Closing
         ' handler, the form can only be closed through OK or Cancel.
-        iFollowMenu = GetSystemMenu(Me.Handle, 0)
-        RemoveMenu(iFollowMenu, SC_CLOSE, MF_BYCOMMAND)
+        hMenu = GetSystemMenu(Me.Handle, 0)
+        RemoveMenu(hMenu, SC_CLOSE, MF_BYCOMMAND)
 #End Region
 
     End Sub
@@ -235,15 +235,15 @@ Partial Public Class frmOption
         Try
             Dim iLenFile As Integer
             Dim sFormatImgPath As String
-            Dim sFormatImgFile As String
-            sFormatImgFile = CType(lstSelectFormat.SelectedItem, String)
-            iLenFile = Len(sFormatImgFile)
+            Dim sFormatFile As String
+            sFormatFile = CType(lstSelectFormat.SelectedItem, String)
+            iLenFile = Len(sFormatFile)
             If Microsoft.VisualBasic.Right(pb_typSubject.sTempDir, 1) = "\" Then
                 ' The last four characters (the ".dot" extension) are replaced, so "A4縦.dot" gives
                 ' "A4縦.bmp" in sTempDir.
-                sFormatImgPath = pb_typSubject.sTempDir & Mid(sFormatImgFile, 1, iLenFile - 4) & ".bmp"
+                sFormatImgPath = pb_typSubject.sTempDir & Mid(sFormatFile, 1, iLenFile - 4) & ".bmp"
             Else
-                sFormatImgPath = pb_typSubject.sTempDir & "\" & Mid(sFormatImgFile, 1, iLenFile - 4) & ".bmp"
+                sFormatImgPath = pb_typSubject.sTempDir & "\" & Mid(sFormatFile, 1, iLenFile - 4) & ".bmp"
             End If
             If IO.File.Exists(sFormatImgPath) = False Then
                 'ビットマップファイルがない場合
