@@ -476,17 +476,17 @@ Partial Public Class frmMain
 
         Dim oDbConnection As New OleDbConnection
         Dim sSQL As String
-        Dim iCnt As Integer
+        Dim iKeyID As Integer
 
         Try
 
             '新規フリーワードID取得
-            iCnt = GetKeyWordMaxID()
+            iKeyID = GetKeyWordMaxID()
 
             ' VALUES has no column list, so the order KeyID, KeyWord, KeyDate must match the
             ' table. With OLE DB the "?" placeholder is bound by position.
             sSQL = "INSERT INTO KeyIndex VALUES(" & _
-                   iCnt & "," & _
+                   iKeyID & "," & _
                    "?," & _
                    "'" & Now.ToString("yyyy/MM/dd HH:mm:ss") & "'" & _
                    ")"
