@@ -502,7 +502,7 @@ Partial Public Class frmMain
         '   戻値：なし
         '   備考：
         ' *************************************************************************************************
-        Dim dc1 As DataRow
+        Dim dr As DataRow
         Dim dbConn As New OleDbConnection
         Dim da As OleDbDataAdapter
         Dim ds As New DataSet("DS_RESULT")
@@ -529,8 +529,8 @@ Partial Public Class frmMain
             ' An empty result leaves the list empty.
             If nCount > 0 Then
                 For i = 0 To nCount - 1
-                    dc1 = dt.Rows.Item(i)
-                    cmbName.Items.Add(dc1.Item(0))
+                    dr = dt.Rows.Item(i)
+                    cmbName.Items.Add(dr.Item(0))
                 Next i
             End If
             dbConn.Close()
@@ -552,8 +552,8 @@ Partial Public Class frmMain
         ActiveControl = txtDummy
         Application.DoEvents()
 
-        Dim bFind As Boolean = False
-        bFind = chkJKMondaiNaiyouNot.Checked
+        Dim bNot As Boolean = False
+        bNot = chkJKMondaiNaiyouNot.Checked
 
         Dim i As Integer
         Dim sBunruiKensaku() As String
@@ -571,7 +571,7 @@ Partial Public Class frmMain
                     Case 0          ' 選択かなし
                         ReDim sBunruiKensaku(0)
                         sBunruiKensaku(0) = lboxJKDaibunrui.SelectedItem
-                        If bFind Then
+                        If bNot Then
                             ' With NOT checked a node reads "NOT(" plus the name plus ")", so
                             ' NOT(X) and X are separate nodes and each passes the duplicate check
                             ' on its own.
@@ -585,7 +585,7 @@ Partial Public Class frmMain
 
                         ' JKMondaiNaiyou returns a count, and any non-zero count counts as True
                         ' here.
-                        If JKMondaiNaiyou(1, sBunruiKensaku, bFind) Then
+                        If JKMondaiNaiyou(1, sBunruiKensaku, bNot) Then
                             Call AddSearchTree(">" & NodeName)    'ＳｅａｒｃｈＴｒｅｅにノード追加
                         Else
                             Call RollbackSQLHistory()             '0件だった場合、追加ユーザー条件をdel
@@ -596,7 +596,7 @@ Partial Public Class frmMain
                             Case 0          ' 選択かなし
                                 ReDim sBunruiKensaku(0)
                                 sBunruiKensaku(0) = lboxJKCyubunrui.SelectedItem
-                                If bFind Then
+                                If bNot Then
                                     NodeName = STR_TREENOT & sBunruiKensaku(0) & ")"
                                 Else
                                     NodeName = sBunruiKensaku(0)
@@ -605,7 +605,7 @@ Partial Public Class frmMain
                                 'ノード名下に同じものがある場合はスルーする
                                 If True = IsExistSearchTree(">" & NodeName) Then Exit Sub
 
-                                If JKMondaiNaiyou(2, sBunruiKensaku, bFind) Then
+                                If JKMondaiNaiyou(2, sBunruiKensaku, bNot) Then
                                     Call AddSearchTree(">" & NodeName)    'ＳｅａｒｃｈＴｒｅｅにノード追加
                                 Else
                                     Call RollbackSQLHistory()             '0件だった場合、追加ユーザー条件をdel
@@ -614,7 +614,7 @@ Partial Public Class frmMain
                             Case 1          ' １つだけ選択されている時
                                 ReDim sBunruiKensaku(0)
                                 sBunruiKensaku(0) = lboxJKSyoubunrui.SelectedItem
-                                If bFind Then
+                                If bNot Then
                                     NodeName = STR_TREENOT & sBunruiKensaku(0) & ")"
                                 Else
                                     NodeName = sBunruiKensaku(0)
@@ -623,7 +623,7 @@ Partial Public Class frmMain
                                 'ノード名下に同じものがある場合はスルーする
                                 If True = IsExistSearchTree(">" & NodeName) Then Exit Sub
 
-                                If JKMondaiNaiyou(3, sBunruiKensaku, bFind) Then
+                                If JKMondaiNaiyou(3, sBunruiKensaku, bNot) Then
                                     Call AddSearchTree(">" & NodeName)    'ＳｅａｒｃｈＴｒｅｅにノード追加
                                 Else
                                     Call RollbackSQLHistory()             '0件だった場合、追加ユーザー条件をdel
@@ -644,14 +644,14 @@ Partial Public Class frmMain
                                         NodeName = NodeName & STR_TREEORSEP
                                     End If
                                 Next i
-                                If bFind Then
+                                If bNot Then
                                     NodeName = STR_TREENOT & NodeName & ")"
                                 End If
 
                                 'ノード名下に同じものがある場合はスルーする
                                 If True = IsExistSearchTree(">" & NodeName) Then Exit Sub
 
-                                If JKMondaiNaiyou(3, sBunruiKensaku, bFind) Then
+                                If JKMondaiNaiyou(3, sBunruiKensaku, bNot) Then
                                     Call AddSearchTree(">" & NodeName)    'ＳｅａｒｃｈＴｒｅｅにノード追加
                                 Else
                                     Call RollbackSQLHistory()             '0件だった場合、追加ユーザー条件をdel
@@ -668,14 +668,14 @@ Partial Public Class frmMain
                                 NodeName = NodeName & STR_TREEORSEP
                             End If
                         Next i
-                        If bFind Then
+                        If bNot Then
                             NodeName = STR_TREENOT & NodeName & ")"
                         End If
 
                         'ノード名下に同じものがある場合はスルーする
                         If True = IsExistSearchTree(">" & NodeName) Then Exit Sub
 
-                        If JKMondaiNaiyou(2, sBunruiKensaku, bFind) Then
+                        If JKMondaiNaiyou(2, sBunruiKensaku, bNot) Then
                             Call AddSearchTree(">" & NodeName)    'ＳｅａｒｃｈＴｒｅｅにノード追加
                         Else
                             Call RollbackSQLHistory()             '0件だった場合、追加ユーザー条件をdel
@@ -693,14 +693,14 @@ Partial Public Class frmMain
                         NodeName = NodeName & STR_TREEORSEP
                     End If
                 Next i
-                If bFind Then
+                If bNot Then
                     NodeName = STR_TREENOT & NodeName & ")"
                 End If
 
                 'ノード名下に同じものがある場合はスルーする
                 If True = IsExistSearchTree(">" & NodeName) Then Exit Sub
 
-                If JKMondaiNaiyou(1, sBunruiKensaku, bFind) Then
+                If JKMondaiNaiyou(1, sBunruiKensaku, bNot) Then
                     Call AddSearchTree(">" & NodeName)    'ＳｅａｒｃｈＴｒｅｅにノード追加
                 Else
                     Call RollbackSQLHistory()             '0件だった場合、追加ユーザー条件をdel
@@ -737,23 +737,23 @@ Partial Public Class frmMain
         Try
             Call PlaySound("Click4.wav")
 
-            Dim iBunruiCode() As String
-            ReDim iBunruiCode(UBound(sWord))
+            Dim sBunruiCode() As String
+            ReDim sBunruiCode(UBound(sWord))
             Dim sSql As String
             ' Every selected name is turned into its BunruiCode. A name with no row throws at
             ' Rows(0), the Catch below takes over, and the function returns 0 without calling
             ' MakeJokenBunrui.
-            For i = LBound(iBunruiCode) To UBound(iBunruiCode)
+            For i = LBound(sBunruiCode) To UBound(sBunruiCode)
                 sSql = "SELECT BunruiCode "
                 sSql = sSql & "FROM BunruiIndex "
                 sSql = sSql & "WHERE BunruiName2 = '" & Replace(sWord(i), "'", "''") & "'"
                 DT_WORK = GetDataTable(sSql)
-                iBunruiCode(i) = DT_WORK.Rows(0).Item(0)
+                sBunruiCode(i) = DT_WORK.Rows(0).Item(0)
             Next i
 
             ' iCase tells MakeJokenBunrui which level the codes belong to: 1 for large, 2 for
             ' middle, 3 for small.
-            Call MakeJokenBunrui(iBunruiCode, iCase, bNot)
+            Call MakeJokenBunrui(sBunruiCode, iCase, bNot)
             JKMondaiNaiyou = GetRecords(Me.grdResult)
             Application.DoEvents()
 
