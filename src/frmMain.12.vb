@@ -591,11 +591,11 @@ Partial Public Class frmMain
     ''' <remarks></remarks>
     Private Sub tvHistory_AfterLabelEdit(sender As Object, e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvHistory.AfterLabelEdit
         Dim nodeTemp As TreeNode
+        Dim sNewFullPath As String
+        Dim sDate As String
+        Dim sOldPath As String
         Dim sNewSetName As String
         Dim sOldSetName As String
-        Dim sOldPath As String
-        Dim sNewPath As String
-        Dim sAddPath As String
         Dim tmpHistoryIndex As HistoryIndex
         Dim sErr As String = ""
 
@@ -605,14 +605,14 @@ Partial Public Class frmMain
             '''Editがキャンセルされた(ESCキー）時は新に編集したラベルは空白になる。
             '''すぐに再編集に入る（F2キーを押すのと同じ動作)にすることで、編集前の名前を表示できる。
             sOldPath = pv_TvnBeforeEditNode.FullPath        '編集された元のPath名
-            ' Despite the name, this is the date text, that is, everything before the first "\".
-            ' For "2012/04/01\SetA" it gives "2012/04/01", and sAddPath below gives "SetA".
-            sOldSetName = Mid(sOldPath, 1, sOldPath.IndexOf("\"))
-            sNewSetName = e.Node.Text   '=VIBの時編集されたタイトル先頭に*がつく"*SetName"  =IVBの時先頭にはなにもない"SetName"
-            sNewPath = e.Label
+            ' This is the date text, that is, everything before the first "\".
+            ' For "2012/04/01\SetA" it gives "2012/04/01", and sOldSetName below gives "SetA".
+            sDate = Mid(sOldPath, 1, sOldPath.IndexOf("\"))
+            sNewFullPath = e.Node.Text   '=VIBの時編集されたタイトル先頭に*がつく"*SetName"  =IVBの時先頭にはなにもない"SetName"
+            sNewSetName = e.Label
 
             '''新しいSetNameが空白だった場合＝Editが ESC でキャンセルされたとき
-            If Trim(sNewPath) = "" Then
+            If Trim(sNewSetName) = "" Then
                 Try
                     pv_TvnSelectedNode.EndEdit(True)
                 Catch ex As Exception
@@ -622,12 +622,12 @@ Partial Public Class frmMain
             End If
 
             ''新リネームPath
-            sNewSetName = sOldSetName & "\" & sNewPath  '新しいフォルダーフルパス名
+            sNewFullPath = sDate & "\" & sNewSetName  '新しいフォルダーフルパス名
 
             ''同一パスが残っていないかを確認
             For Each nodeTemp In tvHistory.Nodes
                 '== False＝すでに在る..エラー
-                If ActRecursive(nodeTemp, sNewSetName) = False Then
+                If ActRecursive(nodeTemp, sNewFullPath) = False Then
                     ' ActRecursive looks only at the direct children of each date node, so a clash
                     ' means a set with the same name on the same date.
                     MsgBox("同日、同名の名前がすでに登録されています", vbExclamation, "エラー")
@@ -647,11 +647,11 @@ Partial Public Class frmMain
 
             ''Make SQL where conditions
 
-            tmpHistoryIndex.dateDate = CType(sOldSetName, Date)
-            ' Mid is 1-based, so IndexOf + 2 starts just after the first "\". sAddPath is the old
-            ' set name and is passed alongside the new one in sSetName.
-            sAddPath = Mid(sOldPath, sOldPath.IndexOf("\") + 2, Len(sOldPath))
-            tmpHistoryIndex.sSetName = sNewPath
+            tmpHistoryIndex.dateDate = CType(sDate, Date)
+            ' Mid is 1-based, so IndexOf + 2 starts just after the first "\". sOldSetName is
+            ' passed alongside the new one in sSetName.
+            sOldSetName = Mid(sOldPath, sOldPath.IndexOf("\") + 2, Len(sOldPath))
+            tmpHistoryIndex.sSetName = sNewSetName
 
             Try
                 ' The label is committed before the log is updated.
@@ -660,7 +660,7 @@ Partial Public Class frmMain
             End Try
 
             ' When the log keeps the old name, the tree keeps it too.
-            Dim sResult As String = UpdateTestLogIndex(tmpHistoryIndex, sAddPath, sErr)
+            Dim sResult As String = UpdateTestLogIndex(tmpHistoryIndex, sOldSetName, sErr)
             If sResult <> "" Then
                 e.CancelEdit = True
                 MessageBox.Show("frmMain:tvHistory_AfterLabelEdit：" & sResult & vbNewLine & sErr, "Error",
