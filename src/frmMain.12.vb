@@ -214,7 +214,7 @@ Partial Public Class frmMain
         Dim iOldTestID As Integer
 
         Dim sOLDDate As String
-        Dim sOLDMond As String
+        Dim sCurDate As String
         Dim sResult As String
         Dim sErr As String = ""
 
@@ -247,12 +247,12 @@ Partial Public Class frmMain
                 ' Grouping compares each record only with the previous one, so tmpHistoryIndex
                 ' must arrive sorted by date and then by TestID. Otherwise the same date or set
                 ' appears as several nodes.
-                sOLDMond = tmpHistoryIndex(iTestIDIDX).dateDate.ToString("yyyy/MM/dd")
+                sCurDate = tmpHistoryIndex(iTestIDIDX).dateDate.ToString("yyyy/MM/dd")
                 ''日付かTestIDが変わったらNode追加
-                If sOLDDate <> sOLDMond Then
+                If sOLDDate <> sCurDate Then
                     ''初日
-                    tvHistory.Nodes.Add(sOLDMond)
-                    sOLDDate = sOLDMond
+                    tvHistory.Nodes.Add(sCurDate)
+                    sOLDDate = sCurDate
                     ' iYMDIDX and iMondaiIDX always point at the node added last, because nodes
                     ' are only ever appended.
                     iYMDIDX = iYMDIDX + 1
