@@ -82,7 +82,7 @@ Partial Public Class frmMain
             If iLevel > 0 Then
                 ' sTypeWk is the first path segment, the text before the first backslash; a
                 ' top-level selection uses the whole path.
-                sTypeWk = Mid(sTvFullpath, 1, CInt(sTvFullpath.IndexOf("\")))
+                sTypeWk = Mid(sTvFullpath, 1, sTvFullpath.IndexOf("\"))
             Else
                 sTypeWk = sTvFullpath
             End If
