@@ -64,13 +64,13 @@ Partial Public Class frmMain
             Dim aryTvNode() As TreeNode = Nothing
             Dim tvNodeWk As TreeNode
             Dim tvSubNodeWk As TreeNode
-            Dim sTypeWk As String
             Dim sDateWk As String
-            Dim sLogFile As String = ""
+            Dim sFileNoWk As String
+            Dim sErrMsg As String = ""
             Dim sResult As String
             Dim sTvFullpath As String
             Dim iLevel As Integer
-            Dim sItemWk As String
+            Dim sSetNameWk As String
 
             If vbCancel = MsgBox("指定した履歴を削除してよろしいですか？", vbOKCancel + vbQuestion, "確認") Then
                 Exit Sub
@@ -80,11 +80,11 @@ Partial Public Class frmMain
             iLevel = GetNodeLevel(sTvFullpath)
 
             If iLevel > 0 Then
-                ' sTypeWk is the first path segment, the text before the first backslash; a
+                ' sDateWk is the first path segment, the text before the first backslash; a
                 ' top-level selection uses the whole path.
-                sTypeWk = Mid(sTvFullpath, 1, sTvFullpath.IndexOf("\"))
+                sDateWk = Mid(sTvFullpath, 1, sTvFullpath.IndexOf("\"))
             Else
-                sTypeWk = sTvFullpath
+                sDateWk = sTvFullpath
             End If
 
             ' Level 0 deletes every grandchild of the selected node, level 1 every child, and
@@ -97,13 +97,13 @@ Partial Public Class frmMain
                     For Each tvSubNodeWk In tvNodeWk.Nodes
                         iCount += 1
                         sTvFullpath = tvSubNodeWk.FullPath
-                        sDateWk = GetNodeItem(sTvFullpath, 2)
+                        sFileNoWk = GetNodeItem(sTvFullpath, 2)
                         ' Takes 7 characters starting 13 from the end of item 2 of the path, e.g.
                         ' a 20-character item gives Substring(7, 7). An item shorter than 13
                         ' characters throws and ends up in the Catch.
-                        sDateWk = sDateWk.Substring(Len(sDateWk) - 13, 7)
-                        sItemWk = GetNodeItem(sTvFullpath, 1)
-                        sResult = DeleteTestLogIndex(sTypeWk, sDateWk, sItemWk, sLogFile)
+                        sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
+                        sSetNameWk = GetNodeItem(sTvFullpath, 1)
+                        sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
                         ' The first failure stops the whole delete; entries already deleted in
                         ' this run stay in the tree until it is rebuilt.
                         If sResult <> "" Then
@@ -124,10 +124,10 @@ Partial Public Class frmMain
                 For Each tvSubNodeWk In pv_TvnSelectedNode.Nodes
                     iCount += 1
                     sTvFullpath = tvSubNodeWk.FullPath
-                    sDateWk = GetNodeItem(sTvFullpath, 2)
-                    sDateWk = sDateWk.Substring(Len(sDateWk) - 13, 7)
-                    sItemWk = GetNodeItem(sTvFullpath, 1)
-                    sResult = DeleteTestLogIndex(sTypeWk, sDateWk, sItemWk, sLogFile)
+                    sFileNoWk = GetNodeItem(sTvFullpath, 2)
+                    sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
+                    sSetNameWk = GetNodeItem(sTvFullpath, 1)
+                    sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
                     If sResult <> "" Then
                         MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
                         Exit Sub
@@ -139,11 +139,11 @@ Partial Public Class frmMain
                     aryTvNode(index).Remove()
                 Next
             ElseIf iLevel = 2 Then  '記録ノード選択時
-                sDateWk = GetNodeItem(sTvFullpath, 2)
-                sDateWk = sDateWk.Substring(Len(sDateWk) - 13, 7)
-                sItemWk = GetNodeItem(sTvFullpath, 1)
+                sFileNoWk = GetNodeItem(sTvFullpath, 2)
+                sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
+                sSetNameWk = GetNodeItem(sTvFullpath, 1)
 
-                sResult = DeleteTestLogIndex(sTypeWk, sDateWk, sItemWk, sLogFile)
+                sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
 
                 If sResult <> "" Then
                     MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
