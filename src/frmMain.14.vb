@@ -196,7 +196,7 @@ Partial Public Class frmMain
         lblRecords.Text = dt.Rows.Count
     End Sub
 
-    Private Sub AllRowCheckControl(ByVal bFlg As Boolean)
+    Private Sub AllRowCheckControl(ByVal bChecked As Boolean)
         Dim iRow As Integer
         Dim iCount As Integer
 
@@ -214,7 +214,7 @@ Partial Public Class frmMain
             ' Every row, filtered or not, gets the same flag; an empty table leaves the loop
             ' unrun.
             For iRow = 0 To iCount - 1
-                dt.Rows(iRow)(pb_sMappingNameTbl(0)) = bFlg
+                dt.Rows(iRow)(pb_sMappingNameTbl(0)) = bChecked
             Next
             ' Rebinding under the same table name as the style makes the grid show the new check
             ' values.
@@ -260,19 +260,19 @@ Partial Public Class frmMain
     End Function
 
     Private Sub btnMoveFirst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveFirst.Click
-        Dim idg As Integer
+        Dim iRowCurs As Integer
         Dim iRowCount As Integer
 
         ActiveControl = txtDummy
         Application.DoEvents()
         Try
             iRowCount = GetRecordsCount(grdResult)
-            idg = grdResult.CurrentCell.RowNumber
+            iRowCurs = grdResult.CurrentCell.RowNumber
             ' First and Prev act only when rows exist and the current row is not already row 0.
-            If (0 < iRowCount) And (0 < idg) Then
+            If (0 < iRowCount) And (0 < iRowCurs) Then
                 PlaySound("Click4.wav")
                 ' The old row is unselected before moving so its highlight does not stay behind.
-                grdResult.UnSelect(idg)
+                grdResult.UnSelect(iRowCurs)
                 grdResult.CurrentRowIndex = 0
             End If
             ' Called even when no move happened, so focus and preview are refreshed on every
@@ -284,17 +284,17 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnMovePrev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMovePrev.Click
-        Dim idg As Integer
+        Dim iRowCurs As Integer
         Dim iRowCount As Integer
 
         ActiveControl = txtDummy
         Application.DoEvents()
         Try
             iRowCount = GetRecordsCount(grdResult)
-            idg = grdResult.CurrentCell.RowNumber
-            If (0 < iRowCount) And (0 < idg) Then
+            iRowCurs = grdResult.CurrentCell.RowNumber
+            If (0 < iRowCount) And (0 < iRowCurs) Then
                 PlaySound("Click4.wav")
-                grdResult.UnSelect(idg)
+                grdResult.UnSelect(iRowCurs)
                 grdResult.CurrentRowIndex -= 1
             End If
             Call grdResultActive()
@@ -304,18 +304,18 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnMoveLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveLast.Click
-        Dim idg As Integer
+        Dim iRowCurs As Integer
         Dim iRowCount As Integer
 
         ActiveControl = txtDummy
         Application.DoEvents()
         Try
             iRowCount = GetRecordsCount(grdResult)
-            idg = grdResult.CurrentCell.RowNumber
+            iRowCurs = grdResult.CurrentCell.RowNumber
             ' Last and Next act only below the last row; with 10 rows, row 9 stays put.
-            If (0 < iRowCount) And (idg < (iRowCount - 1)) Then
+            If (0 < iRowCount) And (iRowCurs < (iRowCount - 1)) Then
                 PlaySound("Click4.wav")
-                grdResult.UnSelect(idg)
+                grdResult.UnSelect(iRowCurs)
                 grdResult.CurrentRowIndex = iRowCount - 1
             End If
             Call grdResultActive()
@@ -325,17 +325,17 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnMoveNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveNext.Click
-        Dim idg As Integer
+        Dim iRowCurs As Integer
         Dim iRowCount As Integer
 
         ActiveControl = txtDummy
         Application.DoEvents()
         Try
             iRowCount = GetRecordsCount(grdResult)
-            idg = grdResult.CurrentCell.RowNumber
-            If (0 < iRowCount) And (idg < (iRowCount - 1)) Then
+            iRowCurs = grdResult.CurrentCell.RowNumber
+            If (0 < iRowCount) And (iRowCurs < (iRowCount - 1)) Then
                 PlaySound("Click4.wav")
-                grdResult.UnSelect(idg)
+                grdResult.UnSelect(iRowCurs)
                 grdResult.CurrentRowIndex += 1
             End If
             Call grdResultActive()
@@ -352,8 +352,8 @@ Partial Public Class frmMain
         Dim iCol As Integer
         Dim iRowCount As Integer
         Dim iRowCurs As Integer
-        Dim bDisable As Boolean
-        Dim bFlg As Boolean
+        Dim bEnable As Boolean
+        Dim bAllCheckMenu As Boolean
 
         Try
             iRowCount = GetRecordsCount(grdResult)
@@ -369,27 +369,27 @@ Partial Public Class frmMain
             iRowCount = GetRecordsCount(grdResult)
             Select Case e.Button
                 Case Windows.Forms.MouseButtons.Right
-                    bFlg = False
+                    bAllCheckMenu = False
                     If CInt(pv_sDropDownRow) = -1 Then
                         ' Right-click outside any row leaves the single-row menu items disabled.
-                        bDisable = False
+                        bEnable = False
                     Else
                         ' On the row header, Shift or Ctrl, or an existing multi-selection,
                         ' switches the menu to the all-check items; otherwise UnselectedResult is
                         ' called for the clicked row before it becomes current.
                         If CInt(pv_sDropDownCol) = -1 Then
                             If My.Computer.Keyboard.ShiftKeyDown = True OrElse My.Computer.Keyboard.CtrlKeyDown = True Then
-                                bFlg = True
+                                bAllCheckMenu = True
                             Else
                                 If IsMultiSelectedResult() = True Then
-                                    bFlg = True
+                                    bAllCheckMenu = True
                                 Else
                                     UnselectedResult(CInt(pv_sDropDownRow))
                                 End If
                             End If
                         End If
 
-                        bDisable = Trim(pb_typSubject.sTestDocDir <> "")
+                        bEnable = Trim(pb_typSubject.sTestDocDir <> "")
                         With grdResult
                             ' The clicked row becomes current so the context menu acts on the row
                             ' under the mouse.
@@ -400,7 +400,7 @@ Partial Public Class frmMain
 
                     ' Exactly one menu set is visible: the all-check pair, or the single-row
                     ' items.
-                    If bFlg = True Then
+                    If bAllCheckMenu = True Then
                         conMenuResult_TrayIn.Visible = False
                         conMenuResult_CheckOn.Visible = False
                         conMenuResult_CheckOff.Visible = False
@@ -421,13 +421,13 @@ Partial Public Class frmMain
                         conMenuResult_AllCheckOn.Visible = False
                         conMenuResult_AllCheckOff.Visible = False
 
-                        conMenuResult_TrayIn.Enabled = bDisable
-                        conMenuResult_CheckOn.Enabled = bDisable
-                        conMenuResult_CheckOff.Enabled = bDisable
-                        conMenuResult_PDF.Enabled = bDisable
-                        conMenuResult_Text.Enabled = bDisable
-                        conMenuResult_WpAll.Enabled = bDisable
-                        conMenuResult_WpAns.Enabled = bDisable
+                        conMenuResult_TrayIn.Enabled = bEnable
+                        conMenuResult_CheckOn.Enabled = bEnable
+                        conMenuResult_CheckOff.Enabled = bEnable
+                        conMenuResult_PDF.Enabled = bEnable
+                        conMenuResult_Text.Enabled = bEnable
+                        conMenuResult_WpAll.Enabled = bEnable
+                        conMenuResult_WpAns.Enabled = bEnable
                     End If
 
                 Case Windows.Forms.MouseButtons.Left
