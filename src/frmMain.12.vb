@@ -27,29 +27,29 @@ Partial Public Class frmMain
 
         Application.DoEvents()
 
-        bNendo(25) = CType(chkJKNendo2012.Checked, Boolean)
-        bNendo(24) = CType(chkJKNendo2011.Checked, Boolean)
-        bNendo(23) = CType(chkJKNendo2010.Checked, Boolean)
-        bNendo(22) = CType(chkJKNendo2009.Checked, Boolean)
-        bNendo(21) = CType(chkJKNendo2008.Checked, Boolean)
-        bNendo(20) = CType(chkJKNendo2007.Checked, Boolean)
-        bNendo(19) = CType(chkJKNendo2006.Checked, Boolean)
-        bNendo(18) = CType(chkJKNendo2005.Checked, Boolean)
-        bNendo(17) = CType(chkJKNendo2004.Checked, Boolean)
-        bNendo(16) = CType(chkJKNendo2003.Checked, Boolean)
-        bNendo(15) = CType(chkJKNendo2002.Checked, Boolean)
-        bNendo(14) = CType(chkJKNendo2001.Checked, Boolean)
-        bNendo(13) = CType(chkJKNendo2000.Checked, Boolean)
-        bNendo(12) = CType(chkJKNendo1999.Checked, Boolean)
-        bNendo(11) = CType(chkJKNendo1998.Checked, Boolean)
-        bNendo(10) = CType(chkJKNendo1997.Checked, Boolean)
-        bNendo(9) = CType(chkJKNendo1996.Checked, Boolean)
-        bNendo(8) = CType(chkJKNendo1995.Checked, Boolean)
-        bNendo(7) = CType(chkJKNendo1994.Checked, Boolean)
-        bNendo(6) = CType(chkJKNendo1993.Checked, Boolean)
-        bNendo(5) = CType(chkJKNendo1992.Checked, Boolean)
-        bNendo(4) = CType(chkJKNendo1991.Checked, Boolean)
-        bNendo(3) = CType(chkJKNendo1990.Checked, Boolean)
+        bNendo(25) = chkJKNendo2012.Checked
+        bNendo(24) = chkJKNendo2011.Checked
+        bNendo(23) = chkJKNendo2010.Checked
+        bNendo(22) = chkJKNendo2009.Checked
+        bNendo(21) = chkJKNendo2008.Checked
+        bNendo(20) = chkJKNendo2007.Checked
+        bNendo(19) = chkJKNendo2006.Checked
+        bNendo(18) = chkJKNendo2005.Checked
+        bNendo(17) = chkJKNendo2004.Checked
+        bNendo(16) = chkJKNendo2003.Checked
+        bNendo(15) = chkJKNendo2002.Checked
+        bNendo(14) = chkJKNendo2001.Checked
+        bNendo(13) = chkJKNendo2000.Checked
+        bNendo(12) = chkJKNendo1999.Checked
+        bNendo(11) = chkJKNendo1998.Checked
+        bNendo(10) = chkJKNendo1997.Checked
+        bNendo(9) = chkJKNendo1996.Checked
+        bNendo(8) = chkJKNendo1995.Checked
+        bNendo(7) = chkJKNendo1994.Checked
+        bNendo(6) = chkJKNendo1993.Checked
+        bNendo(5) = chkJKNendo1992.Checked
+        bNendo(4) = chkJKNendo1991.Checked
+        bNendo(3) = chkJKNendo1990.Checked
         bNendo(2) = False
         bNendo(1) = False
         bNendo(0) = False
@@ -214,7 +214,7 @@ Partial Public Class frmMain
         Dim iOldTestID As Integer
 
         Dim sOLDDate As String
-        Dim sOLDMond As String
+        Dim sCurDate As String
         Dim sResult As String
         Dim sErr As String = ""
 
@@ -247,12 +247,12 @@ Partial Public Class frmMain
                 ' Grouping compares each record only with the previous one, so tmpHistoryIndex
                 ' must arrive sorted by date and then by TestID. Otherwise the same date or set
                 ' appears as several nodes.
-                sOLDMond = tmpHistoryIndex(iTestIDIDX).dateDate.ToString("yyyy/MM/dd")
+                sCurDate = tmpHistoryIndex(iTestIDIDX).dateDate.ToString("yyyy/MM/dd")
                 ''日付かTestIDが変わったらNode追加
-                If sOLDDate <> sOLDMond Then
+                If sOLDDate <> sCurDate Then
                     ''初日
-                    tvHistory.Nodes.Add(sOLDMond)
-                    sOLDDate = sOLDMond
+                    tvHistory.Nodes.Add(sCurDate)
+                    sOLDDate = sCurDate
                     ' iYMDIDX and iMondaiIDX always point at the node added last, because nodes
                     ' are only ever appended.
                     iYMDIDX = iYMDIDX + 1
@@ -591,11 +591,11 @@ Partial Public Class frmMain
     ''' <remarks></remarks>
     Private Sub tvHistory_AfterLabelEdit(sender As Object, e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvHistory.AfterLabelEdit
         Dim nodeTemp As TreeNode
+        Dim sNewFullPath As String
+        Dim sDate As String
+        Dim sOldPath As String
         Dim sNewSetName As String
         Dim sOldSetName As String
-        Dim sOldPath As String
-        Dim sNewPath As String
-        Dim sAddPath As String
         Dim tmpHistoryIndex As HistoryIndex
         Dim sErr As String = ""
 
@@ -605,14 +605,14 @@ Partial Public Class frmMain
             '''Editがキャンセルされた(ESCキー）時は新に編集したラベルは空白になる。
             '''すぐに再編集に入る（F2キーを押すのと同じ動作)にすることで、編集前の名前を表示できる。
             sOldPath = pv_TvnBeforeEditNode.FullPath        '編集された元のPath名
-            ' Despite the name, this is the date text, that is, everything before the first "\".
-            ' For "2012/04/01\SetA" it gives "2012/04/01", and sAddPath below gives "SetA".
-            sOldSetName = Mid(sOldPath, 1, sOldPath.IndexOf("\"))
-            sNewSetName = e.Node.Text   '=VIBの時編集されたタイトル先頭に*がつく"*SetName"  =IVBの時先頭にはなにもない"SetName"
-            sNewPath = e.Label
+            ' This is the date text, that is, everything before the first "\".
+            ' For "2012/04/01\SetA" it gives "2012/04/01", and sOldSetName below gives "SetA".
+            sDate = Mid(sOldPath, 1, sOldPath.IndexOf("\"))
+            sNewFullPath = e.Node.Text   '=VIBの時編集されたタイトル先頭に*がつく"*SetName"  =IVBの時先頭にはなにもない"SetName"
+            sNewSetName = e.Label
 
             '''新しいSetNameが空白だった場合＝Editが ESC でキャンセルされたとき
-            If Trim(sNewPath) = "" Then
+            If Trim(sNewSetName) = "" Then
                 Try
                     pv_TvnSelectedNode.EndEdit(True)
                 Catch ex As Exception
@@ -622,12 +622,12 @@ Partial Public Class frmMain
             End If
 
             ''新リネームPath
-            sNewSetName = sOldSetName & "\" & sNewPath  '新しいフォルダーフルパス名
+            sNewFullPath = sDate & "\" & sNewSetName  '新しいフォルダーフルパス名
 
             ''同一パスが残っていないかを確認
             For Each nodeTemp In tvHistory.Nodes
                 '== False＝すでに在る..エラー
-                If ActRecursive(nodeTemp, sNewSetName) = False Then
+                If ActRecursive(nodeTemp, sNewFullPath) = False Then
                     ' ActRecursive looks only at the direct children of each date node, so a clash
                     ' means a set with the same name on the same date.
                     MsgBox("同日、同名の名前がすでに登録されています", vbExclamation, "エラー")
@@ -647,11 +647,11 @@ Partial Public Class frmMain
 
             ''Make SQL where conditions
 
-            tmpHistoryIndex.dateDate = CType(sOldSetName, Date)
-            ' Mid is 1-based, so IndexOf + 2 starts just after the first "\". sAddPath is the old
-            ' set name and is passed alongside the new one in sSetName.
-            sAddPath = Mid(sOldPath, sOldPath.IndexOf("\") + 2, Len(sOldPath))
-            tmpHistoryIndex.sSetName = sNewPath
+            tmpHistoryIndex.dateDate = CType(sDate, Date)
+            ' Mid is 1-based, so IndexOf + 2 starts just after the first "\". sOldSetName is
+            ' passed alongside the new one in sSetName.
+            sOldSetName = Mid(sOldPath, sOldPath.IndexOf("\") + 2, Len(sOldPath))
+            tmpHistoryIndex.sSetName = sNewSetName
 
             Try
                 ' The label is committed before the log is updated.
@@ -660,7 +660,7 @@ Partial Public Class frmMain
             End Try
 
             ' When the log keeps the old name, the tree keeps it too.
-            Dim sResult As String = UpdateTestLogIndex(tmpHistoryIndex, sAddPath, sErr)
+            Dim sResult As String = UpdateTestLogIndex(tmpHistoryIndex, sOldSetName, sErr)
             If sResult <> "" Then
                 e.CancelEdit = True
                 MessageBox.Show("frmMain:tvHistory_AfterLabelEdit：" & sResult & vbNewLine & sErr, "Error",
