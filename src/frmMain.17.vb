@@ -487,7 +487,7 @@ Partial Public Class frmMain
             End Select
 
             Dim sMemory As String
-            Dim sMemory2 As String
+            Dim sSQL As String
             Dim sFileID As String = ""
             Dim sMondaiID As String = ""
             ' Quotes are doubled here and undone before the value is bound. The parameter
@@ -500,7 +500,7 @@ Partial Public Class frmMain
             End If
             ' The WHERE clause has no DaimonNo, so every MainIndex row sharing this FileID and
             ' MondaiID gets the same memo. The grid sync below matches rows on the same two keys.
-            sMemory2 = "UPDATE MainIndex SET MainMemo=? "
+            sSQL = "UPDATE MainIndex SET MainMemo=? "
             Select Case pv_iActiveGrid
                 Case 0
                     ' Grid columns 10 and 11 supply FileID and MondaiID for the WHERE clause.
@@ -510,14 +510,14 @@ Partial Public Class frmMain
                     sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
                     sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
             End Select
-            sMemory2 = sMemory2 & "WHERE FileID=?"
-            sMemory2 = sMemory2 & " AND MondaiID=?"
+            sSQL = sSQL & "WHERE FileID=?"
+            sSQL = sSQL & " AND MondaiID=?"
 
             oFileDB.ConnectionString = CreateDBConnStr()
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sMemory2, oFileDB)
+            colDB = New OleDb.OleDbCommand(sSQL, oFileDB)
             colDB.Parameters.AddWithValue("MainMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
             colDB.Parameters.AddWithValue("FileID", sFileID)
             colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
@@ -605,7 +605,7 @@ Partial Public Class frmMain
             End Select
 
             Dim sMemory As String
-            Dim sMemory2 As String
+            Dim sSQL As String
             Dim sFileID As String = ""
             Dim sMondaiID As String = ""
             sMemory = Replace(Trim(txtKaniHyouji.Text), "'", "''", 1, -1, CompareMethod.Text)
@@ -614,7 +614,7 @@ Partial Public Class frmMain
             End If
             ' This handler writes only to the database. The grid tables are not updated here,
             ' unlike the memo handler.
-            sMemory2 = "UPDATE MainIndex SET ExamText=? "
+            sSQL = "UPDATE MainIndex SET ExamText=? "
             Select Case pv_iActiveGrid
                 Case 0
                     sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
@@ -623,14 +623,14 @@ Partial Public Class frmMain
                     sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
                     sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
             End Select
-            sMemory2 = sMemory2 & "WHERE FileID=?"
-            sMemory2 = sMemory2 & " AND MondaiID=?"
+            sSQL = sSQL & "WHERE FileID=?"
+            sSQL = sSQL & " AND MondaiID=?"
 
             oFileDB.ConnectionString = CreateDBConnStr()
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sMemory2, oFileDB)
+            colDB = New OleDb.OleDbCommand(sSQL, oFileDB)
             ' The value bound is the trimmed text, or a single space if the box was empty.
             colDB.Parameters.AddWithValue("ExamText", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
             colDB.Parameters.AddWithValue("FileID", sFileID)
@@ -669,7 +669,7 @@ Partial Public Class frmMain
             End Select
 
             Dim sMemory As String
-            Dim sMemory2 As String
+            Dim sSQL As String
             Dim sFileID As String = ""
             Dim sMondaiID As String = ""
             sMemory = Replace(Trim(txtBikou.Text), "'", "''", 1, -1, CompareMethod.Text)
@@ -678,7 +678,7 @@ Partial Public Class frmMain
             End If
             ' This follows the same pattern as the memo handler but targets ExtraMemo. It also
             ' writes only to the database and leaves the grid tables as they are.
-            sMemory2 = "UPDATE MainIndex SET ExtraMemo=? "
+            sSQL = "UPDATE MainIndex SET ExtraMemo=? "
             Select Case pv_iActiveGrid
                 Case 0
                     sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
@@ -687,14 +687,14 @@ Partial Public Class frmMain
                     sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
                     sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
             End Select
-            sMemory2 = sMemory2 & "WHERE FileID=?"
-            sMemory2 = sMemory2 & " AND MondaiID=?"
+            sSQL = sSQL & "WHERE FileID=?"
+            sSQL = sSQL & " AND MondaiID=?"
 
             oFileDB.ConnectionString = CreateDBConnStr()
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sMemory2, oFileDB)
+            colDB = New OleDb.OleDbCommand(sSQL, oFileDB)
             colDB.Parameters.AddWithValue("ExtraMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
             colDB.Parameters.AddWithValue("FileID", sFileID)
             colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
