@@ -461,7 +461,7 @@ Partial Public Class frmMain
     Private Sub txtMemo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMemo.LostFocus
 
         Dim oFileDB As OleDb.OleDbConnection = New OleDb.OleDbConnection()
-        Dim colDB As System.Data.OleDb.OleDbCommand
+        Dim oCmd As System.Data.OleDb.OleDbCommand
 
         Dim iGridRow As Integer     'データグリッドの表示行
         Dim tb1 As DataTable
@@ -517,11 +517,11 @@ Partial Public Class frmMain
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sSQL, oFileDB)
-            colDB.Parameters.AddWithValue("MainMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
-            colDB.Parameters.AddWithValue("FileID", sFileID)
-            colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
-            colDB.ExecuteNonQuery()
+            oCmd = New OleDb.OleDbCommand(sSQL, oFileDB)
+            oCmd.Parameters.AddWithValue("MainMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
+            oCmd.Parameters.AddWithValue("FileID", sFileID)
+            oCmd.Parameters.AddWithValue("MondaiID", sMondaiID)
+            oCmd.ExecuteNonQuery()
 
             oFileDB.Close()
             Me.SuspendLayout()
@@ -585,7 +585,7 @@ Partial Public Class frmMain
 
 
         Dim oFileDB As OleDb.OleDbConnection = New OleDb.OleDbConnection()
-        Dim colDB As System.Data.OleDb.OleDbCommand
+        Dim oCmd As System.Data.OleDb.OleDbCommand
 
         Dim iGridRow As Integer     'データグリッドの表示行
 
@@ -630,12 +630,12 @@ Partial Public Class frmMain
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sSQL, oFileDB)
+            oCmd = New OleDb.OleDbCommand(sSQL, oFileDB)
             ' The value bound is the trimmed text, or a single space if the box was empty.
-            colDB.Parameters.AddWithValue("ExamText", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
-            colDB.Parameters.AddWithValue("FileID", sFileID)
-            colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
-            colDB.ExecuteNonQuery()
+            oCmd.Parameters.AddWithValue("ExamText", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
+            oCmd.Parameters.AddWithValue("FileID", sFileID)
+            oCmd.Parameters.AddWithValue("MondaiID", sMondaiID)
+            oCmd.ExecuteNonQuery()
 
             oFileDB.Close()
 
@@ -649,7 +649,7 @@ Partial Public Class frmMain
     Private Sub txtBikou_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBikou.LostFocus
 
         Dim oFileDB As OleDb.OleDbConnection = New OleDb.OleDbConnection()
-        Dim colDB As System.Data.OleDb.OleDbCommand
+        Dim oCmd As System.Data.OleDb.OleDbCommand
 
         Dim iGridRow As Integer     'データグリッドの表示行
 
@@ -694,11 +694,11 @@ Partial Public Class frmMain
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sSQL, oFileDB)
-            colDB.Parameters.AddWithValue("ExtraMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
-            colDB.Parameters.AddWithValue("FileID", sFileID)
-            colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
-            colDB.ExecuteNonQuery()
+            oCmd = New OleDb.OleDbCommand(sSQL, oFileDB)
+            oCmd.Parameters.AddWithValue("ExtraMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
+            oCmd.Parameters.AddWithValue("FileID", sFileID)
+            oCmd.Parameters.AddWithValue("MondaiID", sMondaiID)
+            oCmd.ExecuteNonQuery()
 
             oFileDB.Close()
 
