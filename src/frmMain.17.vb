@@ -464,8 +464,8 @@ Partial Public Class frmMain
         Dim oCmd As System.Data.OleDb.OleDbCommand
 
         Dim iGridRow As Integer     'データグリッドの表示行
-        Dim tb1 As DataTable
-        Dim tb2 As DataTable
+        Dim dt_Result As DataTable
+        Dim dt_Wel As DataTable
         Dim iRow As Integer         'iGridRow　データグリッドの表示行
 
         ' A locked box is never written back.
@@ -527,32 +527,32 @@ Partial Public Class frmMain
             Me.SuspendLayout()
 
             ' Both grids must be bound to a DataSet, and DataMember names the table inside it.
-            tb1 = CType(grdResult.DataSource, DataSet).Tables(grdResult.DataMember)
-            tb2 = CType(grdWel.DataSource, DataSet).Tables(grdWel.DataMember)
+            dt_Result = CType(grdResult.DataSource, DataSet).Tables(grdResult.DataMember)
+            dt_Wel = CType(grdWel.DataSource, DataSet).Tables(grdWel.DataMember)
 
             Select Case pv_iActiveGrid
                 Case 0
                     ' The result grid may be sorted: the table's row is the one the grid shows at iGridRow.
-                    iGridRow = tb1.Rows.IndexOf(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List(iGridRow).Row)
+                    iGridRow = dt_Result.Rows.IndexOf(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List(iGridRow).Row)
                     ' Column pb_sMappingNameTbl(3) holds the memo. Columns 10 and 11 hold the keys
                     ' used to find the same question in the other grid.
-                    tb1.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                     '連動するウェルカム検索に更新内容を反映させる
-                    For iRow = 0 To tb2.Rows.Count - 1
+                    For iRow = 0 To dt_Wel.Rows.Count - 1
                         ' A question may appear in both grids. Every matching row in the other
                         ' table gets the new memo, so both grids stay consistent without a reload.
-                        If tb2.Rows(iRow).Item(pb_sMappingNameTbl(10)) = tb1.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
-                            tb2.Rows(iRow).Item(pb_sMappingNameTbl(11)) = tb1.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
-                            tb2.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                        If dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(10)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
+                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(11)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
+                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                         End If
                     Next
                 Case 1
-                    tb2.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                     '連動する検索結果検索に更新内容を反映させる
-                    For iRow = 0 To tb1.Rows.Count - 1
-                        If tb1.Rows(iRow).Item(pb_sMappingNameTbl(10)) = tb2.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
-                            tb1.Rows(iRow).Item(pb_sMappingNameTbl(11)) = tb2.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
-                            tb1.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    For iRow = 0 To dt_Result.Rows.Count - 1
+                        If dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(10)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
+                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(11)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
+                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                         End If
                     Next
             End Select
