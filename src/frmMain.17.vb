@@ -143,7 +143,7 @@ Partial Public Class frmMain
         Dim bExist_Info As Boolean = False      '属性見出しの存在チェック
         Dim bExist_PDF As Boolean = False       'PDFファイルの存在チェック
         Dim bExist_Ans As Boolean = False       '解答ファイルの存在チェック
-        Dim btnListenSound_Exist As Boolean = False '音声/動画参照ボタンの存在チェック（2016/6/9)
+        Dim bExist_Sound As Boolean = False '音声/動画参照ボタンの存在チェック（2016/6/9)
 
         Dim sFileID As String = ""  ' ファイルID
         Dim sMondaiID As String = ""    ' 問題ID
@@ -329,7 +329,7 @@ Partial Public Class frmMain
                 btnListenSound.Visible = False
                 If btnListenSound.Visible Then
                     'getボタンの表示
-                    btnListenSound_Exist = OpenFileSound(grdData, False)    'True:音声ファイルが存在していればTrue
+                    bExist_Sound = OpenFileSound(grdData, False)    'True:音声ファイルが存在していればTrue
                 End If
                 'PDFボタン
                 bExist_PDF = OpenFilePDF(grdData, False)    'True:PDFファイルが存在していればTrue
@@ -351,12 +351,12 @@ Partial Public Class frmMain
                 'Getボタン
                 With btnListenSound
                     If .Visible Then
-                        If btnListenSound_Exist Then
+                        If bExist_Sound Then
                             .BackgroundImage = imgListenSound.Images(1)
                         Else
                             .BackgroundImage = imgListenSound.Images(0)
                         End If
-                        .Enabled = btnListenSound_Exist
+                        .Enabled = bExist_Sound
                     End If
                 End With
                 'PDFボタン
@@ -426,7 +426,7 @@ Partial Public Class frmMain
                 End With
 
                 'Getボタン（メニュー）
-                MenuEOpenSound.Enabled = btnListenSound_Exist
+                MenuEOpenSound.Enabled = bExist_Sound
                 'Pdfボタン（メニュー）
                 MenuEEditPDF.Enabled = bExist_PDF
                 'Textボタン（メニュー）
