@@ -451,9 +451,7 @@ Partial Public Class frmMain
 
         PlaySound("Type.wav")
 
-        Dim pb As Button = Me.btnLockKaniHyouji
-
-        With pb
+        With Me.btnLockKaniHyouji
             ' The text box's ReadOnly flag is the only state being toggled. Image 1 with a light
             ' yellow background marks the field as editable; image 0 with white marks it
             ' read-only. imgLockText must therefore hold at least two images.
@@ -479,9 +477,7 @@ Partial Public Class frmMain
 
         PlaySound("Type.wav")
 
-        Dim pb As Button = Me.btnLockBikou
-
-        With pb
+        With Me.btnLockBikou
             ' Same toggle as for txtKaniHyouji, applied to txtBikou.
             If Me.txtBikou.ReadOnly Then
                 .BackgroundImage = Me.imgLockText.Images(1)
@@ -504,9 +500,7 @@ Partial Public Class frmMain
         Application.DoEvents()
         PlaySound("Type.wav")
 
-        Dim pb As Button = Me.btnLockMemo
-
-        With pb
+        With Me.btnLockMemo
             ' Same toggle as for txtKaniHyouji, applied to txtMemo.
             If Me.txtMemo.ReadOnly Then
                 .BackgroundImage = Me.imgLockText.Images(1)
