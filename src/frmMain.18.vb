@@ -218,7 +218,7 @@ Partial Public Class frmMain
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
                 ' The row count comes from the binding context of the grid's data source and
                 ' member. With zero records no loop runs and the result is False.
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' This returns True as soon as any two rows are selected. For example, with rows 2
                 ' and 5 selected, it stops at itr = 2, itr2 = 5.
@@ -255,7 +255,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 For itr As Integer = 0 To recordQty - 1
                     If .IsSelected(itr) Then
@@ -291,7 +291,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' The two loops together skip exactly iRowIndex. For example, with iRowIndex = 3
                 ' and six records, rows 0–2 and 4–5 are checked.
@@ -333,7 +333,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 For itr As Integer = 0 To iRowIndex - 1
                     If .IsSelected(itr) Then
@@ -375,7 +375,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' Every row except iRowIndex is unselected. Row iRowIndex keeps whatever state it
                 ' had and is not selected here.
