@@ -69,22 +69,22 @@ Partial Public Class frmMain
 #End If
 
                 'Word
-                Dim wb As Object
+                Dim objWord As Object
                 sLine = "■Word" & ControlChars.CrLf
                 Try
                     ' Word is late-bound through CreateObject, so Version and Build are resolved
                     ' at run time. Any exception here is reported as not installed, not only a
                     ' missing Word.
-                    wb = CreateObject("Word.Application")
-                    sLine = sLine + "Version:" + wb.Version.ToString + ControlChars.CrLf
-                    sLine = sLine + "Build:" + wb.Build.ToString + ControlChars.CrLf
+                    objWord = CreateObject("Word.Application")
+                    sLine = sLine + "Version:" + objWord.Version.ToString + ControlChars.CrLf
+                    sLine = sLine + "Build:" + objWord.Build.ToString + ControlChars.CrLf
                     ' Quit closes the Word instance that CreateObject started.
-                    wb.Quit() '終了
+                    objWord.Quit() '終了
                 Catch
                     '見つからなかった時は何もしない
                     sLine = sLine + "未インストール" & ControlChars.CrLf
                 End Try
-                wb = Nothing
+                objWord = Nothing
                 sLine = sLine + ControlChars.CrLf
                 Using sw As New System.IO.StreamWriter(sPath, True, System.Text.Encoding.GetEncoding("shift_jis"))
                     sw.Write(sLine)
