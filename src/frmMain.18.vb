@@ -131,15 +131,15 @@ Partial Public Class frmMain
                 ' GetDrives also lists drives that hold no media. Reading format, label or size
                 ' from such a drive throws, so only ready drives are queried.
                 di = System.IO.DriveInfo.GetDrives()
-                Dim ddd As System.IO.DriveInfo
-                For Each ddd In di
-                    sLine = sLine + ddd.Name
-                    If ddd.IsReady Then
+                Dim objDrive As System.IO.DriveInfo
+                For Each objDrive In di
+                    sLine = sLine + objDrive.Name
+                    If objDrive.IsReady Then
                         ' A drive is rebuilt from the first letter of its name; for example, "C:\"
                         ' becomes "C". cdi is an Object, so its sizes are read late-bound and
                         ' joined with &.
-                        cdi = New System.IO.DriveInfo(ddd.Name.Substring(0, 1))
-                        sLine &= vbTab + ddd.DriveFormat + vbTab + ddd.DriveType.ToString + vbTab + ddd.VolumeLabel + vbTab + _
+                        cdi = New System.IO.DriveInfo(objDrive.Name.Substring(0, 1))
+                        sLine &= vbTab + objDrive.DriveFormat + vbTab + objDrive.DriveType.ToString + vbTab + objDrive.VolumeLabel + vbTab + _
                                 "容量:" & cdi.TotalSize & vbTab & "空き容量:" & cdi.TotalFreeSpace & vbTab & "ユーザの空き容量:" & cdi.AvailableFreeSpace
                     Else
                         sLine = sLine + vbTab + "Not Ready"
