@@ -137,38 +137,38 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub grdWel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdWel.MouseUp
-        Dim iMostDownRow As Integer
-        Dim iMostDownCol As Integer
+        Dim iMouseUpRow As Integer
+        Dim iMouseUpCol As Integer
         Dim hInfo As System.Windows.Forms.DataGrid.HitTestInfo
 
         Try
             If 0 = GetRecordsCount(grdWel) Then Exit Sub
             hInfo = CType(sender, System.Windows.Forms.DataGrid).HitTest(e.X, e.Y)
 
-            iMostDownRow = hInfo.Row
-            iMostDownCol = hInfo.Column
+            iMouseUpRow = hInfo.Row
+            iMouseUpCol = hInfo.Column
             If e.Button <> MouseButtons.Left Then Exit Sub
-            If iMostDownRow < 0 Or pv_iWelMouseDownRow < 0 Then Exit Sub
+            If iMouseUpRow < 0 Or pv_iWelMouseDownRow < 0 Then Exit Sub
 
             ' Releasing on a different row than the press counts as a drag, and those two rows are
             ' passed to SwapRecord. Example: press on row 1, release on row 4.
-            If iMostDownRow <> pv_iWelMouseDownRow Then
-                SwapRecord(pv_iWelMouseDownRow, iMostDownRow, grdWel, UBound(pb_sMappingNameTbl))
+            If iMouseUpRow <> pv_iWelMouseDownRow Then
+                SwapRecord(pv_iWelMouseDownRow, iMouseUpRow, grdWel, UBound(pb_sMappingNameTbl))
 
-                If pv_iWelMouseDownRow <> iMostDownRow Then
+                If pv_iWelMouseDownRow <> iMouseUpRow Then
                     With grdWel
                         .UnSelect(pv_iWelMouseDownRow)
-                        .CurrentRowIndex = iMostDownRow
+                        .CurrentRowIndex = iMouseUpRow
                     End With
                 End If
-            ElseIf 0 = iMostDownCol Then
+            ElseIf 0 = iMouseUpCol Then
                 ' Ticking is allowed only when the test document folder is set. Otherwise the box
                 ' is forced back to False.
                 If Trim(pb_typSubject.sTestDocDir <> "") Then
                     '-------Checkbox
-                    grdWel(iMostDownRow, 0) = Not grdWel(iMostDownRow, 0)
+                    grdWel(iMouseUpRow, 0) = Not grdWel(iMouseUpRow, 0)
                 Else
-                    grdWel(iMostDownRow, 0) = False
+                    grdWel(iMouseUpRow, 0) = False
                 End If
             End If
 
