@@ -237,7 +237,7 @@ Partial Public Class frmMain
     Private Sub InitGridWel()
 
         Dim ts_Wel As DataSet
-        Dim ds_Wel As DataTable
+        Dim dt_Wel As DataTable
         ' One width per tray column. Column 0 is sized from its header text instead, and columns
         ' 10 to 14 are 0 wide, so the duplicate key and the pv_sNowJK value stay hidden.
         Dim ar_iColWid As Integer() = {35, 170, 100, 80, 100, 80, 80, 80, 80, 80, 0, 0, 0, 0, 0}
@@ -254,7 +254,7 @@ Partial Public Class frmMain
                 .RowHeaderWidth = 20
             End With
 
-            ds_Wel = ts_Wel.Tables.Add("t_Wel")
+            dt_Wel = ts_Wel.Tables.Add("t_Wel")
             pt_Wel = New DataGridTableStyle
             pt_Wel.MappingName = "t_Wel"
             pt_Wel.SelectionBackColor = Color.LightGray
@@ -269,10 +269,10 @@ Partial Public Class frmMain
                     p_Col(iCol) = New DataGridBoolColumn
                     ' Column 0 is the Boolean check column that OpenMakeTest reads. All other
                     ' columns are strings.
-                    ds_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.Boolean"))
+                    dt_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.Boolean"))
                 Else
                     p_Col(iCol) = New DataGridTextBoxColumn
-                    ds_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.String"))
+                    dt_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.String"))
                 End If
 
                 p_Col(iCol).MappingName = pb_sMappingNameTbl(iCol)
