@@ -304,7 +304,7 @@ Partial Public Class frmMain
         Dim ii As Integer
         Dim iMaxRecord As Integer
         Dim irow As Integer()
-        Dim iPrintMsg As Boolean = False
+        Dim bPrintedMsg As Boolean = False
 
         Me.ActiveControl = txtDummy
         Dim cPrevCursor As Cursor = Cursor.Current
@@ -334,12 +334,12 @@ Partial Public Class frmMain
                 If Not SetTestTrayFromResult(irow(ii)) Then
                     ' UBound equals the number of checked rows, so the "some duplicated, only new
                     ' ones added" message is for two or more rows and is shown once per call
-                    ' through iPrintMsg.
+                    ' through bPrintedMsg.
                     If 1 < UBound(irow) Then
-                        If iPrintMsg Then
+                        If bPrintedMsg Then
                         Else
                             MsgBox("重複している問題があります。" & vbCrLf & "重複していない問題のみ追加します。", MsgBoxStyle.Exclamation, "メッセージ")
-                            iPrintMsg = True
+                            bPrintedMsg = True
                         End If
                     Else
                         MsgBox("すでに追加されています", MsgBoxStyle.Exclamation, "メッセージ")
