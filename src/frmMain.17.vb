@@ -504,11 +504,11 @@ Partial Public Class frmMain
             Select Case pv_iActiveGrid
                 Case 0
                     ' Grid columns 10 and 11 supply FileID and MondaiID for the WHERE clause.
-                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_MONDAIID)
                 Case 1
-                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_MONDAIID)
             End Select
             sSQL = sSQL & "WHERE FileID=?"
             sSQL = sSQL & " AND MondaiID=?"
@@ -534,25 +534,25 @@ Partial Public Class frmMain
                 Case 0
                     ' The result grid may be sorted: the table's row is the one the grid shows at iGridRow.
                     iGridRow = dt_Result.Rows.IndexOf(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List(iGridRow).Row)
-                    ' Column pb_sMappingNameTbl(3) holds the memo. Columns 10 and 11 hold the keys
+                    ' Column GRDCOL_MEMO holds the memo. Columns 10 and 11 hold the keys
                     ' used to find the same question in the other grid.
-                    dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                     '連動するウェルカム検索に更新内容を反映させる
                     For iRow = 0 To dt_Wel.Rows.Count - 1
                         ' A question may appear in both grids. Every matching row in the other
                         ' table gets the new memo, so both grids stay consistent without a reload.
-                        If dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(10)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
-                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(11)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
-                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                        If dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) And _
+                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) Then
+                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                         End If
                     Next
                 Case 1
-                    dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                     '連動する検索結果検索に更新内容を反映させる
                     For iRow = 0 To dt_Result.Rows.Count - 1
-                        If dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(10)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
-                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(11)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
-                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                        If dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) And _
+                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) Then
+                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                         End If
                     Next
             End Select
@@ -617,11 +617,11 @@ Partial Public Class frmMain
             sSQL = "UPDATE MainIndex SET ExamText=? "
             Select Case pv_iActiveGrid
                 Case 0
-                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_MONDAIID)
                 Case 1
-                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_MONDAIID)
             End Select
             sSQL = sSQL & "WHERE FileID=?"
             sSQL = sSQL & " AND MondaiID=?"
@@ -681,11 +681,11 @@ Partial Public Class frmMain
             sSQL = "UPDATE MainIndex SET ExtraMemo=? "
             Select Case pv_iActiveGrid
                 Case 0
-                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_MONDAIID)
                 Case 1
-                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_MONDAIID)
             End Select
             sSQL = sSQL & "WHERE FileID=?"
             sSQL = sSQL & " AND MondaiID=?"
