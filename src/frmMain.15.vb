@@ -380,13 +380,13 @@ Partial Public Class frmMain
             ' Column 14 always takes the current pv_sNowJK value, not the result grid's value. A
             ' blank value becomes a single space.
             If Trim(pv_sNowJK) = "" Then
-                slineinfo(14) = " "
+                slineinfo(GRDCOL_SEARCHJK) = " "
             Else
-                slineinfo(14) = pv_sNowJK
+                slineinfo(GRDCOL_SEARCHJK) = pv_sNowJK
             End If
 
             ' Columns 10 and 11 together are the duplicate key checked against the tray.
-            If CheckDoubleBooking(slineinfo(10), slineinfo(11)) Then
+            If CheckDoubleBooking(slineinfo(GRDCOL_FILEID), slineinfo(GRDCOL_MONDAIID)) Then
                 dt_Wel.Rows.Add(New Object() {True, _
                                           slineinfo(1), slineinfo(2), slineinfo(3), _
                                           slineinfo(4), slineinfo(5), slineinfo(6), _
@@ -491,7 +491,7 @@ Partial Public Class frmMain
             For jj = 0 To iRecCnt - 1
                 ' Both columns must match. A row with the same first ID but a different second ID
                 ' is not a duplicate.
-                If dt_Wel.Rows(jj).Item(10) = sFileID And dt_Wel.Rows(jj).Item(11) = sMondaiID Then
+                If dt_Wel.Rows(jj).Item(GRDCOL_FILEID) = sFileID And dt_Wel.Rows(jj).Item(GRDCOL_MONDAIID) = sMondaiID Then
                     Exit Function 'Falseが返される（重複している）
                 End If
             Next
