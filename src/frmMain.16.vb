@@ -250,7 +250,7 @@ Partial Public Class frmMain
             ' rebuilt once per row.
             If pv_bMultiRowAccessed Then Exit Sub
             '---------------------------------------------------------------
-            If 9 < grdWel.CurrentCell.ColumnNumber Then
+            If GRDCOL_VISIBLE < grdWel.CurrentCell.ColumnNumber Then
                 grdWel.CurrentCell = New DataGridCell(grdWel.CurrentCell.RowNumber, 0)
             End If
             grdWelActive()
