@@ -237,7 +237,7 @@ Partial Public Class frmMain
     Private Sub InitGridWel()
 
         Dim ts_Wel As DataSet
-        Dim ds_Wel As DataTable
+        Dim dt_Wel As DataTable
         ' One width per tray column. Column 0 is sized from its header text instead, and columns
         ' 10 to 14 are 0 wide, so the duplicate key and the pv_sNowJK value stay hidden.
         Dim ar_iColWid As Integer() = {35, 170, 100, 80, 100, 80, 80, 80, 80, 80, 0, 0, 0, 0, 0}
@@ -254,7 +254,7 @@ Partial Public Class frmMain
                 .RowHeaderWidth = 20
             End With
 
-            ds_Wel = ts_Wel.Tables.Add("t_Wel")
+            dt_Wel = ts_Wel.Tables.Add("t_Wel")
             pt_Wel = New DataGridTableStyle
             pt_Wel.MappingName = "t_Wel"
             pt_Wel.SelectionBackColor = Color.LightGray
@@ -269,10 +269,10 @@ Partial Public Class frmMain
                     p_Col(iCol) = New DataGridBoolColumn
                     ' Column 0 is the Boolean check column that OpenMakeTest reads. All other
                     ' columns are strings.
-                    ds_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.Boolean"))
+                    dt_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.Boolean"))
                 Else
                     p_Col(iCol) = New DataGridTextBoxColumn
-                    ds_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.String"))
+                    dt_Wel.Columns.Add(pb_sMappingNameTbl(iCol), Type.GetType("System.String"))
                 End If
 
                 p_Col(iCol).MappingName = pb_sMappingNameTbl(iCol)
@@ -304,7 +304,7 @@ Partial Public Class frmMain
         Dim ii As Integer
         Dim iMaxRecord As Integer
         Dim irow As Integer()
-        Dim iPrintMsg As Boolean = False
+        Dim bPrintedMsg As Boolean = False
 
         Me.ActiveControl = txtDummy
         Dim cPrevCursor As Cursor = Cursor.Current
@@ -334,12 +334,12 @@ Partial Public Class frmMain
                 If Not SetTestTrayFromResult(irow(ii)) Then
                     ' UBound equals the number of checked rows, so the "some duplicated, only new
                     ' ones added" message is for two or more rows and is shown once per call
-                    ' through iPrintMsg.
+                    ' through bPrintedMsg.
                     If 1 < UBound(irow) Then
-                        If iPrintMsg Then
+                        If bPrintedMsg Then
                         Else
                             MsgBox("重複している問題があります。" & vbCrLf & "重複していない問題のみ追加します。", MsgBoxStyle.Exclamation, "メッセージ")
-                            iPrintMsg = True
+                            bPrintedMsg = True
                         End If
                     Else
                         MsgBox("すでに追加されています", MsgBoxStyle.Exclamation, "メッセージ")
@@ -380,13 +380,13 @@ Partial Public Class frmMain
             ' Column 14 always takes the current pv_sNowJK value, not the result grid's value. A
             ' blank value becomes a single space.
             If Trim(pv_sNowJK) = "" Then
-                slineinfo(14) = " "
+                slineinfo(GRDCOL_SEARCHJK) = " "
             Else
-                slineinfo(14) = pv_sNowJK
+                slineinfo(GRDCOL_SEARCHJK) = pv_sNowJK
             End If
 
             ' Columns 10 and 11 together are the duplicate key checked against the tray.
-            If CheckDoubleBooking(slineinfo(10), slineinfo(11)) Then
+            If CheckDoubleBooking(slineinfo(GRDCOL_FILEID), slineinfo(GRDCOL_MONDAIID)) Then
                 dt_Wel.Rows.Add(New Object() {True, _
                                           slineinfo(1), slineinfo(2), slineinfo(3), _
                                           slineinfo(4), slineinfo(5), slineinfo(6), _
@@ -491,7 +491,7 @@ Partial Public Class frmMain
             For jj = 0 To iRecCnt - 1
                 ' Both columns must match. A row with the same first ID but a different second ID
                 ' is not a duplicate.
-                If dt_Wel.Rows(jj).Item(10) = sFileID And dt_Wel.Rows(jj).Item(11) = sMondaiID Then
+                If dt_Wel.Rows(jj).Item(GRDCOL_FILEID) = sFileID And dt_Wel.Rows(jj).Item(GRDCOL_MONDAIID) = sMondaiID Then
                     Exit Function 'Falseが返される（重複している）
                 End If
             Next

@@ -143,7 +143,7 @@ Partial Public Class frmMain
         Dim bExist_Info As Boolean = False      '属性見出しの存在チェック
         Dim bExist_PDF As Boolean = False       'PDFファイルの存在チェック
         Dim bExist_Ans As Boolean = False       '解答ファイルの存在チェック
-        Dim btnListenSound_Exist As Boolean = False '音声/動画参照ボタンの存在チェック（2016/6/9)
+        Dim bExist_Sound As Boolean = False '音声/動画参照ボタンの存在チェック（2016/6/9)
 
         Dim sFileID As String = ""  ' ファイルID
         Dim sMondaiID As String = ""    ' 問題ID
@@ -329,7 +329,7 @@ Partial Public Class frmMain
                 btnListenSound.Visible = False
                 If btnListenSound.Visible Then
                     'getボタンの表示
-                    btnListenSound_Exist = OpenFileSound(grdData, False)    'True:音声ファイルが存在していればTrue
+                    bExist_Sound = OpenFileSound(grdData, False)    'True:音声ファイルが存在していればTrue
                 End If
                 'PDFボタン
                 bExist_PDF = OpenFilePDF(grdData, False)    'True:PDFファイルが存在していればTrue
@@ -351,12 +351,12 @@ Partial Public Class frmMain
                 'Getボタン
                 With btnListenSound
                     If .Visible Then
-                        If btnListenSound_Exist Then
+                        If bExist_Sound Then
                             .BackgroundImage = imgListenSound.Images(1)
                         Else
                             .BackgroundImage = imgListenSound.Images(0)
                         End If
-                        .Enabled = btnListenSound_Exist
+                        .Enabled = bExist_Sound
                     End If
                 End With
                 'PDFボタン
@@ -426,7 +426,7 @@ Partial Public Class frmMain
                 End With
 
                 'Getボタン（メニュー）
-                MenuEOpenSound.Enabled = btnListenSound_Exist
+                MenuEOpenSound.Enabled = bExist_Sound
                 'Pdfボタン（メニュー）
                 MenuEEditPDF.Enabled = bExist_PDF
                 'Textボタン（メニュー）
@@ -461,11 +461,11 @@ Partial Public Class frmMain
     Private Sub txtMemo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMemo.LostFocus
 
         Dim oFileDB As OleDb.OleDbConnection = New OleDb.OleDbConnection()
-        Dim colDB As System.Data.OleDb.OleDbCommand
+        Dim oCmd As System.Data.OleDb.OleDbCommand
 
         Dim iGridRow As Integer     'データグリッドの表示行
-        Dim tb1 As DataTable
-        Dim tb2 As DataTable
+        Dim dt_Result As DataTable
+        Dim dt_Wel As DataTable
         Dim iRow As Integer         'iGridRow　データグリッドの表示行
 
         ' A locked box is never written back.
@@ -487,7 +487,7 @@ Partial Public Class frmMain
             End Select
 
             Dim sMemory As String
-            Dim sMemory2 As String
+            Dim sSQL As String
             Dim sFileID As String = ""
             Dim sMondaiID As String = ""
             ' Quotes are doubled here and undone before the value is bound. The parameter
@@ -500,59 +500,59 @@ Partial Public Class frmMain
             End If
             ' The WHERE clause has no DaimonNo, so every MainIndex row sharing this FileID and
             ' MondaiID gets the same memo. The grid sync below matches rows on the same two keys.
-            sMemory2 = "UPDATE MainIndex SET MainMemo=? "
+            sSQL = "UPDATE MainIndex SET MainMemo=? "
             Select Case pv_iActiveGrid
                 Case 0
                     ' Grid columns 10 and 11 supply FileID and MondaiID for the WHERE clause.
-                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_MONDAIID)
                 Case 1
-                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_MONDAIID)
             End Select
-            sMemory2 = sMemory2 & "WHERE FileID=?"
-            sMemory2 = sMemory2 & " AND MondaiID=?"
+            sSQL = sSQL & "WHERE FileID=?"
+            sSQL = sSQL & " AND MondaiID=?"
 
             oFileDB.ConnectionString = CreateDBConnStr()
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sMemory2, oFileDB)
-            colDB.Parameters.AddWithValue("MainMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
-            colDB.Parameters.AddWithValue("FileID", sFileID)
-            colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
-            colDB.ExecuteNonQuery()
+            oCmd = New OleDb.OleDbCommand(sSQL, oFileDB)
+            oCmd.Parameters.AddWithValue("MainMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
+            oCmd.Parameters.AddWithValue("FileID", sFileID)
+            oCmd.Parameters.AddWithValue("MondaiID", sMondaiID)
+            oCmd.ExecuteNonQuery()
 
             oFileDB.Close()
             Me.SuspendLayout()
 
             ' Both grids must be bound to a DataSet, and DataMember names the table inside it.
-            tb1 = CType(grdResult.DataSource, DataSet).Tables(grdResult.DataMember)
-            tb2 = CType(grdWel.DataSource, DataSet).Tables(grdWel.DataMember)
+            dt_Result = CType(grdResult.DataSource, DataSet).Tables(grdResult.DataMember)
+            dt_Wel = CType(grdWel.DataSource, DataSet).Tables(grdWel.DataMember)
 
             Select Case pv_iActiveGrid
                 Case 0
                     ' The result grid may be sorted: the table's row is the one the grid shows at iGridRow.
-                    iGridRow = tb1.Rows.IndexOf(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List(iGridRow).Row)
-                    ' Column pb_sMappingNameTbl(3) holds the memo. Columns 10 and 11 hold the keys
+                    iGridRow = dt_Result.Rows.IndexOf(CType(grdResult.BindingContext(grdResult.DataSource, grdResult.DataMember), CurrencyManager).List(iGridRow).Row)
+                    ' Column GRDCOL_MEMO holds the memo. Columns 10 and 11 hold the keys
                     ' used to find the same question in the other grid.
-                    tb1.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                     '連動するウェルカム検索に更新内容を反映させる
-                    For iRow = 0 To tb2.Rows.Count - 1
+                    For iRow = 0 To dt_Wel.Rows.Count - 1
                         ' A question may appear in both grids. Every matching row in the other
                         ' table gets the new memo, so both grids stay consistent without a reload.
-                        If tb2.Rows(iRow).Item(pb_sMappingNameTbl(10)) = tb1.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
-                            tb2.Rows(iRow).Item(pb_sMappingNameTbl(11)) = tb1.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
-                            tb2.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                        If dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) And _
+                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) = dt_Result.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) Then
+                            dt_Wel.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                         End If
                     Next
                 Case 1
-                    tb2.Rows(iGridRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                     '連動する検索結果検索に更新内容を反映させる
-                    For iRow = 0 To tb1.Rows.Count - 1
-                        If tb1.Rows(iRow).Item(pb_sMappingNameTbl(10)) = tb2.Rows(iGridRow).Item(pb_sMappingNameTbl(10)) And _
-                            tb1.Rows(iRow).Item(pb_sMappingNameTbl(11)) = tb2.Rows(iGridRow).Item(pb_sMappingNameTbl(11)) Then
-                            tb1.Rows(iRow).Item(pb_sMappingNameTbl(3)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
+                    For iRow = 0 To dt_Result.Rows.Count - 1
+                        If dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_FILEID)) And _
+                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) = dt_Wel.Rows(iGridRow).Item(pb_sMappingNameTbl(GRDCOL_MONDAIID)) Then
+                            dt_Result.Rows(iRow).Item(pb_sMappingNameTbl(GRDCOL_MEMO)) = Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text)
                         End If
                     Next
             End Select
@@ -585,7 +585,7 @@ Partial Public Class frmMain
 
 
         Dim oFileDB As OleDb.OleDbConnection = New OleDb.OleDbConnection()
-        Dim colDB As System.Data.OleDb.OleDbCommand
+        Dim oCmd As System.Data.OleDb.OleDbCommand
 
         Dim iGridRow As Integer     'データグリッドの表示行
 
@@ -605,7 +605,7 @@ Partial Public Class frmMain
             End Select
 
             Dim sMemory As String
-            Dim sMemory2 As String
+            Dim sSQL As String
             Dim sFileID As String = ""
             Dim sMondaiID As String = ""
             sMemory = Replace(Trim(txtKaniHyouji.Text), "'", "''", 1, -1, CompareMethod.Text)
@@ -614,28 +614,28 @@ Partial Public Class frmMain
             End If
             ' This handler writes only to the database. The grid tables are not updated here,
             ' unlike the memo handler.
-            sMemory2 = "UPDATE MainIndex SET ExamText=? "
+            sSQL = "UPDATE MainIndex SET ExamText=? "
             Select Case pv_iActiveGrid
                 Case 0
-                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_MONDAIID)
                 Case 1
-                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_MONDAIID)
             End Select
-            sMemory2 = sMemory2 & "WHERE FileID=?"
-            sMemory2 = sMemory2 & " AND MondaiID=?"
+            sSQL = sSQL & "WHERE FileID=?"
+            sSQL = sSQL & " AND MondaiID=?"
 
             oFileDB.ConnectionString = CreateDBConnStr()
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sMemory2, oFileDB)
+            oCmd = New OleDb.OleDbCommand(sSQL, oFileDB)
             ' The value bound is the trimmed text, or a single space if the box was empty.
-            colDB.Parameters.AddWithValue("ExamText", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
-            colDB.Parameters.AddWithValue("FileID", sFileID)
-            colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
-            colDB.ExecuteNonQuery()
+            oCmd.Parameters.AddWithValue("ExamText", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
+            oCmd.Parameters.AddWithValue("FileID", sFileID)
+            oCmd.Parameters.AddWithValue("MondaiID", sMondaiID)
+            oCmd.ExecuteNonQuery()
 
             oFileDB.Close()
 
@@ -649,7 +649,7 @@ Partial Public Class frmMain
     Private Sub txtBikou_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBikou.LostFocus
 
         Dim oFileDB As OleDb.OleDbConnection = New OleDb.OleDbConnection()
-        Dim colDB As System.Data.OleDb.OleDbCommand
+        Dim oCmd As System.Data.OleDb.OleDbCommand
 
         Dim iGridRow As Integer     'データグリッドの表示行
 
@@ -669,7 +669,7 @@ Partial Public Class frmMain
             End Select
 
             Dim sMemory As String
-            Dim sMemory2 As String
+            Dim sSQL As String
             Dim sFileID As String = ""
             Dim sMondaiID As String = ""
             sMemory = Replace(Trim(txtBikou.Text), "'", "''", 1, -1, CompareMethod.Text)
@@ -678,27 +678,27 @@ Partial Public Class frmMain
             End If
             ' This follows the same pattern as the memo handler but targets ExtraMemo. It also
             ' writes only to the database and leaves the grid tables as they are.
-            sMemory2 = "UPDATE MainIndex SET ExtraMemo=? "
+            sSQL = "UPDATE MainIndex SET ExtraMemo=? "
             Select Case pv_iActiveGrid
                 Case 0
-                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdResult, iGridRow, GRDCOL_MONDAIID)
                 Case 1
-                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, 10)
-                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, 11)
+                    sFileID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_FILEID)
+                    sMondaiID = GetStringFromDataGrid(grdWel, iGridRow, GRDCOL_MONDAIID)
             End Select
-            sMemory2 = sMemory2 & "WHERE FileID=?"
-            sMemory2 = sMemory2 & " AND MondaiID=?"
+            sSQL = sSQL & "WHERE FileID=?"
+            sSQL = sSQL & " AND MondaiID=?"
 
             oFileDB.ConnectionString = CreateDBConnStr()
 
             oFileDB.Open()
 
-            colDB = New OleDb.OleDbCommand(sMemory2, oFileDB)
-            colDB.Parameters.AddWithValue("ExtraMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
-            colDB.Parameters.AddWithValue("FileID", sFileID)
-            colDB.Parameters.AddWithValue("MondaiID", sMondaiID)
-            colDB.ExecuteNonQuery()
+            oCmd = New OleDb.OleDbCommand(sSQL, oFileDB)
+            oCmd.Parameters.AddWithValue("ExtraMemo", Replace(sMemory, "''", "'", 1, -1, CompareMethod.Text))
+            oCmd.Parameters.AddWithValue("FileID", sFileID)
+            oCmd.Parameters.AddWithValue("MondaiID", sMondaiID)
+            oCmd.ExecuteNonQuery()
 
             oFileDB.Close()
 

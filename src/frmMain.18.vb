@@ -69,22 +69,22 @@ Partial Public Class frmMain
 #End If
 
                 'Word
-                Dim wb As Object
+                Dim objWord As Object
                 sLine = "■Word" & ControlChars.CrLf
                 Try
                     ' Word is late-bound through CreateObject, so Version and Build are resolved
                     ' at run time. Any exception here is reported as not installed, not only a
                     ' missing Word.
-                    wb = CreateObject("Word.Application")
-                    sLine = sLine + "Version:" + wb.Version.ToString + ControlChars.CrLf
-                    sLine = sLine + "Build:" + wb.Build.ToString + ControlChars.CrLf
+                    objWord = CreateObject("Word.Application")
+                    sLine = sLine + "Version:" + objWord.Version.ToString + ControlChars.CrLf
+                    sLine = sLine + "Build:" + objWord.Build.ToString + ControlChars.CrLf
                     ' Quit closes the Word instance that CreateObject started.
-                    wb.Quit() '終了
+                    objWord.Quit() '終了
                 Catch
                     '見つからなかった時は何もしない
                     sLine = sLine + "未インストール" & ControlChars.CrLf
                 End Try
-                wb = Nothing
+                objWord = Nothing
                 sLine = sLine + ControlChars.CrLf
                 Using sw As New System.IO.StreamWriter(sPath, True, System.Text.Encoding.GetEncoding("shift_jis"))
                     sw.Write(sLine)
@@ -131,15 +131,15 @@ Partial Public Class frmMain
                 ' GetDrives also lists drives that hold no media. Reading format, label or size
                 ' from such a drive throws, so only ready drives are queried.
                 di = System.IO.DriveInfo.GetDrives()
-                Dim ddd As System.IO.DriveInfo
-                For Each ddd In di
-                    sLine = sLine + ddd.Name
-                    If ddd.IsReady Then
+                Dim objDrive As System.IO.DriveInfo
+                For Each objDrive In di
+                    sLine = sLine + objDrive.Name
+                    If objDrive.IsReady Then
                         ' A drive is rebuilt from the first letter of its name; for example, "C:\"
                         ' becomes "C". cdi is an Object, so its sizes are read late-bound and
                         ' joined with &.
-                        cdi = New System.IO.DriveInfo(ddd.Name.Substring(0, 1))
-                        sLine &= vbTab + ddd.DriveFormat + vbTab + ddd.DriveType.ToString + vbTab + ddd.VolumeLabel + vbTab + _
+                        cdi = New System.IO.DriveInfo(objDrive.Name.Substring(0, 1))
+                        sLine &= vbTab + objDrive.DriveFormat + vbTab + objDrive.DriveType.ToString + vbTab + objDrive.VolumeLabel + vbTab + _
                                 "容量:" & cdi.TotalSize & vbTab & "空き容量:" & cdi.TotalFreeSpace & vbTab & "ユーザの空き容量:" & cdi.AvailableFreeSpace
                     Else
                         sLine = sLine + vbTab + "Not Ready"
@@ -218,7 +218,7 @@ Partial Public Class frmMain
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
                 ' The row count comes from the binding context of the grid's data source and
                 ' member. With zero records no loop runs and the result is False.
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' This returns True as soon as any two rows are selected. For example, with rows 2
                 ' and 5 selected, it stops at itr = 2, itr2 = 5.
@@ -255,7 +255,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 For itr As Integer = 0 To recordQty - 1
                     If .IsSelected(itr) Then
@@ -291,7 +291,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' The two loops together skip exactly iRowIndex. For example, with iRowIndex = 3
                 ' and six records, rows 0–2 and 4–5 are checked.
@@ -333,7 +333,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 For itr As Integer = 0 To iRowIndex - 1
                     If .IsSelected(itr) Then
@@ -375,7 +375,7 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
                 Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
-                Dim recordQty As Integer = CType(.BindingContext(.DataSource, .DataMember).Count, Integer)
+                Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' Every row except iRowIndex is unselected. Row iRowIndex keeps whatever state it
                 ' had and is not selected here.
@@ -451,9 +451,7 @@ Partial Public Class frmMain
 
         PlaySound("Type.wav")
 
-        Dim pb As Button = Me.btnLockKaniHyouji
-
-        With pb
+        With Me.btnLockKaniHyouji
             ' The text box's ReadOnly flag is the only state being toggled. Image 1 with a light
             ' yellow background marks the field as editable; image 0 with white marks it
             ' read-only. imgLockText must therefore hold at least two images.
@@ -479,9 +477,7 @@ Partial Public Class frmMain
 
         PlaySound("Type.wav")
 
-        Dim pb As Button = Me.btnLockBikou
-
-        With pb
+        With Me.btnLockBikou
             ' Same toggle as for txtKaniHyouji, applied to txtBikou.
             If Me.txtBikou.ReadOnly Then
                 .BackgroundImage = Me.imgLockText.Images(1)
@@ -504,9 +500,7 @@ Partial Public Class frmMain
         Application.DoEvents()
         PlaySound("Type.wav")
 
-        Dim pb As Button = Me.btnLockMemo
-
-        With pb
+        With Me.btnLockMemo
             ' Same toggle as for txtKaniHyouji, applied to txtMemo.
             If Me.txtMemo.ReadOnly Then
                 .BackgroundImage = Me.imgLockText.Images(1)
