@@ -748,7 +748,7 @@ Partial Public Class frmMain
         Call ControlPreview()
     End Sub
 
-    Private Sub btnPreviewClose_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseEnter
+    Private Sub btnPreviewControl_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseEnter
         If MenuEPreview.Checked Then
             btnPreviewControl.ImageIndex = 1
         Else
@@ -756,7 +756,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub btnPreviewClose_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseLeave
+    Private Sub btnPreviewControl_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPreviewControl.MouseLeave
         If MenuEPreview.Checked Then
             btnPreviewControl.ImageIndex = 0
         Else

@@ -53,7 +53,7 @@ Partial Public Class frmMain
                 Dim sExec As String
 #If Not Debug Then
                 'Windows Update
-                sExec = pb_typSubject.sInstallDir + IsAppendSeparator(pb_typSubject.sInstallDir) + "getdnfwv.cmd"
+                sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getdnfwv.cmd"
                 ' Each script gets the same report path after >>. The preceding Using block has
                 ' already closed the file, so the script and this method never hold it open
                 ' together.
@@ -63,7 +63,7 @@ Partial Public Class frmMain
                 p.WaitForExit()
 
                 'Internet Explorer
-                sExec = pb_typSubject.sInstallDir + IsAppendSeparator(pb_typSubject.sInstallDir) + "getiev.cmd"
+                sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getiev.cmd"
                 p = System.Diagnostics.Process.Start(New ProcessStartInfo(sExec, ">> """ + sPath + """") With {.WindowStyle = ProcessWindowStyle.Hidden})
                 p.WaitForExit()
 #End If
@@ -157,9 +157,9 @@ Partial Public Class frmMain
                 If pb_enumWindowsPlatformID = WindowsPlatformID.WINDOWS_XP Then
                     ' Windows XP gets its own registry script. Every other platform uses
                     ' getreg.cmd.
-                    sExec = pb_typSubject.sInstallDir + IsAppendSeparator(pb_typSubject.sInstallDir) + "getregxp.cmd"
+                    sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getregxp.cmd"
                 Else
-                    sExec = pb_typSubject.sInstallDir + IsAppendSeparator(pb_typSubject.sInstallDir) + "getreg.cmd"
+                    sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getreg.cmd"
                 End If
                 Dim workProcess As Process = System.Diagnostics.Process.Start(sExec, ">> """ + sPath + """")
                 workProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden

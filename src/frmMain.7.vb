@@ -182,7 +182,7 @@ Partial Public Class frmMain
                     newApp.Visible = True
                     newApp.Activate()
                     'コントロールを最前面に移動
-                    SetForgroundWindow(newApp)
+                    SetForegroundWindow(newApp)
 
                     newApp = Nothing
 

@@ -141,7 +141,7 @@ Partial Public Class frmMain
                     objWp.Visible = True
                     objWp.Activate()
                     '一太郎・Wordを前面に持ってくる
-                    SetForgroundWindow(objWp)
+                    SetForegroundWindow(objWp)
                     ' This only drops the reference. The application is not quit and stays open
                     ' for the user.
                     objWp = Nothing
@@ -295,7 +295,7 @@ Partial Public Class frmMain
                     objWp.Visible = True
                     objWp.Activate()
                     '一太郎・Wordを前面に持ってくる
-                    SetForgroundWindow(objWp)
+                    SetForegroundWindow(objWp)
                     objWp = Nothing
 
                 Catch ex As Exception
@@ -453,7 +453,7 @@ Partial Public Class frmMain
                     objWp.Visible = True
                     objWp.Activate()
                     '一太郎・Wordを前面に持ってくる
-                    SetForgroundWindow(objWp)
+                    SetForegroundWindow(objWp)
                     objWp = Nothing
 
                 Catch ex As Exception

@@ -699,7 +699,7 @@ Partial Public Class frmMakeTestWiz
                     objNewWP.Visible = True
                     objNewWP.Activate()
 
-                    SetForgroundWindow(objNewWP)
+                    SetForegroundWindow(objNewWP)
 
                 Catch ex As Exception
                 End Try
@@ -715,7 +715,7 @@ Partial Public Class frmMakeTestWiz
                     objNewWP.Visible = True
                     objNewWP.Activate()
 
-                    SetForgroundWindow(objNewWP)
+                    SetForegroundWindow(objNewWP)
 
                 Catch ex As Exception
                 End Try

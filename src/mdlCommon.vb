@@ -234,7 +234,7 @@ Module mdlCommon
     '***********************************************************************************************
     '***********************************************************************************************
     '***********************************************************************************************
-    Public Sub SetForgroundWindow(ByRef oApplication As Object)
+    Public Sub SetForegroundWindow(ByRef oApplication As Object)
 
         '変数定義
         Dim lHwnd As Integer     'ウィンドウのハンドル
@@ -262,7 +262,7 @@ Module mdlCommon
     '　パラメータ  ：文字列({参照渡し})
     '　戻り値    ：文字列('\'無ければ'\'を返す)
     '***********************************************************************************************
-    Public Function IsAppendSeparator(ByRef sDir As String) As String
+    Public Function GetAppendSeparator(ByRef sDir As String) As String
 
         '変数定義
         Dim sResult As String
@@ -277,7 +277,7 @@ Module mdlCommon
             End If
         End If
 
-        IsAppendSeparator = sResult
+        GetAppendSeparator = sResult
 
     End Function
     '***********************************************************************************************
