@@ -9,21 +9,21 @@ Imports System.Drawing
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-#Region "ïœêî"
+#Region "変数"
     '##############################################################################
-    '##                              ïœêî
+    '##                              変数
     '##############################################################################
 
-    'ÉhÉçÉbÉvç€ÇÃçsçÄñ⁄éÊìæ
+    'ドロップ際の行項目取得
 
-    'ÉhÉâÉbÉO
+    'ドラッグ
 
-    'ÉAÉNÉeÉBÉuÇ»ÉOÉäÉbÉh
+    'アクティブなグリッド
 
-    '(True:çÏã∆îÕàÕéwíËíÜ)
+    '(True:作業範囲指定中)
 #End Region
 
-#Region "ÉhÉçÉbÉvä÷òA"
+#Region "ドロップ関連"
 
     ''' <summary>
     ''' Sets up the context menu for right clicks and moves the current row for left clicks.
@@ -298,7 +298,7 @@ Partial Public Class frmMain
     End Sub
 
     '------------------------------------------------------------------------
-    ' ÉNÉäÉAÉ{É^Éì
+    ' クリアボタン
     '------------------------------------------------------------------------
 
     Private Sub btnWelClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWelClear.Click
@@ -344,7 +344,7 @@ Partial Public Class frmMain
     End Sub
 
     '##############################################################################
-    '##              ÇPÇ¬è„
+    '##              １つ上
     '##############################################################################
     Private Sub btnUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUp.Click
         Dim iGyouSuu As Integer
@@ -380,7 +380,7 @@ Partial Public Class frmMain
     End Sub
 
     '##############################################################################
-    '##              ÇPÇ¬â∫
+    '##              １つ下
     '##############################################################################
     Private Sub btnDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDown.Click
         Dim iGyouSuu As Integer
@@ -416,7 +416,7 @@ Partial Public Class frmMain
         End Try
     End Sub
     '##############################################################################
-    '##              ÉeÉXÉgçÏê¨ É{É^Éì
+    '##              テスト作成 ボタン
     '##############################################################################
     Private Sub btnMakeTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMakeTest.Click
         Call PlaySound("Type.wav")
@@ -424,7 +424,7 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
-#Region "ÉRÉìÉeÉLÉXÉgÉÅÉjÉÖÅ["
+#Region "コンテキストメニュー"
     ''' <summary>
     ''' Ticks the checkbox of every highlighted row and leaves other rows unchanged.
     ''' </summary>
@@ -501,7 +501,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-#Region "ÉtÉ@ÉCÉãì«çû"
+#Region "ファイル読込"
     Private Sub conMenuWel_PDF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuWel_PDF.Click
         Call PlaySound("Type.wav")
         If GetRecordsCount(grdWel) > 0 Then
@@ -548,7 +548,7 @@ Partial Public Class frmMain
 #End Region
 #End Region
 
-#Region "ÉvÉåÉrÉÖÅ["
+#Region "プレビュー"
     ''' <summary>
     ''' Empties every preview field, including the highlight keyword of the simple display box.
     ''' </summary>
