@@ -43,7 +43,7 @@ Public Class SearchRulesTests
         pb_iSearchTreeIndex = 0
     End Sub
 
-    ' A year-box search (frmMain.11) that found rows.
+    ' A year-box search (frmMain.ConditionSearch) that found rows.
     Private Shared Sub YearStepWithHits()
         If pb_sSQLstringWhere <> "" Then
             pb_sSQLstringWhere = pb_sSQLstringWhere & " AND "
@@ -53,7 +53,7 @@ Public Class SearchRulesTests
         pb_iSearchTreeIndex = pb_iSearchTreeIndex + 1
     End Sub
 
-    ' Back, Forward and a click on the search tree (frmMain.13/14) all go to a step this way.
+    ' Back, Forward and a click on the search tree (frmMain.SearchTree) all go to a step this way.
     Private Shared Sub GoToStep(ByVal iStep As Integer)
         pb_iSearchTreeIndex = iStep
         pb_iSQLHistoryCount = pb_iSearchTreeIndex
@@ -115,7 +115,7 @@ Public Class SearchRulesTests
         Assert.Equal("", pb_sSQLstringWhere)
 
         ' After a step with rows, a search that finds nothing leaves that step's WHERE, and the next
-        ' condition (subject A, frmMain.11) is added to it without the rolled-back one.
+        ' condition (subject A, frmMain.ConditionSearch) is added to it without the rolled-back one.
         YearStepWithHits()
         MakeJokenBunrui(New String() {"3215"}, 3, False)
         RollbackSQLHistory()

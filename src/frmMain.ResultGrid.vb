@@ -10,113 +10,6 @@ Imports SearchTreeLib
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    '------------------------------------------------------------------------------------------------------------------------
-    '検索ライン
-    '------------------------------------------------------------------------------------------------------------------------
-    Private Sub btnJKBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKBack.Click
-        Dim typDataGrid As clsDataGridEx
-        Dim iRecCnt As Integer
-
-        ' Focus moves to txtDummy and pending messages are pumped before the history is reloaded
-        ' into grdResult.
-        ActiveControl = txtDummy
-        Application.DoEvents()
-        ' Index 0 is the oldest condition, so Back does nothing there, and the cursor is never
-        ' changed.
-        If pb_iSearchTreeIndex = 0 Then Exit Sub
-        Dim myCursor As Cursor = Cursor.Current
-        Cursor.Current = Cursors.WaitCursor
-        Application.DoEvents()
-        Try
-            PlaySound("Click4.wav")
-
-            pb_iSearchTreeIndex -= 1
-            If pb_iSearchTreeIndex < 0 Then pb_iSearchTreeIndex = 0
-
-            SetColorSearchTree(pb_iSearchTreeIndex)
-            ' The SQL history position follows the tree index, so the highlighted tree column and
-            ' the rerun query stay paired; at index 3, Back reruns pb_sSQLHistory(2).
-            pb_iSQLHistoryCount = pb_iSearchTreeIndex
-
-            pb_sSQLstring = pb_sSQLHistory(pb_iSQLHistoryCount)
-            iRecCnt = GetRecords(grdResult)
-            Application.DoEvents()
-            Call ShowRecords()
-            If iRecCnt = 0 Then
-                MsgBox("該当するデータが１件もありません", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "エラー")
-            End If
-            SetWhereHistory(pb_sSQLstring)
-            pv_sNowJK = GetSearchTreeJK()
-            ResizeSearchTree()
-
-        Catch ex As Exception
-            ' The cursor is restored before the message box so the error dialog does not show the
-            ' wait cursor.
-            Cursor.Current = myCursor
-            MessageBox.Show("frmMain:btnJKBack_Click：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-        Cursor.Current = myCursor
-    End Sub
-
-    Private Sub btnJKBack2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKBack2.Click
-        ' Both Back buttons share one code path through PerformClick.
-        btnJKBack.PerformClick()
-    End Sub
-
-    Private Sub btnJKForward_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKForward.Click
-        Dim typDatagrid As clsDataGridEx
-        Dim iRecCnt As Integer
-
-        ActiveControl = txtDummy
-        Application.DoEvents()
-        ' The search tree must be bound to a DataSet; each column of its table is one history
-        ' step.
-        Dim ds As DataSet = CType(grdSearchTree.DataSource, DataSet)
-        Dim dt As DataTable = ds.Tables(grdSearchTree.DataMember)
-        Dim iColCnt As Integer = dt.Columns.Count
-        ' Forward needs a later column: with 4 columns, index 3 is the last step and Forward stops
-        ' there.
-        If iColCnt <= 1 Then Exit Sub
-        If pb_iSearchTreeIndex + 1 >= iColCnt Then Exit Sub
-
-        Dim myCursor As Cursor = Cursor.Current
-        Cursor.Current = Cursors.WaitCursor
-        Application.DoEvents()
-        Try
-            PlaySound("Click4.wav")
-
-            pb_iSearchTreeIndex += 1
-
-            SetColorSearchTree(pb_iSearchTreeIndex)
-            pb_iSQLHistoryCount = pb_iSearchTreeIndex
-            pb_sSQLstring = pb_sSQLHistory(pb_iSQLHistoryCount)
-            iRecCnt = GetRecords(grdResult)
-            Application.DoEvents()
-            Call ShowRecords()
-            If iRecCnt = 0 Then
-                MsgBox("該当するデータが１件もありません", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "エラー")
-            End If
-            SetWhereHistory(pb_sSQLstring)
-            pv_sNowJK = GetSearchTreeJK()
-            ResizeSearchTree()
-
-        Catch ex As Exception
-            Cursor.Current = myCursor
-            MessageBox.Show("frmMain:btnJKForward_Click：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-        Cursor.Current = myCursor
-
-    End Sub
-
-    Private Sub btnClearJoken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearJoken.Click
-        PlaySound("Click4.wav")
-        Call ClearJoken()
-    End Sub
-
-    Private Sub btnClearJoken2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearJoken2.Click
-        btnClearJoken.PerformClick()
-    End Sub
-
     ''' <summary>
     ''' grdResultの初期化（ヘッダーセット、列幅セット）
     ''' </summary>
@@ -553,5 +446,228 @@ Partial Public Class frmMain
             MessageBox.Show("frmMain:grdResult_CurrentCellChanged：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+#Region "結果選択画面の処理"
+
+    Private Sub grdResult_DataSourceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdResult.DataSourceChanged
+        Try
+            ' Clears the saved previous grid and row, so the next preview does not compare against
+            ' data from the old source.
+            pv_grdPrevDataBef = Nothing
+            pv_iPrevRowBef = 0
+            ' Shows the 1-based position of the current row, not the total row count.
+            txtRecCount.Text = CStr(grdResult.CurrentCell.RowNumber + 1)
+            ShowCurrentPreview(grdResult, IsOtherSelectedResult(grdResult.CurrentCell.RowNumber))
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdResult_DataSourceChanged：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub grdResult_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles grdResult.Paint
+        Try
+            ' Runs on every repaint so the current row stays selected. Errors are ignored here so
+            ' a failure does not raise a message box on each repaint.
+            grdResult.Select(grdResult.CurrentCell.RowNumber)
+            ShowCurrentPreview(grdResult, IsOtherSelectedResult(grdResult.CurrentCell.RowNumber))
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub grdResult_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdResult.KeyDown
+        Try
+            If e.KeyCode = Keys.Delete Then
+                ' Marking Delete as handled keeps the grid from acting on the key.
+                e.Handled = True
+            End If
+        Catch ex As Exception
+            MessageBox.Show("frmMain:grdResult_KeyDown：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub btnExpResult_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExpResult.Click
+        PlaySound("Click4.wav")
+        ' Runs whatever is bound to the menu item's Click, so the button and the menu stay in
+        ' step.
+        MenuTResultExp.PerformClick()
+        grdResultActive()
+    End Sub
+
+    Private Sub btnPutTray_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPutTray.Click
+        PlaySound("Click4.wav")
+        AddWelRecords()
+        grdResultActive()
+    End Sub
+
+#Region "すべてチェックオンボタン処理"
+    Private Sub btnAllChecked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllChecked.Click
+        PlaySound("Click4.wav")
+        AllRowCheckControl(True)
+        grdResultActive()
+    End Sub
+#End Region
+
+#Region "すべてチェックをオフにするボタン処理"
+    Private Sub btnAllUnChecked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllUnChecked.Click
+        PlaySound("Click4.wav")
+        AllRowCheckControl(False)
+        grdResultActive()
+    End Sub
+#End Region
+
+#Region "ファイル操作メニュー処理"
+
+    Private Sub conMenuResult_TrayIn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_TrayIn.Click
+        Try
+
+            PlaySound("Type.wav")
+
+            ' pv_sDropDownRow holds a row index as text. If it is empty, CInt throws and the error
+            ' is shown by the Catch below.
+            If Not SetTestTrayFromResult(CInt(pv_sDropDownRow)) Then
+                MsgBox("すでに追加されています", MsgBoxStyle.Exclamation, "メッセージ")
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuResult_TrayIn_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub conMenuResult_CheckOn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_CheckOn.Click
+        Try
+            grdResult.Item(grdResult.CurrentCell.RowNumber, 0) = True
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuResult_CheckOn_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub conMenuResult_CheckOff_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_CheckOff.Click
+        Try
+            grdResult.Item(grdResult.CurrentCell.RowNumber, 0) = False
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuResult_CheckOff_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub conMenuResult_AllCheckOn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_AllCheckOn.Click
+        Dim irow, icol As Object
+        Dim i As Integer
+
+        Try
+
+            ' The flag is set only while the selected rows are changed and is cleared in Finally,
+            ' even on error.
+            pv_bMultiRowAccessed = True
+
+            With grdResult
+                .SuspendLayout()
+                ' The current cell is saved before the loop and restored after it, so the user
+                ' stays on the same cell.
+                irow = .CurrentCell.RowNumber
+                icol = .CurrentCell.ColumnNumber
+
+                For i = 0 To .BindingContext(.DataSource, .DataMember).Count - 1
+                    ' Only selected rows are changed. The current row alone changes only if it is
+                    ' selected.
+                    If .IsSelected(i) Then
+                        .Item(i, 0) = True
+                    End If
+                Next
+
+                .CurrentCell = New DataGridCell(CInt(irow), CInt(icol))
+                .ResumeLayout()
+            End With
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuResult_AllCheckOn_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            pv_bMultiRowAccessed = False
+        End Try
+
+    End Sub
+
+    Private Sub conMenuResult_AllCheckOff_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_AllCheckOff.Click
+        Dim irow, icol As Object
+        Dim i As Integer
+
+        Try
+
+            ' Same flag handling as the check-on handler above.
+            pv_bMultiRowAccessed = True
+
+            With grdResult
+                .SuspendLayout()
+                irow = .CurrentCell.RowNumber
+                icol = .CurrentCell.ColumnNumber
+
+                For i = 0 To .BindingContext(.DataSource, .DataMember).Count - 1
+                    If .IsSelected(i) Then
+                        .Item(i, 0) = False
+                    End If
+                Next
+
+                .CurrentCell = New DataGridCell(CInt(irow), CInt(icol))
+                .ResumeLayout()
+            End With
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuResult_CheckOff_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            pv_bMultiRowAccessed = False
+        End Try
+
+    End Sub
+
+    Private Sub conMenuResult_PDF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_PDF.Click
+        If GetRecordsCount(grdResult) > 0 Then
+            PlaySound("Type.wav")
+            Call OpenFilePDF(grdResult, True)
+        End If
+    End Sub
+
+    Private Sub conMenuResult_Text_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuResult_Text.Click
+        If GetRecordsCount(grdResult) > 0 Then
+            PlaySound("Type.wav")
+            Call OpenFileTXT(grdResult, True)
+        End If
+    End Sub
+
+    Private Sub conMenuResult_WpAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuResult_WpAll.Click
+        If GetRecordsCount(grdResult) > 0 Then
+            PlaySound("Type.wav")
+            Call OpenFileDOCAll(grdResult, True)
+        End If
+    End Sub
+
+    Private Sub conMenuResult_WpTan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuResult_WpTan.Click
+        If GetRecordsCount(grdResult) > 0 Then
+            PlaySound("Type.wav")
+            Call OpenFileDOC(grdResult, True)
+        End If
+    End Sub
+
+    Private Sub conMenuResult_WpAns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuResult_WpAns.Click
+        If GetRecordsCount(grdResult) > 0 Then
+            PlaySound("Type.wav")
+            Call OpenFileAns(grdResult, True)
+        End If
+    End Sub
+
+    Private Sub conMenuResult_WpExp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuResult_WpExp.Click
+        If GetRecordsCount(grdResult) > 0 Then
+            PlaySound("Type.wav")
+            Call OpenFileExp(grdResult, True)
+        End If
+    End Sub
+
+    Private Sub conMenuResult_Info_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuResult_Info.Click
+        If GetRecordsCount(grdResult) > 0 Then
+            PlaySound("Type.wav")
+            Call OpenFileInfo(grdResult, True)
+        End If
+    End Sub
+
+#End Region
+
+#End Region
 
 End Class

@@ -14,195 +14,6 @@ Partial Public Class frmMain
 
 #End Region
 
-#Region "年度割の複合検索"
-
-    Private Sub btnJKNendoExec_Click(sender As Object, e As EventArgs) Handles btnJKNendoExec.Click
-        Dim sSQLstring As String
-        ' Index i stands for year 1987 + i, so 3 is 1990 and 25 is 2012. Indices 0 to 2 have no
-        ' checkbox and are always False.
-        Dim bNendo(25) As Boolean
-        Dim bAllOFF As Boolean
-        Dim i As Integer
-        Me.ActiveControl = txtDummy
-
-        Application.DoEvents()
-
-        bNendo(25) = chkJKNendo2012.Checked
-        bNendo(24) = chkJKNendo2011.Checked
-        bNendo(23) = chkJKNendo2010.Checked
-        bNendo(22) = chkJKNendo2009.Checked
-        bNendo(21) = chkJKNendo2008.Checked
-        bNendo(20) = chkJKNendo2007.Checked
-        bNendo(19) = chkJKNendo2006.Checked
-        bNendo(18) = chkJKNendo2005.Checked
-        bNendo(17) = chkJKNendo2004.Checked
-        bNendo(16) = chkJKNendo2003.Checked
-        bNendo(15) = chkJKNendo2002.Checked
-        bNendo(14) = chkJKNendo2001.Checked
-        bNendo(13) = chkJKNendo2000.Checked
-        bNendo(12) = chkJKNendo1999.Checked
-        bNendo(11) = chkJKNendo1998.Checked
-        bNendo(10) = chkJKNendo1997.Checked
-        bNendo(9) = chkJKNendo1996.Checked
-        bNendo(8) = chkJKNendo1995.Checked
-        bNendo(7) = chkJKNendo1994.Checked
-        bNendo(6) = chkJKNendo1993.Checked
-        bNendo(5) = chkJKNendo1992.Checked
-        bNendo(4) = chkJKNendo1991.Checked
-        bNendo(3) = chkJKNendo1990.Checked
-        bNendo(2) = False
-        bNendo(1) = False
-        bNendo(0) = False
-
-        bAllOFF = True
-        For i = LBound(bNendo) To UBound(bNendo)
-            If bNendo(i) = True Then
-                bAllOFF = False
-            End If
-        Next
-
-        ' With nothing ticked the IN list would be empty, so the click does nothing.
-        If bAllOFF = True Then
-            Exit Sub
-        End If
-
-        Dim tmpPoiner As Windows.Forms.Cursor
-        tmpPoiner = Cursor.Current
-        Cursor.Current = Cursors.WaitCursor
-        Application.DoEvents()
-
-        Try
-
-            Dim sJKNendoInfoTemp As String = ""
-            Dim sJKNendoInfoFrom As String = ""
-            Dim sJKNendoInfoTo As String = ""
-
-            Dim iFromTemp As Integer
-            Dim iFromIndex As Integer
-            Dim iToIndex As Integer
-            Dim bFirst As Boolean
-
-            iFromTemp = LBound(bNendo)
-            iFromIndex = LBound(bNendo)
-            iToIndex = LBound(bNendo)
-            bFirst = True
-
-            sSQLstring = "NendoCode IN("
-            For i = LBound(bNendo) To UBound(bNendo)
-                If bNendo(i) = True Then
-                    If bFirst = True Then
-                        bFirst = False
-                        ' The SQL list holds full four-digit years, e.g. "NendoCode
-                        ' IN(1990,1991,1995)", while the label keeps only the last two digits.
-                        sSQLstring = sSQLstring & (1987 + i).ToString
-                    Else
-                        sSQLstring = sSQLstring & "," & (1987 + i).ToString
-                    End If
-
-                    If sJKNendoInfoFrom = "" Then
-                        sJKNendoInfoFrom = Strings.Right((1987 + i).ToString, 2) & "年"
-                        iFromIndex = i
-                    Else
-                        sJKNendoInfoTo = Strings.Right((1987 + i).ToString, 2) & "年"
-                        iToIndex = i
-                    End If
-                Else '' Not bNendo(i) は入れない
-                    If sJKNendoInfoFrom <> "" Then
-                        If sJKNendoInfoTemp = "" Then
-                            sJKNendoInfoTemp = sJKNendoInfoFrom
-                        Else
-                            sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoFrom
-                        End If
-                        If sJKNendoInfoTo <> "" Then
-                            ' iFromIndex + 1 < iToIndex means the run covers at least three years,
-                            ' so it is shown as a range. A run of two is listed with "・". For
-                            ' example, ticking 1990, 1991, 1992, 1995 and 1996 gives
-                            ' "90年～92年・95年・96年".
-                            If iFromIndex + 1 < iToIndex Then
-                                sJKNendoInfoTemp = sJKNendoInfoTemp & "～" & sJKNendoInfoTo
-                            Else
-                                sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoTo
-                            End If
-                        End If
-                        sJKNendoInfoFrom = "" : sJKNendoInfoTo = ""
-                    End If
-                End If
-            Next
-            sSQLstring = sSQLstring & ")"
-            ' A run that reaches 2012 (index 25) never meets an unticked box, so it is still open
-            ' when the loop ends. It is closed here with the same rules as inside the loop.
-            If sJKNendoInfoFrom <> "" Then
-                If sJKNendoInfoTemp = "" Then
-                    sJKNendoInfoTemp = sJKNendoInfoFrom
-                Else
-                    sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoFrom
-                End If
-                If sJKNendoInfoTo <> "" Then
-                    If iFromIndex + 1 < iToIndex Then
-                        sJKNendoInfoTemp = sJKNendoInfoTemp & "～" & sJKNendoInfoTo
-                    Else
-                        sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoTo
-                    End If
-                End If
-                sJKNendoInfoFrom = "" : sJKNendoInfoTo = ""
-            End If
-
-            ''Searchtree重複している時は何もしない
-            If IsExistSearchTree(">" & sJKNendoInfoTemp) = True Then
-                Exit Sub
-            End If
-
-            Call PlaySound("Click4.wav")
-            '''WHERE文作成  
-            If pb_sSQLstringWhere <> "" Then
-                ' Each search is ANDed onto the earlier conditions, so results narrow step by
-                ' step.
-                pb_sSQLstringWhere = pb_sSQLstringWhere & " AND "
-            End If
-            pb_sSQLstringWhere = pb_sSQLstringWhere & sSQLstring  '条件追加
-
-            '''SQL文作成
-            Call CreateSQLstring()
-
-            '''実行
-            Dim iRCount As Integer
-            iRCount = GetRecords(grdResult)
-            Application.DoEvents()
-
-            ''結果表示
-            Call ShowRecords()
-            ' SetColorSearchTree gets the index before it is incremented below.
-            Call SetColorSearchTree(pb_iSearchTreeIndex)
-
-            If 0 < iRCount Then
-                ' The search tree grows only when rows were found. On zero rows RollbackSQLHistory
-                ' is called and no node is added.
-                pb_iSearchTreeIndex = pb_iSearchTreeIndex + 1
-                Call AddSearchTree(">" & sJKNendoInfoTemp)
-            Else
-                Call RollbackSQLHistory()
-                ' The cursor is restored before the message box so the wait cursor is not shown
-                ' during the dialog.
-                Cursor.Current = tmpPoiner
-                MsgBox("該当するデータが１件もありません", vbExclamation, "エラー")
-            End If
-
-        Catch ex As Exception
-            MessageBox.Show("frmMain:btnJKNendoExec_Click：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
-                  MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ' A condition appended above is taken back: the query returns to the current tree step.
-            pb_sSQLstring = pb_sSQLHistory(pb_iSearchTreeIndex)
-            SetWhereHistory(pb_sSQLstring)
-        End Try
-
-        '============================================
-        'カーソルポインタを元に戻す
-        '============================================
-        Cursor.Current = tmpPoiner
-
-    End Sub
-#End Region
-
 #Region "History用処理"
     Private Sub SetHistoryTree()
 
@@ -787,5 +598,199 @@ Partial Public Class frmMain
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' Prunes the three-level history tree: a second-level node with no children is removed, then a
+    ''' top node is removed when none of its children had any children.
+    ''' </summary>
+    Private Sub TreeViewReset()
+        Try
+            Dim tv1 As TreeNode
+            Dim tv2 As TreeNode
+            Dim tv3 As TreeNode
+
+            For Each tv1 In New ArrayList(tvHistory.Nodes)
+                Dim iCount2 As Integer = 0
+
+                For Each tv2 In New ArrayList(tv1.Nodes)
+                    Dim iCount3 As Integer = 0
+
+                    For Each tv3 In tv2.Nodes
+                        iCount3 += 1
+                    Next
+
+                    If iCount3 = 0 Then
+                        tv2.Remove()
+                    Else
+                        iCount2 += 1
+                    End If
+                Next
+
+                If iCount2 = 0 Then
+                    tv1.Remove()
+                End If
+            Next
+
+        Catch ex As Exception
+            ' Each handler here reports the legacy Err number and description rather than the
+            ' caught exception.
+            MessageBox.Show("frmMain:TreeViewReset：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    '履歴ツリーで「確認済にする」メニュー選択でチェックOFF
+    Private Sub conMenuTrVw_Kakunou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuTrVw_Kakunou.Click
+
+        Call SetTestTrayFromHistory(False)
+
+    End Sub
+
+    '履歴ツリーでノード削除
+    Private Sub conMenuTrVw_DeleteNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuTrVw_DeleteNode.Click
+
+        Try
+            Dim index As Integer
+            Dim iCount As Integer
+            Dim aryTvNode() As TreeNode = Nothing
+            Dim tvNodeWk As TreeNode
+            Dim tvSubNodeWk As TreeNode
+            Dim sDateWk As String
+            Dim sFileNoWk As String
+            Dim sErrMsg As String = ""
+            Dim sResult As String
+            Dim sTvFullpath As String
+            Dim iLevel As Integer
+            Dim sSetNameWk As String
+
+            If vbCancel = MsgBox("指定した履歴を削除してよろしいですか？", vbOKCancel Or vbQuestion, "確認") Then
+                Exit Sub
+            End If
+
+            sTvFullpath = pv_TvnSelectedNode.FullPath
+            iLevel = GetNodeLevel(sTvFullpath)
+
+            If iLevel > 0 Then
+                ' sDateWk is the first path segment, the text before the first backslash; a
+                ' top-level selection uses the whole path.
+                sDateWk = Mid(sTvFullpath, 1, sTvFullpath.IndexOf("\"))
+            Else
+                sDateWk = sTvFullpath
+            End If
+
+            ' Level 0 deletes every grandchild of the selected node, level 1 every child, and
+            ' level 2 only the selected node.
+            If iLevel = 0 Then  '日付ノード選択時
+                For Each tvNodeWk In pv_TvnSelectedNode.Nodes
+                    ' iCount restarts at -1 for each child, so a child with no nodes of its own
+                    ' skips the removal loop (0 To -1).
+                    iCount = -1
+                    For Each tvSubNodeWk In tvNodeWk.Nodes
+                        iCount += 1
+                        sTvFullpath = tvSubNodeWk.FullPath
+                        sFileNoWk = GetNodeItem(sTvFullpath, 2)
+                        ' Takes 7 characters starting 13 from the end of item 2 of the path, e.g.
+                        ' a 20-character item gives Substring(7, 7). An item shorter than 13
+                        ' characters throws and ends up in the Catch.
+                        sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
+                        sSetNameWk = GetNodeItem(sTvFullpath, 1)
+                        sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
+                        ' The first failure stops the whole delete; entries already deleted in
+                        ' this run stay in the tree until it is rebuilt.
+                        If sResult <> "" Then
+                            MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
+                            Exit Sub
+                        End If
+                        ' Nodes are collected here and removed only after the For Each, so the
+                        ' collection being enumerated is not changed mid-loop.
+                        ReDim Preserve aryTvNode(iCount)
+                        aryTvNode(iCount) = tvSubNodeWk
+                    Next
+                    For index = 0 To iCount
+                        aryTvNode(index).Remove()
+                    Next
+                Next
+            ElseIf iLevel = 1 Then  '時刻ノード選択時
+                iCount = -1
+                For Each tvSubNodeWk In pv_TvnSelectedNode.Nodes
+                    iCount += 1
+                    sTvFullpath = tvSubNodeWk.FullPath
+                    sFileNoWk = GetNodeItem(sTvFullpath, 2)
+                    sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
+                    sSetNameWk = GetNodeItem(sTvFullpath, 1)
+                    sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
+                    If sResult <> "" Then
+                        MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
+                        Exit Sub
+                    End If
+                    ReDim Preserve aryTvNode(iCount)
+                    aryTvNode(iCount) = tvSubNodeWk
+                Next
+                For index = 0 To iCount
+                    aryTvNode(index).Remove()
+                Next
+            ElseIf iLevel = 2 Then  '記録ノード選択時
+                sFileNoWk = GetNodeItem(sTvFullpath, 2)
+                sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
+                sSetNameWk = GetNodeItem(sTvFullpath, 1)
+
+                sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
+
+                If sResult <> "" Then
+                    MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
+                    Exit Sub
+                End If
+
+                pv_TvnSelectedNode.Remove()
+            End If
+
+            '表示を更新
+            '空のノードも削除
+            If iLevel <> 0 Then
+                ' A level 0 delete rebuilds the whole tree; otherwise TreeViewReset only prunes
+                ' parents left empty.
+                TreeViewReset()
+            Else
+                SetHistoryTree()
+            End If
+
+            tvHistory.Refresh()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuTrVw_DeleteNode_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+
+    '履歴ツリーでノード名称変更
+    Private Sub conMenuTrVw_NameChg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuTrVw_NameChg.Click
+
+        Try
+            Dim iLevel As Integer
+
+            '時刻ラベルのみ可
+            iLevel = GetNodeLevel(pv_sTvFullPath)
+            ' Only level 1 (time labels) may be renamed; other levels exit without a message.
+            If iLevel <> 1 Then Exit Sub
+
+            pv_TvnSelectedNode.BeginEdit()
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:conMenuTrVw_NameChg_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+
+    Private Sub btnInpHistry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInpHistry.Click
+        ' The button plays its sound and then runs the history import menu item, so both paths
+        ' share one handler.
+        PlaySound("Click4.wav")
+        MenuTHistoryImp.PerformClick()
+    End Sub
+
+    Private Sub btnExpHistry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExpHistry.Click
+        ' The button plays its sound and then runs the history export menu item.
+        PlaySound("Click4.wav")
+        MenuTHistoryExp.PerformClick()
+    End Sub
 
 End Class

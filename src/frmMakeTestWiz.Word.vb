@@ -175,4 +175,31 @@ Partial Public Class frmMakeTestWiz
         End Select
     End Sub
 #End Region
+
+    'ジャンプ終了
+    Private Sub JumpRegionEnd_Word(ByRef oWpApp As Object, ByVal iMode As Integer, ByVal sMondaiID As String)
+        ' Same naming as the start marks but ending in "b". GoTo with -1 selects a bookmark by
+        ' name, e.g. "a31203b" for mode 0.
+        Select Case iMode
+            Case 0
+                If pv_bIsUnitDaimon Then    '-->OK: 単位別
+                    oWpApp.Selection.GoTo(-1, , , "a" & Strings.Left(sMondaiID, 1) & "0000" & "b")
+                Else    '-->OK: 問題別
+                    oWpApp.Selection.GoTo(-1, , , "a" & sMondaiID & "b")
+                End If
+            Case 1
+                If pv_bIsUnitDaimon Then    '-->OK: 単位別
+                    oWpApp.Selection.GoTo(-1, , , "b" & Strings.Left(sMondaiID, 1) & "0000" & "b")
+                Else    '-->OK: 問題別
+                    oWpApp.Selection.GoTo(-1, , , "b" & sMondaiID & "b")
+                End If
+            Case 2
+                If pv_bIsUnitDaimon Then    '-->OK: 単位別
+                    oWpApp.Selection.GoTo(-1, , , "c" & Strings.Left(sMondaiID, 1) & "0000" & "b")
+                Else    '-->OK: 問題別
+                    oWpApp.Selection.GoTo(-1, , , "c" & sMondaiID & "b")
+                End If
+        End Select
+    End Sub
+
 End Class

@@ -5,38 +5,6 @@ Imports System.Runtime.InteropServices.Marshal
 Partial Public Class frmMakeTestWiz
     Inherits System.Windows.Forms.Form
 
-#Region "スタイル使用時・解答作成時にジャンプさせる"
-    '**********************************************************
-    ' 機能 : Ichitaro ブックマークジャンプ処理
-    '**********************************************************
-    Private Sub JumpRegionEnd_Ichitaro(ByRef oWpApp As Object, ByVal iMode As Integer, ByVal sMondaiID As String)
-
-        ' Bookmark names are a prefix (a question, b answer, c explanation), the ID, then "b". In
-        ' unit mode only the first character of the ID is kept, padded with "0000": ID "31234"
-        ' gives "a30000b". Modes other than 0 to 2 do not jump.
-        Select Case iMode
-            Case 0      '問題
-                If pv_bIsUnitDaimon = True Then
-                    oWpApp.TaroLibrary.JumpBookmark("a" & Strings.Left(sMondaiID, 1) & "0000b")
-                Else
-                    oWpApp.TaroLibrary.JumpBookmark("a" & sMondaiID & "b")
-                End If
-            Case 1      '解答
-                If pv_bIsUnitDaimon = True Then
-                    oWpApp.TaroLibrary.JumpBookmark("b" & Strings.Left(sMondaiID, 1) & "0000b")
-                Else
-                    oWpApp.TaroLibrary.JumpBookmark("b" & sMondaiID & "b")
-                End If
-            Case 2      '解説
-                If pv_bIsUnitDaimon = True Then
-                    oWpApp.TaroLibrary.JumpBookmark("c" & Strings.Left(sMondaiID, 1) & "0000b")
-                Else
-                    oWpApp.TaroLibrary.JumpBookmark("c" & sMondaiID & "b")
-                End If
-        End Select
-
-
-    End Sub
     '***********************************************************
     '***********************************************************
     Private Function AddHistoryTable(ByRef sErrMsg As String) As String
@@ -135,7 +103,6 @@ AddHistoryTable_err:
 
     End Function
     '<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<
-#End Region
 
     Private Sub lstSelectFormat_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstSelectFormat.SelectedIndexChanged
         Try

@@ -9,187 +9,6 @@ Imports SearchTreeLib
 Partial Public Class frmMain
 	Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Prunes the three-level history tree: a second-level node with no children is removed, then a
-    ''' top node is removed when none of its children had any children.
-    ''' </summary>
-    Private Sub TreeViewReset()
-        Try
-            Dim tv1 As TreeNode
-            Dim tv2 As TreeNode
-            Dim tv3 As TreeNode
-
-            For Each tv1 In New ArrayList(tvHistory.Nodes)
-                Dim iCount2 As Integer = 0
-
-                For Each tv2 In New ArrayList(tv1.Nodes)
-                    Dim iCount3 As Integer = 0
-
-                    For Each tv3 In tv2.Nodes
-                        iCount3 += 1
-                    Next
-
-                    If iCount3 = 0 Then
-                        tv2.Remove()
-                    Else
-                        iCount2 += 1
-                    End If
-                Next
-
-                If iCount2 = 0 Then
-                    tv1.Remove()
-                End If
-            Next
-
-        Catch ex As Exception
-            ' Each handler here reports the legacy Err number and description rather than the
-            ' caught exception.
-            MessageBox.Show("frmMain:TreeViewReset：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-    End Sub
-
-    '履歴ツリーで「確認済にする」メニュー選択でチェックOFF
-    Private Sub conMenuTrVw_Kakunou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuTrVw_Kakunou.Click
-
-        Call SetTestTrayFromHistory(False)
-
-    End Sub
-
-    '履歴ツリーでノード削除
-    Private Sub conMenuTrVw_DeleteNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuTrVw_DeleteNode.Click
-
-        Try
-            Dim index As Integer
-            Dim iCount As Integer
-            Dim aryTvNode() As TreeNode = Nothing
-            Dim tvNodeWk As TreeNode
-            Dim tvSubNodeWk As TreeNode
-            Dim sDateWk As String
-            Dim sFileNoWk As String
-            Dim sErrMsg As String = ""
-            Dim sResult As String
-            Dim sTvFullpath As String
-            Dim iLevel As Integer
-            Dim sSetNameWk As String
-
-            If vbCancel = MsgBox("指定した履歴を削除してよろしいですか？", vbOKCancel + vbQuestion, "確認") Then
-                Exit Sub
-            End If
-
-            sTvFullpath = pv_TvnSelectedNode.FullPath
-            iLevel = GetNodeLevel(sTvFullpath)
-
-            If iLevel > 0 Then
-                ' sDateWk is the first path segment, the text before the first backslash; a
-                ' top-level selection uses the whole path.
-                sDateWk = Mid(sTvFullpath, 1, sTvFullpath.IndexOf("\"))
-            Else
-                sDateWk = sTvFullpath
-            End If
-
-            ' Level 0 deletes every grandchild of the selected node, level 1 every child, and
-            ' level 2 only the selected node.
-            If iLevel = 0 Then  '日付ノード選択時
-                For Each tvNodeWk In pv_TvnSelectedNode.Nodes
-                    ' iCount restarts at -1 for each child, so a child with no nodes of its own
-                    ' skips the removal loop (0 To -1).
-                    iCount = -1
-                    For Each tvSubNodeWk In tvNodeWk.Nodes
-                        iCount += 1
-                        sTvFullpath = tvSubNodeWk.FullPath
-                        sFileNoWk = GetNodeItem(sTvFullpath, 2)
-                        ' Takes 7 characters starting 13 from the end of item 2 of the path, e.g.
-                        ' a 20-character item gives Substring(7, 7). An item shorter than 13
-                        ' characters throws and ends up in the Catch.
-                        sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
-                        sSetNameWk = GetNodeItem(sTvFullpath, 1)
-                        sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
-                        ' The first failure stops the whole delete; entries already deleted in
-                        ' this run stay in the tree until it is rebuilt.
-                        If sResult <> "" Then
-                            MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
-                            Exit Sub
-                        End If
-                        ' Nodes are collected here and removed only after the For Each, so the
-                        ' collection being enumerated is not changed mid-loop.
-                        ReDim Preserve aryTvNode(iCount)
-                        aryTvNode(iCount) = tvSubNodeWk
-                    Next
-                    For index = 0 To iCount
-                        aryTvNode(index).Remove()
-                    Next
-                Next
-            ElseIf iLevel = 1 Then  '時刻ノード選択時
-                iCount = -1
-                For Each tvSubNodeWk In pv_TvnSelectedNode.Nodes
-                    iCount += 1
-                    sTvFullpath = tvSubNodeWk.FullPath
-                    sFileNoWk = GetNodeItem(sTvFullpath, 2)
-                    sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
-                    sSetNameWk = GetNodeItem(sTvFullpath, 1)
-                    sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
-                    If sResult <> "" Then
-                        MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
-                        Exit Sub
-                    End If
-                    ReDim Preserve aryTvNode(iCount)
-                    aryTvNode(iCount) = tvSubNodeWk
-                Next
-                For index = 0 To iCount
-                    aryTvNode(index).Remove()
-                Next
-            ElseIf iLevel = 2 Then  '記録ノード選択時
-                sFileNoWk = GetNodeItem(sTvFullpath, 2)
-                sFileNoWk = sFileNoWk.Substring(Len(sFileNoWk) - 13, 7)
-                sSetNameWk = GetNodeItem(sTvFullpath, 1)
-
-                sResult = DeleteTestLogIndex(sDateWk, sFileNoWk, sSetNameWk, sErrMsg)
-
-                If sResult <> "" Then
-                    MsgBox("履歴の削除に失敗しました", MsgBoxStyle.Exclamation, "エラー")
-                    Exit Sub
-                End If
-
-                pv_TvnSelectedNode.Remove()
-            End If
-
-            '表示を更新
-            '空のノードも削除
-            If iLevel <> 0 Then
-                ' A level 0 delete rebuilds the whole tree; otherwise TreeViewReset only prunes
-                ' parents left empty.
-                TreeViewReset()
-            Else
-                SetHistoryTree()
-            End If
-
-            tvHistory.Refresh()
-
-        Catch ex As Exception
-            MessageBox.Show("frmMain:conMenuTrVw_DeleteNode_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-
-    End Sub
-
-    '履歴ツリーでノード名称変更
-    Private Sub conMenuTrVw_NameChg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conMenuTrVw_NameChg.Click
-
-        Try
-            Dim iLevel As Integer
-
-            '時刻ラベルのみ可
-            iLevel = GetNodeLevel(pv_sTvFullPath)
-            ' Only level 1 (time labels) may be renamed; other levels exit without a message.
-            If iLevel <> 1 Then Exit Sub
-
-            pv_TvnSelectedNode.BeginEdit()
-
-        Catch ex As Exception
-            MessageBox.Show("frmMain:conMenuTrVw_NameChg_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-
-    End Sub
-
     'サーチツリー初期化
     Private Sub InitSearchTree()
         Dim dsSrchTree As New DataSet
@@ -613,5 +432,111 @@ Partial Public Class frmMain
         Cursor.Current = curBackup
     End Sub
 
+    '------------------------------------------------------------------------------------------------------------------------
+    '検索ライン
+    '------------------------------------------------------------------------------------------------------------------------
+    Private Sub btnJKBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKBack.Click
+        Dim typDataGrid As clsDataGridEx
+        Dim iRecCnt As Integer
+
+        ' Focus moves to txtDummy and pending messages are pumped before the history is reloaded
+        ' into grdResult.
+        ActiveControl = txtDummy
+        Application.DoEvents()
+        ' Index 0 is the oldest condition, so Back does nothing there, and the cursor is never
+        ' changed.
+        If pb_iSearchTreeIndex = 0 Then Exit Sub
+        Dim myCursor As Cursor = Cursor.Current
+        Cursor.Current = Cursors.WaitCursor
+        Application.DoEvents()
+        Try
+            PlaySound("Click4.wav")
+
+            pb_iSearchTreeIndex -= 1
+            If pb_iSearchTreeIndex < 0 Then pb_iSearchTreeIndex = 0
+
+            SetColorSearchTree(pb_iSearchTreeIndex)
+            ' The SQL history position follows the tree index, so the highlighted tree column and
+            ' the rerun query stay paired; at index 3, Back reruns pb_sSQLHistory(2).
+            pb_iSQLHistoryCount = pb_iSearchTreeIndex
+
+            pb_sSQLstring = pb_sSQLHistory(pb_iSQLHistoryCount)
+            iRecCnt = GetRecords(grdResult)
+            Application.DoEvents()
+            Call ShowRecords()
+            If iRecCnt = 0 Then
+                MsgBox("該当するデータが１件もありません", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "エラー")
+            End If
+            SetWhereHistory(pb_sSQLstring)
+            pv_sNowJK = GetSearchTreeJK()
+            ResizeSearchTree()
+
+        Catch ex As Exception
+            ' The cursor is restored before the message box so the error dialog does not show the
+            ' wait cursor.
+            Cursor.Current = myCursor
+            MessageBox.Show("frmMain:btnJKBack_Click：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        Cursor.Current = myCursor
+    End Sub
+
+    Private Sub btnJKBack2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKBack2.Click
+        ' Both Back buttons share one code path through PerformClick.
+        btnJKBack.PerformClick()
+    End Sub
+
+    Private Sub btnJKForward_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKForward.Click
+        Dim typDatagrid As clsDataGridEx
+        Dim iRecCnt As Integer
+
+        ActiveControl = txtDummy
+        Application.DoEvents()
+        ' The search tree must be bound to a DataSet; each column of its table is one history
+        ' step.
+        Dim ds As DataSet = CType(grdSearchTree.DataSource, DataSet)
+        Dim dt As DataTable = ds.Tables(grdSearchTree.DataMember)
+        Dim iColCnt As Integer = dt.Columns.Count
+        ' Forward needs a later column: with 4 columns, index 3 is the last step and Forward stops
+        ' there.
+        If iColCnt <= 1 Then Exit Sub
+        If pb_iSearchTreeIndex + 1 >= iColCnt Then Exit Sub
+
+        Dim myCursor As Cursor = Cursor.Current
+        Cursor.Current = Cursors.WaitCursor
+        Application.DoEvents()
+        Try
+            PlaySound("Click4.wav")
+
+            pb_iSearchTreeIndex += 1
+
+            SetColorSearchTree(pb_iSearchTreeIndex)
+            pb_iSQLHistoryCount = pb_iSearchTreeIndex
+            pb_sSQLstring = pb_sSQLHistory(pb_iSQLHistoryCount)
+            iRecCnt = GetRecords(grdResult)
+            Application.DoEvents()
+            Call ShowRecords()
+            If iRecCnt = 0 Then
+                MsgBox("該当するデータが１件もありません", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "エラー")
+            End If
+            SetWhereHistory(pb_sSQLstring)
+            pv_sNowJK = GetSearchTreeJK()
+            ResizeSearchTree()
+
+        Catch ex As Exception
+            Cursor.Current = myCursor
+            MessageBox.Show("frmMain:btnJKForward_Click：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        Cursor.Current = myCursor
+
+    End Sub
+
+    Private Sub btnClearJoken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearJoken.Click
+        PlaySound("Click4.wav")
+        Call ClearJoken()
+    End Sub
+
+    Private Sub btnClearJoken2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearJoken2.Click
+        btnClearJoken.PerformClick()
+    End Sub
 
 End Class

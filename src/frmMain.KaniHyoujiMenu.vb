@@ -9,48 +9,6 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub UnselectedTray(ByVal iRowIndex As Integer)
-        Try
-            '行のすべてのセルを非選択にする()
-            With grdWel
-                .SuspendLayout()
-
-                Dim currentCellRowNumber As Object
-                Dim currentCellColumnNumber As Object
-                Dim rowCount As Integer
-                Dim i As Integer
-                ' The current cell is saved before unselecting and set again afterwards, so the
-                ' cursor position is unchanged when the method returns.
-                currentCellRowNumber = .CurrentCell.RowNumber
-                currentCellColumnNumber = .CurrentCell.ColumnNumber
-                ' The count comes from the bound list's currency manager, so it is the number of
-                ' data rows. For example, with 5 rows and iRowIndex 2, rows 0, 1, 3 and 4 are
-                ' unselected and row 2 keeps its state.
-                rowCount = .BindingContext.Item(.DataSource, .DataMember).Count
-
-                '行のすべてのセルを非選択にする
-                For i = 0 To iRowIndex - 1
-                    .UnSelect(i)
-                Next
-                ' Starting at iRowIndex + 1 skips the given row. When iRowIndex is 0, the first
-                ' loop does not run.
-                For i = iRowIndex + 1 To rowCount - 1
-                    .UnSelect(i)
-                Next
-
-                ' Reassigning the saved cell puts the current cell back where it was before the
-                ' rows were unselected.
-                .CurrentCell = New DataGridCell(CType(currentCellRowNumber, Integer), CType(currentCellColumnNumber, Integer))
-
-                .ResumeLayout()
-            End With
-        Catch objException As Exception
-            ' Inside this Catch, Err carries the caught exception's number and message.
-            MessageBox.Show("(UnselectedTray)エラー番号：" & CStr(Err.Number) & ControlChars.CrLf & Err.Description, "エラー")
-        End Try
-
-    End Sub
-
 
 #Region "簡易表示のコンテキストメニュー"
 

@@ -8,6 +8,33 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
+#Region "プレビュー"
+    ''' <summary>
+    ''' Empties every preview field, including the highlight keyword of the simple display box.
+    ''' </summary>
+    Private Sub ClearPreview()
+        txtPreTitle.Text = ""
+        With txtKaniHyouji
+            .Text = ""
+            .Keyword = ""
+        End With
+        txtFileNo.Text = ""
+        txtSetsumon.Text = ""
+
+        '-----------------
+        'problem preview data
+        txtMondaiNaiyou.Text = ""
+        txtBunrui1.Text = ""
+        txtBunrui2.Text = ""
+        txtBunrui3.Text = ""
+        txtBunrui4.Text = ""
+        txtBunrui5.Text = ""
+        txtMemo.Text = ""
+        txtBikou.Text = ""
+        '-----------------
+    End Sub
+#End Region
+
     '--------------------------------------------------------------------------
     ' プレビュー表示エリア： テキストボックスへの表示処理
     '--------------------------------------------------------------------------

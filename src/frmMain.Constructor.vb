@@ -1,8 +1,15 @@
+Option Explicit On
+
 Imports SearchTreeLib
 Imports Microsoft.Win32
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 Imports System.Drawing.Printing
+Imports RichTextBoxExLib
+Imports DataGridExLib
+Imports System.Net.Sockets
+Imports SearchTreeLib.SearchTree
+Imports System.Windows.Forms.Control
 
 
 Partial Public Class frmMain

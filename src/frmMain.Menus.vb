@@ -7,9 +7,80 @@ Imports DataGridExLib.clsDataGridEx
 Imports System.Windows.Forms
 Imports System.Text
 Imports System.IO
+Imports System.Management
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
+
+#Region "終了ボタン"
+    ''' <summary>
+    ''' 終了する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub MenuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuExit.Click
+        ' End stops the process right after Close, even if a FormClosing handler cancelled the
+        ' close.
+        Me.Close() : End
+    End Sub
+#End Region
+
+#Region "PDFを開く処理"
+    ''' <summary>
+    ''' PDFファイルを開く
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub MenuFOpenPDF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenPDF.Click
+
+        OpenDataDir("PDFﾌｧｲﾙ (*.PDF)|*.pdf", "PDF")
+
+    End Sub
+#End Region
+
+#Region "Wordを開く処理"
+    ''' <summary>
+    ''' Wordファイルを開く
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub MenuFOpenWord_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenWord.Click
+
+        OpenDataDir("Wordﾌｧｲﾙ (*.DOC)|*.doc", "Word")
+
+    End Sub
+#End Region
+
+#Region "一太郎を開く処理"
+    ''' <summary>
+    ''' 一太郎ファイルを開く
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub MenuFOpenIchitaro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenIchitaro.Click
+
+        OpenDataDir("一太郎ﾌｧｲﾙ (*.JTD)|*.jtd", "Ichitaro")
+
+    End Sub
+#End Region
+
+#Region "テキストを開く処理"
+    ''' <summary>
+    ''' テキストファイルを開く
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub MenuFOpenText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFOpenText.Click
+
+        OpenDataDir("ﾃｷｽﾄﾌｧｲﾙ (*.TXT)|*.txt", "TXT")
+
+    End Sub
+#End Region
 
 #Region "  メニュー「ファイル」"
 
@@ -701,5 +772,236 @@ Partial Public Class frmMain
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' ＰＤＦマニュアルを起動する
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub MenuHPDFManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuHPDFManual.Click
+        Try
+
+            Try
+
+                ' A backslash is added only when the install folder lacks one. For example, "D:\X"
+                ' gives "D:\X\ManualCT12.pdf".
+                Dim sAppName As String = pb_typSubject.sInstallDir & _
+                IIf(Strings.Right(pb_typSubject.sInstallDir, 1) = "\", "", "\") & _
+                "ManualCT" & "12" & ".pdf"
+
+                System.Diagnostics.Process.Start(sAppName)
+
+            Catch ex As Exception
+                ' Any failure to open the file, not only a missing one, shows this message.
+                MsgBox("PDFマニュアル（ManualCT12.pdf）が見つかりません", MsgBoxStyle.Exclamation, "エラー")
+            End Try
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:" & System.Reflection.MethodInfo.GetCurrentMethod().Name & "：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' バージョン情報を表示
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub MenuHVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuHVersion.Click
+        Dim dlg As New frmAbout()
+        dlg.ShowDialog()
+    End Sub
+
+    '********************************************************************************
+    '   システム情報を取得する
+    '********************************************************************************
+    Private Sub MenuHSystemInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuHSystemInfo.Click
+        '確認
+        If DialogResult.Cancel = MessageBox.Show("システム情報を取得しますか？" + ControlChars.CrLf + ControlChars.CrLf + _
+                "プログラムの動作に問題がある場合、システム情報をサポートに送ることにより問題解決の役に立つ場合があります。", "確認", _
+                MessageBoxButtons.OKCancel, MessageBoxIcon.Question) Then
+            Exit Sub
+        End If
+
+        ' The inner Catch handles any failure while building the report. This outer one only
+        ' catches what that handler itself throws.
+        Try
+            Try
+                Dim sPath As String
+                ' The report has a fixed name on the desktop, so each run overwrites the previous
+                ' report.
+                sPath = System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) + "\センターTen2012システム情報.txt"
+
+
+                'カーソルをビジー状態にする
+                Me.Cursor = Cursors.WaitCursor
+
+
+                '情報ファイルの作成
+                Using sw As New System.IO.StreamWriter(sPath, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                    '日付
+                    sw.Write(Now.ToString() + ControlChars.CrLf + ControlChars.CrLf)
+                End Using
+
+                'OS
+                Dim os As System.OperatingSystem
+                os = System.Environment.OSVersion
+                Dim sLine As String
+                sLine = "■OS" & ControlChars.CrLf
+                sLine = sLine + os.VersionString + ControlChars.CrLf + ControlChars.CrLf
+                ' Every section after the date reopens the report with append True, so sections
+                ' stay in order. Only the date write starts the file over.
+                Using sw As New System.IO.StreamWriter(sPath, True, System.Text.Encoding.GetEncoding("shift_jis"))
+                    sw.Write(sLine)
+                End Using
+
+                Dim sExec As String
+#If Not Debug Then
+                'Windows Update
+                sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getdnfwv.cmd"
+                ' Each script gets the same report path after >>. The preceding Using block has
+                ' already closed the file, so the script and this method never hold it open
+                ' together.
+                Dim p As Process = System.Diagnostics.Process.Start(New ProcessStartInfo(sExec, ">> """ + sPath + """") With {.WindowStyle = ProcessWindowStyle.Hidden})
+                ' Waiting for the script to exit keeps its output ahead of the next section and
+                ' stops two writers from using the file at once.
+                p.WaitForExit()
+
+                'Internet Explorer
+                sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getiev.cmd"
+                p = System.Diagnostics.Process.Start(New ProcessStartInfo(sExec, ">> """ + sPath + """") With {.WindowStyle = ProcessWindowStyle.Hidden})
+                p.WaitForExit()
+#End If
+
+                'Word
+                Dim objWord As Object
+                sLine = "■Word" & ControlChars.CrLf
+                Try
+                    ' Word is late-bound through CreateObject, so Version and Build are resolved
+                    ' at run time. Any exception here is reported as not installed, not only a
+                    ' missing Word.
+                    objWord = CreateObject("Word.Application")
+                    sLine = sLine + "Version:" + objWord.Version.ToString + ControlChars.CrLf
+                    sLine = sLine + "Build:" + objWord.Build.ToString + ControlChars.CrLf
+                    ' Quit closes the Word instance that CreateObject started.
+                    objWord.Quit() '終了
+                Catch
+                    '見つからなかった時は何もしない
+                    sLine = sLine + "未インストール" & ControlChars.CrLf
+                End Try
+                objWord = Nothing
+                sLine = sLine + ControlChars.CrLf
+                Using sw As New System.IO.StreamWriter(sPath, True, System.Text.Encoding.GetEncoding("shift_jis"))
+                    sw.Write(sLine)
+                End Using
+
+                'CPU
+                sLine = "■CPU" + ControlChars.CrLf
+                'クエリーオブジェクトを作成する
+                Dim objSearcher As New ManagementObjectSearcher("SELECT * FROM Win32_Processor")
+                'CPU情報を探す
+                Dim objItem As ManagementObject
+                ' One block is written for each processor the query returns. If it returns none,
+                ' only the heading is written.
+                For Each objItem In objSearcher.Get()
+                    ' & is used rather than + because the WMI values are Objects. With a numeric
+                    ' value, + would try to add the number to the text and fail. & treats a
+                    ' missing value as empty text.
+                    sLine &= "CreationClassName:" & objItem("CreationClassName") & ControlChars.CrLf
+                    sLine &= "MaxClockSpeed:" & objItem("MaxClockSpeed") & ControlChars.CrLf
+                    sLine &= "ExtClock:" & objItem("ExtClock") & "MHz" & ControlChars.CrLf
+                    sLine &= "Caption:" & objItem("Caption") & ControlChars.CrLf
+                Next
+                sLine += ControlChars.CrLf
+                Using sw As New System.IO.StreamWriter(sPath, True, System.Text.Encoding.GetEncoding("shift_jis"))
+                    sw.Write(sLine)
+                End Using
+
+                'Memory
+                sLine = "■メモリ" + ControlChars.CrLf
+                ' Each memory value is written as a raw byte count.
+                sLine = sLine + "合計物理メモリ:" + My.Computer.Info.TotalPhysicalMemory.ToString + "バイト" + ControlChars.CrLf
+                sLine = sLine + "利用可能物理メモリ:" + My.Computer.Info.AvailablePhysicalMemory.ToString + "バイト" + ControlChars.CrLf
+                sLine = sLine + "合計仮想メモリ:" + My.Computer.Info.TotalVirtualMemory.ToString + "バイト" + ControlChars.CrLf
+                sLine = sLine + "利用可能仮想メモリ:" + My.Computer.Info.AvailableVirtualMemory.ToString + "バイト" + ControlChars.CrLf
+                sLine += ControlChars.CrLf
+                Using sw As New System.IO.StreamWriter(sPath, True, System.Text.Encoding.GetEncoding("shift_jis"))
+                    sw.Write(sLine)
+                End Using
+
+                'Disk
+                sLine = "■ディスク" + ControlChars.CrLf
+                Dim di() As System.IO.DriveInfo
+                Dim cdi As Object
+                ' GetDrives also lists drives that hold no media. Reading format, label or size
+                ' from such a drive throws, so only ready drives are queried.
+                di = System.IO.DriveInfo.GetDrives()
+                Dim objDrive As System.IO.DriveInfo
+                For Each objDrive In di
+                    sLine = sLine + objDrive.Name
+                    If objDrive.IsReady Then
+                        ' A drive is rebuilt from the first letter of its name; for example, "C:\"
+                        ' becomes "C". cdi is an Object, so its sizes are read late-bound and
+                        ' joined with &.
+                        cdi = New System.IO.DriveInfo(objDrive.Name.Substring(0, 1))
+                        sLine &= vbTab + objDrive.DriveFormat + vbTab + objDrive.DriveType.ToString + vbTab + objDrive.VolumeLabel + vbTab + _
+                                "容量:" & cdi.TotalSize & vbTab & "空き容量:" & cdi.TotalFreeSpace & vbTab & "ユーザの空き容量:" & cdi.AvailableFreeSpace
+                    Else
+                        sLine = sLine + vbTab + "Not Ready"
+                    End If
+                    sLine = sLine + ControlChars.CrLf
+                Next
+                ' A blank line closes the disk section, the same way every other section ends.
+                sLine += ControlChars.CrLf
+                Using sw As New System.IO.StreamWriter(sPath, True, System.Text.Encoding.GetEncoding("shift_jis"))
+                    sw.Write(sLine)
+                End Using
+
+#If Not Debug Then
+                'Registory
+                If pb_enumWindowsPlatformID = WindowsPlatformID.WINDOWS_XP Then
+                    ' Windows XP gets its own registry script. Every other platform uses
+                    ' getreg.cmd.
+                    sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getregxp.cmd"
+                Else
+                    sExec = pb_typSubject.sInstallDir + GetAppendSeparator(pb_typSubject.sInstallDir) + "getreg.cmd"
+                End If
+                Dim workProcess As Process = System.Diagnostics.Process.Start(sExec, ">> """ + sPath + """")
+                workProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                workProcess.WaitForExit()
+#End If
+
+                'カーソルを元に戻す
+                Me.Cursor = Cursors.Default
+
+                ' Lets the cursor change get processed before focus moves and the modal message
+                ' box opens.
+                Application.DoEvents()
+
+                '現在実行中のフォームにフォーカスを移す
+                Me.Focus()
+                ' Lets the focus change get processed before the message box takes over.
+                Application.DoEvents()
+
+                MessageBox.Show("システム情報を取得しました。" + ControlChars.CrLf _
+                + ControlChars.CrLf _
+                + "デスクトップに作成された「センターTen2012システム情報」というファイルをメールに添付してお送りください。", _
+                "メッセージ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Catch ex As Exception
+                'カーソルを元に戻す
+                Me.Cursor = Cursors.Default
+                '失敗
+                MessageBox.Show("システム情報を取得できません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End Try
+        Catch ex As Exception
+            'カーソルを元に戻す
+            Me.Cursor = Cursors.Default
+            ' Err.Number and Err.Description are filled in from the exception caught here.
+            MessageBox.Show("(MenuHSystemInfo_Click)" & "エラー番号：" & Err.Number & ControlChars.CrLf & Err.Description, _
+                            "エラー")
+        End Try
+
+    End Sub
 
 End Class

@@ -9,6 +9,55 @@ Imports System.drawing.printing
 Partial Public Class frmMakeTestWiz
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The button is created hidden.
+    ''' </summary>
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        ' 終了
+
+        Me.Close()
+
+    End Sub
+
+    Private Sub frmMakeTestWiz_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Try
+
+            ' 初期設定 =============================================
+            Call InitGridTestList()
+            Call SetInitialData()
+            Call GetTemplateList(lstSelectFormat, pb_typSubject.sWpApp)
+            ' Runs after the grid, data and template list are filled.
+            Call SetDefault()
+
+            ' プログレスバーの設定
+            With pbarShinchoku
+                ' The bar runs from 0 to 100, so progress is reported as a percent; values outside
+                ' that range are rejected.
+                .Minimum = 0
+                .Maximum = 100
+                .Value = 0
+            End With
+
+            ' Show the form before moving focus, so the focus lands on the zero-width txtDummy box
+            ' and no list, radio button or button starts out selected.
+            Me.Show()
+
+            ' 初期選択コントロールをダミーコントロールに設定
+            Me.ActiveControl = txtDummy
+
+            Exit Sub
+
+        Catch ex As Exception
+            ' Any failing step skips the ones after it and leaves the form open half set up. The
+            ' form and method names prefix the message so the source of the error can be told
+            ' apart.
+            MessageBox.Show("frmMakeTestWiz:frmMakeTestWiz_Load：" & Err.Number & vbNewLine & Err.Description, _
+                            "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+
 #Region "メンバー変数"
 #End Region
 

@@ -13,6 +13,101 @@ Partial Public Class frmMain
 #End Region
 
 #Region "実行コード"
+
+    ''' <summary>
+    ''' 検索タブクリック時
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub TabCtrKensakuJoken_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabCtrKensakuJoken.Click
+        Me.ActiveControl = Me.txtDummy '深～い罠
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' 検索条件ボタンクリック時（科目）
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub btnJKKamoku1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKKamoku1.Click
+        Dim sJKKamoku As String = ""
+
+        '教科選択＋副
+        If pb_typSubject.sSubjectCodeSub = "H" Then
+            sJKKamoku = "日本史Ａ"
+        ElseIf pb_typSubject.sSubjectCodeSub = "W" Then
+            sJKKamoku = "世界史Ａ"
+        ElseIf pb_typSubject.sSubjectCodeSub = "G" Then
+            sJKKamoku = "地理Ａ"
+        Else
+            Exit Sub
+        End If
+
+        Me.ActiveControl = Me.txtDummy '深～い罠
+        Application.DoEvents()
+
+        '検索木登録済み
+        If IsExistSearchTree(">" & sJKKamoku) Then
+            Exit Sub
+        End If
+
+        '検索式木を追加
+        If 0 < SearchJKKamoku(1) Then
+            AddSearchTree(">" & sJKKamoku) '検索木追加
+        Else
+            RollbackSQLHistory() '検索式を元に戻す
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' 検索条件ボタンクリック時（科目）
+    ''' </summary>
+    ''' <param name="sender"></param>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Private Sub btnJKKamoku2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKKamoku2.Click
+        Dim sJKKamoku As String = ""
+
+        '教科選択＋副
+        If pb_typSubject.sSubjectCodeSub = "H" Then
+            sJKKamoku = "日本史Ｂ"
+        ElseIf pb_typSubject.sSubjectCodeSub = "W" Then
+            sJKKamoku = "世界史Ｂ"
+        ElseIf pb_typSubject.sSubjectCodeSub = "G" Then
+            sJKKamoku = "地理Ｂ"
+        Else
+            Exit Sub
+        End If
+
+        Me.ActiveControl = Me.txtDummy '深～い罠
+        Application.DoEvents()
+
+        '検索木登録済み
+        If IsExistSearchTree(">" & sJKKamoku) Then
+            Exit Sub
+        End If
+
+        '検索式木を追加
+        If 0 < SearchJKKamoku(2) Then
+            AddSearchTree(">" & sJKKamoku) '検索木追加
+        Else
+            RollbackSQLHistory() '検索式を元に戻す
+        End If
+
+    End Sub
+
+    Private Sub btnJKKamoku3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKKamoku3.Click
+        Dim sJKKamoku As String = ""
+
+    End Sub
+
+    Private Sub btnJKKamoku4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJKKamoku4.Click
+        Dim sJKKamoku As String = ""
+
+    End Sub
     Private Function SearchJKKamoku(ByVal iCase As Integer) As Integer
         ' *************************************************************************************************
         '   機能：事前準備＆SQL文作成＆レコード取得を行うプロシージャ
@@ -854,6 +949,195 @@ Partial Public Class frmMain
 #End Region
 
 #Region "デザイナー依存変数"
+#End Region
+
+#Region "年度割の複合検索"
+
+    Private Sub btnJKNendoExec_Click(sender As Object, e As EventArgs) Handles btnJKNendoExec.Click
+        Dim sSQLstring As String
+        ' Index i stands for year 1987 + i, so 3 is 1990 and 25 is 2012. Indices 0 to 2 have no
+        ' checkbox and are always False.
+        Dim bNendo(25) As Boolean
+        Dim bAllOFF As Boolean
+        Dim i As Integer
+        Me.ActiveControl = txtDummy
+
+        Application.DoEvents()
+
+        bNendo(25) = chkJKNendo2012.Checked
+        bNendo(24) = chkJKNendo2011.Checked
+        bNendo(23) = chkJKNendo2010.Checked
+        bNendo(22) = chkJKNendo2009.Checked
+        bNendo(21) = chkJKNendo2008.Checked
+        bNendo(20) = chkJKNendo2007.Checked
+        bNendo(19) = chkJKNendo2006.Checked
+        bNendo(18) = chkJKNendo2005.Checked
+        bNendo(17) = chkJKNendo2004.Checked
+        bNendo(16) = chkJKNendo2003.Checked
+        bNendo(15) = chkJKNendo2002.Checked
+        bNendo(14) = chkJKNendo2001.Checked
+        bNendo(13) = chkJKNendo2000.Checked
+        bNendo(12) = chkJKNendo1999.Checked
+        bNendo(11) = chkJKNendo1998.Checked
+        bNendo(10) = chkJKNendo1997.Checked
+        bNendo(9) = chkJKNendo1996.Checked
+        bNendo(8) = chkJKNendo1995.Checked
+        bNendo(7) = chkJKNendo1994.Checked
+        bNendo(6) = chkJKNendo1993.Checked
+        bNendo(5) = chkJKNendo1992.Checked
+        bNendo(4) = chkJKNendo1991.Checked
+        bNendo(3) = chkJKNendo1990.Checked
+        bNendo(2) = False
+        bNendo(1) = False
+        bNendo(0) = False
+
+        bAllOFF = True
+        For i = LBound(bNendo) To UBound(bNendo)
+            If bNendo(i) = True Then
+                bAllOFF = False
+            End If
+        Next
+
+        ' With nothing ticked the IN list would be empty, so the click does nothing.
+        If bAllOFF = True Then
+            Exit Sub
+        End If
+
+        Dim tmpPoiner As Windows.Forms.Cursor
+        tmpPoiner = Cursor.Current
+        Cursor.Current = Cursors.WaitCursor
+        Application.DoEvents()
+
+        Try
+
+            Dim sJKNendoInfoTemp As String = ""
+            Dim sJKNendoInfoFrom As String = ""
+            Dim sJKNendoInfoTo As String = ""
+
+            Dim iFromTemp As Integer
+            Dim iFromIndex As Integer
+            Dim iToIndex As Integer
+            Dim bFirst As Boolean
+
+            iFromTemp = LBound(bNendo)
+            iFromIndex = LBound(bNendo)
+            iToIndex = LBound(bNendo)
+            bFirst = True
+
+            sSQLstring = "NendoCode IN("
+            For i = LBound(bNendo) To UBound(bNendo)
+                If bNendo(i) = True Then
+                    If bFirst = True Then
+                        bFirst = False
+                        ' The SQL list holds full four-digit years, e.g. "NendoCode
+                        ' IN(1990,1991,1995)", while the label keeps only the last two digits.
+                        sSQLstring = sSQLstring & (1987 + i).ToString
+                    Else
+                        sSQLstring = sSQLstring & "," & (1987 + i).ToString
+                    End If
+
+                    If sJKNendoInfoFrom = "" Then
+                        sJKNendoInfoFrom = Strings.Right((1987 + i).ToString, 2) & "年"
+                        iFromIndex = i
+                    Else
+                        sJKNendoInfoTo = Strings.Right((1987 + i).ToString, 2) & "年"
+                        iToIndex = i
+                    End If
+                Else '' Not bNendo(i) は入れない
+                    If sJKNendoInfoFrom <> "" Then
+                        If sJKNendoInfoTemp = "" Then
+                            sJKNendoInfoTemp = sJKNendoInfoFrom
+                        Else
+                            sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoFrom
+                        End If
+                        If sJKNendoInfoTo <> "" Then
+                            ' iFromIndex + 1 < iToIndex means the run covers at least three years,
+                            ' so it is shown as a range. A run of two is listed with "・". For
+                            ' example, ticking 1990, 1991, 1992, 1995 and 1996 gives
+                            ' "90年～92年・95年・96年".
+                            If iFromIndex + 1 < iToIndex Then
+                                sJKNendoInfoTemp = sJKNendoInfoTemp & "～" & sJKNendoInfoTo
+                            Else
+                                sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoTo
+                            End If
+                        End If
+                        sJKNendoInfoFrom = "" : sJKNendoInfoTo = ""
+                    End If
+                End If
+            Next
+            sSQLstring = sSQLstring & ")"
+            ' A run that reaches 2012 (index 25) never meets an unticked box, so it is still open
+            ' when the loop ends. It is closed here with the same rules as inside the loop.
+            If sJKNendoInfoFrom <> "" Then
+                If sJKNendoInfoTemp = "" Then
+                    sJKNendoInfoTemp = sJKNendoInfoFrom
+                Else
+                    sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoFrom
+                End If
+                If sJKNendoInfoTo <> "" Then
+                    If iFromIndex + 1 < iToIndex Then
+                        sJKNendoInfoTemp = sJKNendoInfoTemp & "～" & sJKNendoInfoTo
+                    Else
+                        sJKNendoInfoTemp = sJKNendoInfoTemp & "・" & sJKNendoInfoTo
+                    End If
+                End If
+                sJKNendoInfoFrom = "" : sJKNendoInfoTo = ""
+            End If
+
+            ''Searchtree重複している時は何もしない
+            If IsExistSearchTree(">" & sJKNendoInfoTemp) = True Then
+                Exit Sub
+            End If
+
+            Call PlaySound("Click4.wav")
+            '''WHERE文作成  
+            If pb_sSQLstringWhere <> "" Then
+                ' Each search is ANDed onto the earlier conditions, so results narrow step by
+                ' step.
+                pb_sSQLstringWhere = pb_sSQLstringWhere & " AND "
+            End If
+            pb_sSQLstringWhere = pb_sSQLstringWhere & sSQLstring  '条件追加
+
+            '''SQL文作成
+            Call CreateSQLstring()
+
+            '''実行
+            Dim iRCount As Integer
+            iRCount = GetRecords(grdResult)
+            Application.DoEvents()
+
+            ''結果表示
+            Call ShowRecords()
+            ' SetColorSearchTree gets the index before it is incremented below.
+            Call SetColorSearchTree(pb_iSearchTreeIndex)
+
+            If 0 < iRCount Then
+                ' The search tree grows only when rows were found. On zero rows RollbackSQLHistory
+                ' is called and no node is added.
+                pb_iSearchTreeIndex = pb_iSearchTreeIndex + 1
+                Call AddSearchTree(">" & sJKNendoInfoTemp)
+            Else
+                Call RollbackSQLHistory()
+                ' The cursor is restored before the message box so the wait cursor is not shown
+                ' during the dialog.
+                Cursor.Current = tmpPoiner
+                MsgBox("該当するデータが１件もありません", vbExclamation, "エラー")
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show("frmMain:btnJKNendoExec_Click：" & Err.Number.ToString & vbNewLine & Err.Description, "Error",
+                  MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' A condition appended above is taken back: the query returns to the current tree step.
+            pb_sSQLstring = pb_sSQLHistory(pb_iSearchTreeIndex)
+            SetWhereHistory(pb_sSQLstring)
+        End Try
+
+        '============================================
+        'カーソルポインタを元に戻す
+        '============================================
+        Cursor.Current = tmpPoiner
+
+    End Sub
 #End Region
 
 End Class

@@ -5,32 +5,6 @@ Partial Public Class frmMakeTestWiz
 
 #End Region
 
-    'ジャンプ終了
-    Private Sub JumpRegionEnd_Word(ByRef oWpApp As Object, ByVal iMode As Integer, ByVal sMondaiID As String)
-        ' Same naming as the start marks but ending in "b". GoTo with -1 selects a bookmark by
-        ' name, e.g. "a31203b" for mode 0.
-        Select Case iMode
-            Case 0
-                If pv_bIsUnitDaimon Then    '-->OK: 単位別
-                    oWpApp.Selection.GoTo(-1, , , "a" & Strings.Left(sMondaiID, 1) & "0000" & "b")
-                Else    '-->OK: 問題別
-                    oWpApp.Selection.GoTo(-1, , , "a" & sMondaiID & "b")
-                End If
-            Case 1
-                If pv_bIsUnitDaimon Then    '-->OK: 単位別
-                    oWpApp.Selection.GoTo(-1, , , "b" & Strings.Left(sMondaiID, 1) & "0000" & "b")
-                Else    '-->OK: 問題別
-                    oWpApp.Selection.GoTo(-1, , , "b" & sMondaiID & "b")
-                End If
-            Case 2
-                If pv_bIsUnitDaimon Then    '-->OK: 単位別
-                    oWpApp.Selection.GoTo(-1, , , "c" & Strings.Left(sMondaiID, 1) & "0000" & "b")
-                Else    '-->OK: 問題別
-                    oWpApp.Selection.GoTo(-1, , , "c" & sMondaiID & "b")
-                End If
-        End Select
-    End Sub
-
     Private Sub CopyAndPaste_Ichitaro(ByVal sDoc As String, ByRef oWpApp As Object, _
                                       ByVal iMode As Integer, ByVal iRow As Integer, _
                                       ByVal iCount As Integer, ByVal sMondaiID As String)
@@ -209,5 +183,39 @@ Partial Public Class frmMakeTestWiz
                 End If
         End Select
     End Sub
+
+#Region "スタイル使用時・解答作成時にジャンプさせる"
+    '**********************************************************
+    ' 機能 : Ichitaro ブックマークジャンプ処理
+    '**********************************************************
+    Private Sub JumpRegionEnd_Ichitaro(ByRef oWpApp As Object, ByVal iMode As Integer, ByVal sMondaiID As String)
+
+        ' Bookmark names are a prefix (a question, b answer, c explanation), the ID, then "b". In
+        ' unit mode only the first character of the ID is kept, padded with "0000": ID "31234"
+        ' gives "a30000b". Modes other than 0 to 2 do not jump.
+        Select Case iMode
+            Case 0      '問題
+                If pv_bIsUnitDaimon = True Then
+                    oWpApp.TaroLibrary.JumpBookmark("a" & Strings.Left(sMondaiID, 1) & "0000b")
+                Else
+                    oWpApp.TaroLibrary.JumpBookmark("a" & sMondaiID & "b")
+                End If
+            Case 1      '解答
+                If pv_bIsUnitDaimon = True Then
+                    oWpApp.TaroLibrary.JumpBookmark("b" & Strings.Left(sMondaiID, 1) & "0000b")
+                Else
+                    oWpApp.TaroLibrary.JumpBookmark("b" & sMondaiID & "b")
+                End If
+            Case 2      '解説
+                If pv_bIsUnitDaimon = True Then
+                    oWpApp.TaroLibrary.JumpBookmark("c" & Strings.Left(sMondaiID, 1) & "0000b")
+                Else
+                    oWpApp.TaroLibrary.JumpBookmark("c" & sMondaiID & "b")
+                End If
+        End Select
+
+
+    End Sub
+#End Region
 
 End Class
