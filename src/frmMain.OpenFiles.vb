@@ -483,16 +483,16 @@ Partial Public Class frmMain
             Dim strFilePath As String       'ファイルパス
             Dim strFileName As String       'ファイル名
             Dim strBnrCode As String        'Bnr_Code
-            Dim strKmkCode As String        '科目コード
+            Dim strMondaiID As String       '問題ID
 
 
-            ' Column 12 holds the document name and column 11 the subject code of the current row.
+            ' Column 12 holds the document name and column 11 the MondaiID of the current row.
             iRow = grdData.CurrentCell.RowNumber
             strFileName = GetStringFromDataGrid(grdData, iRow, GRDCOL_DAIMONNO)
             ' The name must have at least five characters, since the folder check reads the fifth.
             ' A shorter value throws and is reported by the outer catch, which returns False.
             strBnrCode = strFileName.Substring(0, 4)
-            strKmkCode = GetStringFromDataGrid(grdData, iRow, 11)
+            strMondaiID = GetStringFromDataGrid(grdData, iRow, GRDCOL_MONDAIID)
 
             'パスを組み立て
             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
@@ -654,7 +654,7 @@ Partial Public Class frmMain
             Dim strFilePath As String       'ファイルパス
             Dim strFileName As String       'ファイル名
             Dim strBnrCode As String        'Bnr_Code
-            Dim strKmkCode As String        '科目コード
+            Dim strMondaiID As String       '問題ID
 
 
             iRow = grdData.CurrentCell.RowNumber
@@ -662,7 +662,7 @@ Partial Public Class frmMain
             ' "1234N5xyz" gives "\WORD\N\1234\1234N50a.doc".
             strFileName = GetStringFromDataGrid(grdData, iRow, GRDCOL_DAIMONNO).Substring(0, 6)
             strBnrCode = strFileName.Substring(0, 4)
-            strKmkCode = GetStringFromDataGrid(grdData, iRow, 11)
+            strMondaiID = GetStringFromDataGrid(grdData, iRow, GRDCOL_MONDAIID)
 
             'パスを組み立て
             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
@@ -804,7 +804,7 @@ Partial Public Class frmMain
             Dim strFilePath As String       'ファイルパス
             Dim strFileName As String       'ファイル名
             Dim strBnrCode As String        'Bnr_Code
-            Dim strKmkCode As String        '科目コード
+            Dim strMondaiID As String       '問題ID
 
 
             iRow = grdData.CurrentCell.RowNumber
@@ -812,7 +812,7 @@ Partial Public Class frmMain
             ' Same path as the question file. The explanation is found inside that document by the
             ' bookmark jump below.
             strBnrCode = strFileName.Substring(0, 4)
-            strKmkCode = GetStringFromDataGrid(grdData, iRow, 11)
+            strMondaiID = GetStringFromDataGrid(grdData, iRow, GRDCOL_MONDAIID)
 
             ' Wordと一太郎ではパスが異なる
             If pb_typSubject.sWpApp.ToLower = "Word".ToLower Then
