@@ -18,8 +18,8 @@ Partial Public Class frmMain
     Private Sub SetHistoryTree()
 
         Dim iYMDIDX As Integer
+        Dim iRecIDX As Integer
         Dim iTestIDIDX As Integer
-        Dim iMondaiIDX As Integer
         Dim iRCount As Integer
 
         Dim iOldTestID As Integer
@@ -54,45 +54,45 @@ Partial Public Class frmMain
 
             ''Set
             iYMDIDX = -1 : sOLDDate = ""
-            For iTestIDIDX = LBound(tmpHistoryIndex) To UBound(tmpHistoryIndex)
+            For iRecIDX = LBound(tmpHistoryIndex) To UBound(tmpHistoryIndex)
                 ' Grouping compares each record only with the previous one, so tmpHistoryIndex
                 ' must arrive sorted by date and then by TestID. Otherwise the same date or set
                 ' appears as several nodes.
-                sCurDate = tmpHistoryIndex(iTestIDIDX).dateDate.ToString("yyyy/MM/dd")
+                sCurDate = tmpHistoryIndex(iRecIDX).dateDate.ToString("yyyy/MM/dd")
                 ''日付かTestIDが変わったらNode追加
                 If sOLDDate <> sCurDate Then
                     ''初日
                     tvHistory.Nodes.Add(sCurDate)
                     sOLDDate = sCurDate
-                    ' iYMDIDX and iMondaiIDX always point at the node added last, because nodes
+                    ' iYMDIDX and iTestIDIDX always point at the node added last, because nodes
                     ' are only ever appended.
                     iYMDIDX = iYMDIDX + 1
                     ' Resetting iOldTestID to 0 forces a new set node for the first record of each
                     ' date. A TestID of 0 matches this reset value.
-                    iOldTestID = 0 : iMondaiIDX = -1
+                    iOldTestID = 0 : iTestIDIDX = -1
                 End If
 
                 ''TestID別にArray設定
-                If iOldTestID <> tmpHistoryIndex(iTestIDIDX).iTestID Then
+                If iOldTestID <> tmpHistoryIndex(iRecIDX).iTestID Then
                     ''ExcelName
-                    If Trim(tmpHistoryIndex(iTestIDIDX).sSetName) = "" Then
+                    If Trim(tmpHistoryIndex(iRecIDX).sSetName) = "" Then
                         ' A blank set name falls back to the TestID, so the set node text is never
                         ' empty.
-                        tvHistory.Nodes(iYMDIDX).Nodes.Add(CType(tmpHistoryIndex(iTestIDIDX).iTestID, String))
+                        tvHistory.Nodes(iYMDIDX).Nodes.Add(CType(tmpHistoryIndex(iRecIDX).iTestID, String))
                     Else
-                        tvHistory.Nodes(iYMDIDX).Nodes.Add(Trim(tmpHistoryIndex(iTestIDIDX).sSetName))
+                        tvHistory.Nodes(iYMDIDX).Nodes.Add(Trim(tmpHistoryIndex(iRecIDX).sSetName))
                     End If
                     ''Dataがあればその前にAdd
-                    iOldTestID = tmpHistoryIndex(iTestIDIDX).iTestID : iMondaiIDX = iMondaiIDX + 1
+                    iOldTestID = tmpHistoryIndex(iRecIDX).iTestID : iTestIDIDX = iTestIDIDX + 1
                 End If
 
-                With tvHistory.Nodes(iYMDIDX).Nodes(iMondaiIDX).Nodes
+                With tvHistory.Nodes(iYMDIDX).Nodes(iTestIDIDX).Nodes
                     ' SetHisFromNode parses this text back as four "|" fields, and GetNodeItem
                     ' splits paths on "\". None of these values may contain "|" or "\".
-                    .Add(tmpHistoryIndex(iTestIDIDX).sNyushiInfo & "|" & _
-                         tmpHistoryIndex(iTestIDIDX).sMondai & "|" & _
-                         tmpHistoryIndex(iTestIDIDX).sFileNo & "|" & _
-                         tmpHistoryIndex(iTestIDIDX).sMondaiID)
+                    .Add(tmpHistoryIndex(iRecIDX).sNyushiInfo & "|" & _
+                         tmpHistoryIndex(iRecIDX).sMondai & "|" & _
+                         tmpHistoryIndex(iRecIDX).sFileNo & "|" & _
+                         tmpHistoryIndex(iRecIDX).sMondaiID)
                 End With
 
             Next
