@@ -22,8 +22,8 @@ Partial Public Class frmMain
                 .SuspendLayout()
                 ' The current cell is saved first and set back on every normal return path, so the
                 ' caller sees the same current cell.
-                Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
-                Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
+                Dim rowIndex As Object = .CurrentCell.RowNumber
+                Dim colIndex As Object = .CurrentCell.ColumnNumber
                 ' The row count comes from the binding context of the grid's data source and
                 ' member. With zero records no loop runs and the result is False.
                 Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
@@ -61,8 +61,8 @@ Partial Public Class frmMain
         Try
             With grdWel
                 .SuspendLayout()
-                Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
-                Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
+                Dim rowIndex As Object = .CurrentCell.RowNumber
+                Dim colIndex As Object = .CurrentCell.ColumnNumber
                 Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 For itr As Integer = 0 To recordQty - 1
@@ -97,8 +97,8 @@ Partial Public Class frmMain
         Try
             With grdResult
                 .SuspendLayout()
-                Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
-                Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
+                Dim rowIndex As Object = .CurrentCell.RowNumber
+                Dim colIndex As Object = .CurrentCell.ColumnNumber
                 Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' The two loops together skip exactly iRowIndex. For example, with iRowIndex = 3
@@ -139,8 +139,8 @@ Partial Public Class frmMain
         Try
             With grdWel
                 .SuspendLayout()
-                Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
-                Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
+                Dim rowIndex As Object = .CurrentCell.RowNumber
+                Dim colIndex As Object = .CurrentCell.ColumnNumber
                 Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 For itr As Integer = 0 To iRowIndex - 1
@@ -181,8 +181,8 @@ Partial Public Class frmMain
         Try
             With grdResult
                 .SuspendLayout()
-                Dim rowIndex As Object = CType(.CurrentCell.RowNumber, Object)
-                Dim colIndex As Object = CType(.CurrentCell.ColumnNumber, Object)
+                Dim rowIndex As Object = .CurrentCell.RowNumber
+                Dim colIndex As Object = .CurrentCell.ColumnNumber
                 Dim recordQty As Integer = .BindingContext(.DataSource, .DataMember).Count
 
                 ' Every row except iRowIndex is unselected. Row iRowIndex keeps whatever state it
