@@ -367,10 +367,10 @@ Partial Public Class frmMain
             '-----------------------------------------------------------------------------------------------
             If iCol = 0 Then
                 If Trim(pb_typSubject.sTestDocDir <> "") Then
-                    grdResult(iRow, 0) = Not (grdResult(iRow, 0))
+                    grdResult(iRow, GRDCOL_CHECK) = Not (grdResult(iRow, GRDCOL_CHECK))
                 Else
                     ' Otherwise the check is forced off, so a click can never set it.
-                    grdResult(iRow, 0) = False
+                    grdResult(iRow, GRDCOL_CHECK) = False
                 End If
             End If
             ' Cleared here so that moving the mouse after release does not start a drag.
@@ -433,7 +433,7 @@ Partial Public Class frmMain
             ' Columns 10 and up are zero-width and hidden, so the current cell jumps back to
             ' column 0; setting CurrentCell raises this event again, and that pass finds column 0.
             If grdResult.CurrentCell.ColumnNumber > 9 Then
-                grdResult.CurrentCell = New DataGridCell(grdResult.CurrentCell.RowNumber, 0)
+                grdResult.CurrentCell = New DataGridCell(grdResult.CurrentCell.RowNumber, GRDCOL_CHECK)
             End If
 
             ' The counter is 1-based: row 0 shows as 1.
@@ -534,7 +534,7 @@ Partial Public Class frmMain
 
     Private Sub conMenuResult_CheckOn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_CheckOn.Click
         Try
-            grdResult.Item(grdResult.CurrentCell.RowNumber, 0) = True
+            grdResult.Item(grdResult.CurrentCell.RowNumber, GRDCOL_CHECK) = True
         Catch ex As Exception
             MessageBox.Show("frmMain:conMenuResult_CheckOn_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -542,7 +542,7 @@ Partial Public Class frmMain
 
     Private Sub conMenuResult_CheckOff_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMenuResult_CheckOff.Click
         Try
-            grdResult.Item(grdResult.CurrentCell.RowNumber, 0) = False
+            grdResult.Item(grdResult.CurrentCell.RowNumber, GRDCOL_CHECK) = False
         Catch ex As Exception
             MessageBox.Show("frmMain:conMenuResult_CheckOff_Click：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -569,7 +569,7 @@ Partial Public Class frmMain
                     ' Only selected rows are changed. The current row alone changes only if it is
                     ' selected.
                     If .IsSelected(i) Then
-                        .Item(i, 0) = True
+                        .Item(i, GRDCOL_CHECK) = True
                     End If
                 Next
 
@@ -601,7 +601,7 @@ Partial Public Class frmMain
 
                 For i = 0 To .BindingContext(.DataSource, .DataMember).Count - 1
                     If .IsSelected(i) Then
-                        .Item(i, 0) = False
+                        .Item(i, GRDCOL_CHECK) = False
                     End If
                 Next
 

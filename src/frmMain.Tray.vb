@@ -105,7 +105,7 @@ Partial Public Class frmMain
             ' one, so it always ends with one unused slot. Example: checked rows 2 and 5 give {2,
             ' 5, 0} with UBound 2.
             For ii = 0 To iMaxRecord - 1
-                If grdResult.Item(ii, 0) = True Then
+                If grdResult.Item(ii, GRDCOL_CHECK) = True Then
                     irow(UBound(irow)) = ii
                     ReDim Preserve irow(UBound(irow) + 1)
                 End If
@@ -477,9 +477,9 @@ Partial Public Class frmMain
                 ' is forced back to False.
                 If Trim(pb_typSubject.sTestDocDir <> "") Then
                     '-------Checkbox
-                    grdWel(iMouseUpRow, 0) = Not grdWel(iMouseUpRow, 0)
+                    grdWel(iMouseUpRow, GRDCOL_CHECK) = Not grdWel(iMouseUpRow, GRDCOL_CHECK)
                 Else
-                    grdWel(iMouseUpRow, 0) = False
+                    grdWel(iMouseUpRow, GRDCOL_CHECK) = False
                 End If
             End If
 
@@ -562,7 +562,7 @@ Partial Public Class frmMain
             If pv_bMultiRowAccessed Then Exit Sub
             '---------------------------------------------------------------
             If GRDCOL_VISIBLE < grdWel.CurrentCell.ColumnNumber Then
-                grdWel.CurrentCell = New DataGridCell(grdWel.CurrentCell.RowNumber, 0)
+                grdWel.CurrentCell = New DataGridCell(grdWel.CurrentCell.RowNumber, GRDCOL_CHECK)
             End If
             grdWelActive()
             '------------------------------------------------------------------
@@ -758,7 +758,7 @@ Partial Public Class frmMain
             For i = 0 To iRowsCount - 1
 
                 If grdWel.IsSelected(i) Then
-                    grdWel(i, 0) = True
+                    grdWel(i, GRDCOL_CHECK) = True
                 End If
 
             Next i
@@ -795,7 +795,7 @@ Partial Public Class frmMain
             For i = 0 To iRowsCount - 1
 
                 If grdWel.IsSelected(i) Then
-                    grdWel(i, 0) = False
+                    grdWel(i, GRDCOL_CHECK) = False
                 End If
 
             Next i
